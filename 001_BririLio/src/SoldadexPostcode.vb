@@ -1,0 +1,329 @@
+Option Strict Off
+Option Explicit On
+
+Imports Gecko
+Imports System.Data.OleDb
+Imports System.Drawing.Printing
+Imports System.Data.SqlClient
+Imports System.ComponentModel
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.ReportSource
+Imports CrystalDecisions.Shared
+
+''' --------------------------------------------------------------------------------------------------
+''' <date>Saturday, 06 May 2017</date>
+''' <summary>
+''' Postcode State CountryID used for postcodes related matters.
+''' </summary>
+''' <remarks>
+''' </remarks>
+''' --------------------------------------------------------------------------------------------------
+Public Class SoldadexPostcode
+    ''' <summary>
+    ''' Holds one tblPostcodes row. A PcdID of 0 means the row is not stored yet.
+    ''' </summary>
+    Dim SoldadexGen As ElrotraGeneral
+    ''' <summary>
+    ''' Stays Nothing until AddToErrors stores the first failure.
+    ''' </summary>
+    Dim strErrors() As String
+
+    'Private Member Variables
+    Private intPcdID As Integer
+    Private strPostcode As String
+    Private strSuburb As String
+    Private strState As String
+    Private intCountryID As Integer
+
+    'Public Properties
+    Public ReadOnly Property PcdID() As Integer
+        Get
+            Return intPcdID
+        End Get
+    End Property
+    Public Property Suburb() As String
+        Get
+            Return strSuburb
+        End Get
+        Set(ByVal value As String)
+            strSuburb = value
+        End Set
+    End Property
+    Public Property Postcode() As String
+        Get
+            Return strPostcode
+        End Get
+        Set(ByVal value As String)
+            strPostcode = value
+        End Set
+    End Property
+    Public Property State() As String
+        Get
+            Return strState
+        End Get
+        Set(ByVal value As String)
+            strState = value
+        End Set
+    End Property
+    Public Property CountryID() As Integer
+        Get
+            Return intCountryID
+        End Get
+        Set(ByVal value As Integer)
+            intCountryID = value
+        End Set
+    End Property
+    Public ReadOnly Property Errors() As String()
+        Get
+            Return strErrors
+        End Get
+    End Property
+    ''' <summary>
+    ''' Each message is followed by a newline.
+    ''' </summary>
+    Public ReadOnly Property ErrorsAll() As String
+        Get
+            Dim strReturnString As String = ""
+            Dim strError As String
+            For Each strError In Errors
+                strReturnString = strReturnString & strError & Environment.NewLine
+            Next
+            Return strReturnString
+        End Get
+    End Property
+
+    'Public Methods
+    Public Sub New()
+        SoldadexGen = New ElrotraGeneral
+        InitialiseObject()
+    End Sub
+    ''' <summary>
+    ''' InitialiseObject resets intPcdID, so the ID has to be assigned after it and before the
+    ''' load.
+    ''' </summary>
+    Public Sub New(ByVal PostcodeID As Integer)
+        SoldadexGen = New ElrotraGeneral
+        InitialiseObject()
+        intPcdID = PostcodeID
+
+        ' If no row matches, PcdID goes back to 0. If the connection is not open, the given ID
+        ' is kept.
+        LoadByPostcodeID()
+    End Sub
+
+    'Private Methods
+    Private Sub InitialiseObject()
+        intPcdID = 0
+
+        strSuburb = Nothing
+        strPostcode = Nothing
+        strState = Nothing
+        ' Assigning Nothing to an Integer gives 0, so CountryID starts at 0.
+        intCountryID = Nothing
+
+    End Sub
+    Private Sub LoadByPostcodeID()
+        Dim constr As SqlConnection
+        constr = SoldadexGen.ConnectToDatabase
+        If constr.State <> ConnectionState.Open Then
+            Exit Sub
+        End If
+        Dim strSQL As String
+        strSQL = "SELECT * FROM tblPostcodes (NOLOCK) WHERE pcdID = " & Me.PcdID.ToString()
+        Dim cmd As SqlCommand = New SqlCommand(strSQL, constr)
+        Dim dr As SqlDataReader = cmd.ExecuteReader()
+
+        If dr.HasRows Then
+            dr.Read()
+            PopulateObjectFromRecord(dr)
+        Else
+            intPcdID = 0
+        End If
+
+        dr.Close()
+        cmd.Dispose()
+        constr.Close()
+        constr.Dispose()
+    End Sub
+    ''' <summary>
+    ''' A DBNull column keeps the default from InitialiseObject, so a null pcdState stays
+    ''' Nothing.
+    ''' </summary>
+    Private Sub PopulateObjectFromRecord(ByVal dr As SqlDataReader)
+        If Not IsDBNull(dr("pcdID")) Then intPcdID = dr("pcdID")
+
+        If Not IsDBNull(dr("pcdSuburb")) Then strSuburb = dr("pcdSuburb")
+        If Not IsDBNull(dr("pcdPostcode")) Then strPostcode = dr("pcdPostcode")
+        If Not IsDBNull(dr("pcdState")) Then strState = dr("pcdState")
+        If Not IsDBNull(dr("pcdCountryID")) Then intCountryID = dr("pcdCountryID")
+    End Sub
+    Private Sub AddToErrors(ByVal ErrorMessage As String)
+        'Stores an error
+        Dim HighBound As Integer
+        Try
+            ' UBound throws while strErrors is Nothing. The catch gives -1, so the first
+            ' message goes to index 0.
+            HighBound = UBound(strErrors)
+        Catch ex As Exception
+            HighBound = -1
+        End Try
+        ReDim Preserve strErrors(HighBound + 1)
+        strErrors(HighBound + 1) = ErrorMessage
+    End Sub
+    ''' <summary>
+    ''' Inserts the row, then reads back its ID. The return value depends only on whether an ID
+    ''' was obtained.
+    ''' </summary>
+    Private Function AddNew() As Boolean
+        Dim blnSuccess As Boolean
+        Dim cmd As SqlCommand = Nothing
+        Dim constr As SqlConnection = SoldadexGen.ConnectToDatabase
+
+        Dim SQL As String = Me.BuildInsertSQL
+
+        blnSuccess = False
+
+        Dim rowSql As Integer = 0
+        Try
+            cmd = New SqlCommand(SQL, constr)
+            cmd.CommandType = CommandType.Text
+            ' Each parameter is added only for a string that is set, in step with
+            ' BuildInsertSQL, which names the same three placeholders under the same checks.
+            If Not IsNothing(strSuburb) Then cmd.Parameters.AddWithValue("@pcdSuburb", strSuburb)
+            If Not IsNothing(strPostcode) Then cmd.Parameters.AddWithValue("@pcdPostcode", strPostcode)
+            If Not IsNothing(strState) Then cmd.Parameters.AddWithValue("@pcdState", strState)
+            rowSql = cmd.ExecuteNonQuery
+        Catch ex As Exception
+            AddToErrors(ex.Message)
+        End Try
+
+        ' rowSql stays 0 when the insert threw, so the ID lookup is skipped.
+        If rowSql > 0 Then
+            Try
+                ' The new row's ID is read back as the highest pcdID with the same suburb.
+                SQL = "SELECT TOP 1 pcdID FROM tblPostcodes (NOLOCK) " & _
+                       " WHERE pcdSuburb = @pcdSuburb" & _
+                       " ORDER BY pcdID DESC"
+                cmd = New SqlCommand(SQL, constr)
+                ' A suburb of Nothing is searched as an empty string.
+                cmd.Parameters.AddWithValue("@pcdSuburb", If(strSuburb, ""))
+                Dim drGetID As SqlDataReader = cmd.ExecuteReader
+                If drGetID.Read Then
+                    intPcdID = drGetID(0)
+                End If
+
+                blnSuccess = True
+            Catch ex As Exception
+                AddToErrors(ex.Message)
+            End Try
+        End If
+
+        cmd.Dispose()
+
+        constr.Close()
+        SoldadexGen.Dispose()
+
+        ' This overrides blnSuccess from above. A lookup that finds no row gives False.
+        If Me.PcdID > 0 Then
+            blnSuccess = True
+        Else
+            blnSuccess = False
+        End If
+
+        Return blnSuccess
+    End Function
+    ''' <summary>
+    ''' The strings go in as parameters and the country ID is placed inline. Mid drops the
+    ''' leading ", ".
+    ''' </summary>
+    Private Function BuildInsertSQL() As String
+        Dim strSQL As String
+        Dim strFirstPart As String = ""
+        Dim strSecondPart As String = ""
+
+        If Not IsNothing(strSuburb) Then
+            strFirstPart &= ", pcdSuburb "
+            strSecondPart &= ", @pcdSuburb "
+        End If
+        If Not IsNothing(strPostcode) Then
+            strFirstPart &= ", pcdPostcode "
+            strSecondPart &= ", @pcdPostcode "
+        End If
+        If Not IsNothing(strState) Then
+            strFirstPart &= ", pcdState "
+            strSecondPart &= ", @pcdState "
+        End If
+        ' IsNothing on an Integer is always False, so the country ID is always written, 0 when
+        ' unset.
+        If Not IsNothing(intCountryID) Then
+            strFirstPart &= ", pcdCountryID "
+            strSecondPart &= ", " & intCountryID.ToString & " "
+        End If
+
+        strSQL = "INSERT INTO tblPostcodes ( " & Mid(strFirstPart, 3) & ") " & Environment.NewLine & _
+                  "VALUES ( " & Mid(strSecondPart, 3) & ") "
+
+        Return strSQL
+    End Function
+    Private Function UpdateRecord() As Boolean
+        Dim blnSuccess As Boolean
+        Dim constr As SqlConnection
+        Dim cmd As SqlCommand
+        constr = SoldadexGen.ConnectToDatabase
+
+        Dim strSQL As String
+        Dim rowSql As Integer
+        strSQL = BuildUpdateSQL()
+
+        cmd = New SqlCommand(strSQL, constr)
+        cmd.CommandType = CommandType.Text
+        ' All three parameters are always supplied because BuildUpdateSQL always names them. A
+        ' string of Nothing is sent as "".
+        cmd.Parameters.AddWithValue("@pcdSuburb", If(strSuburb, ""))
+        cmd.Parameters.AddWithValue("@pcdPostcode", If(strPostcode, ""))
+        cmd.Parameters.AddWithValue("@pcdState", If(strState, ""))
+        rowSql = cmd.ExecuteNonQuery
+
+        blnSuccess = False
+
+        If rowSql > 0 Then
+            blnSuccess = True
+        End If
+
+        cmd.Dispose()
+
+        constr.Close()
+        SoldadexGen.Dispose()
+
+        Return blnSuccess
+    End Function
+    Private Function BuildUpdateSQL() As String
+        Dim strSQL As String = "UPDATE tblPostcodes "
+        Dim strFields As String = ""
+
+        ' A String or Integer field is never DBNull, so all four columns are always in the SET
+        ' list. An unset suburb becomes pcdSuburb = ''.
+        If Not IsDBNull(strSuburb) Then
+            If Trim(strFields) <> "" Then strFields &= ","
+            strFields &= "pcdSuburb = @pcdSuburb "
+        End If
+        If Not IsDBNull(strPostcode) Then
+            If Trim(strFields) <> "" Then strFields &= ","
+            strFields &= "pcdPostcode = @pcdPostcode "
+        End If
+        If Not IsDBNull(strState) Then
+            If Trim(strFields) <> "" Then strFields &= ","
+            strFields &= "pcdState = @pcdState "
+        End If
+        If Not IsDBNull(intCountryID) Then
+            If Trim(strFields) <> "" Then strFields &= ","
+            strFields &= "pcdCountryID = " & intCountryID.ToString & " "
+        End If
+
+        If Trim(strFields) <> "" Then strSQL &= "SET " & strFields & " "
+        ' Only the row with this object's pcdID is changed.
+        strSQL &= "WHERE pcdID = " & intPcdID.ToString
+        Return strSQL
+    End Function
+
+End Class

@@ -1,0 +1,199 @@
+''' <summary>
+''' The form loads the effect list and the trigger list on creation. Save does not yet read the
+''' name, effect or result fields.
+''' </summary>
+Public Class frmTriggerMaster
+    Dim intSelectedTrigger As Integer
+
+    Public Sub New()
+
+        InitializeComponent()
+
+        Dim objGeneral As New ElrotraGeneral
+        ' Effect types are looked up for the current business only.
+        objGeneral.LoadDropdown_GeneralLookup(cboTriggerEffect, pintElrotraBusinessID, "TriggerEffectType", SortOrder.Ascending)
+
+        'Load triggers
+        LoadTriggers()
+
+
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        'Close tool window
+        Me.Close()
+    End Sub
+
+    Private Sub LoadTriggers()
+        'Clear grid
+        grdTriggers.DataSource = Nothing
+        grdTriggers.Columns.Clear()
+
+        ' Only the declared columns appear, bound by DataPropertyName. Clearing the columns first
+        ' keeps reloads from adding duplicates.
+        grdTriggers.AutoGenerateColumns = False
+
+        Dim objGeneral As New ElrotraGeneral
+        Dim SQLConn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase()
+
+        Dim dt As DataTable
+        Dim intColumnCount As Integer
+        Dim strSQL As String
+
+        strSQL = "Exec spTriggersGet " & pintElrotraBusinessID.ToString
+
+        intColumnCount = 0
+        'Build specific columns
+        intColumnCount = grdTriggers.Columns.Add("trgID", "trgID")
+        ' LoadSparks reads this hidden column by the name "trgID", so renaming it stops the sparks
+        ' grid from loading.
+        grdTriggers.Columns(intColumnCount).DataPropertyName = "trgID"
+        grdTriggers.Columns(intColumnCount).Visible = False
+
+        intColumnCount = grdTriggers.Columns.Add("trgName", "Trigger Name")
+        grdTriggers.Columns(intColumnCount).DataPropertyName = "trgName"
+        grdTriggers.Columns(intColumnCount).Width = 150
+
+        intColumnCount = grdTriggers.Columns.Add("EffectType", "Type Of Effect")
+        grdTriggers.Columns(intColumnCount).DataPropertyName = "EffectType"
+        grdTriggers.Columns(intColumnCount).Width = 150
+
+        intColumnCount = grdTriggers.Columns.Add("NewVale", "Resulting Value")
+        grdTriggers.Columns(intColumnCount).DataPropertyName = "NewValue"
+        grdTriggers.Columns(intColumnCount).Width = 150
+
+        ' Only the first result set of the procedure is used.
+        dt = objGeneral.GetData(strSQL).Tables(0)
+
+        grdTriggers.DataSource = dt
+
+        ' No trigger starts out current, so the sparks grid stays empty until the user picks a
+        ' row.
+        grdTriggers.CurrentCell = Nothing
+
+        btnCancel.Focus()
+
+
+    End Sub
+
+    Private Sub LoadSparks()
+        'Clear grid
+        Dim lngSparkID As Integer
+
+        Try
+            ' When no row is current, reading the cell throws and the sub exits. The sparks grid
+            ' then keeps whatever it showed before.
+            lngSparkID = grdTriggers.CurrentRow.Cells("trgID").Value
+        Catch ex As Exception
+            lngSparkID = -1
+            Exit Sub
+        End Try
+
+        ' An ID of zero or less skips the reload, so earlier sparks stay visible.
+        If lngSparkID > 0 Then
+
+            grdSparks.DataSource = Nothing
+            grdSparks.Columns.Clear()
+
+            grdSparks.AutoGenerateColumns = False
+
+            Dim objGeneral As New ElrotraGeneral
+            Dim SQLConn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase()
+
+            Dim dt As DataTable
+            Dim intColumnCount As Integer
+            Dim strSQL As String
+
+            strSQL = "Exec spTriggerSparksGet " & lngSparkID.ToString
+
+            intColumnCount = 0
+            'Build specific columns
+            intColumnCount = grdSparks.Columns.Add("trsID", "trsID")
+            grdSparks.Columns(intColumnCount).DataPropertyName = "trsID"
+            grdSparks.Columns(intColumnCount).Visible = False
+
+            intColumnCount = grdSparks.Columns.Add("SparkType", "Spark Type")
+            grdSparks.Columns(intColumnCount).DataPropertyName = "SparkType"
+            grdSparks.Columns(intColumnCount).Width = 150
+
+            intColumnCount = grdSparks.Columns.Add("SparkValue", "Spark Value")
+            grdSparks.Columns(intColumnCount).DataPropertyName = "SparkValue"
+            grdSparks.Columns(intColumnCount).Width = 150
+
+            dt = objGeneral.GetData(strSQL).Tables(0)
+
+            grdSparks.DataSource = dt
+
+        End If
+
+
+    End Sub
+
+    Private Sub grdTriggers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdTriggers.Click
+
+        LoadSparks()
+
+    End Sub
+
+    ''' <summary>
+    ''' Click also calls LoadSparks, so a click that changes the row runs the query twice.
+    ''' </summary>
+    Private Sub grdTriggers_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdTriggers.SelectionChanged
+
+        LoadSparks()
+
+    End Sub
+
+    Private Sub btnTriggerNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTriggerNew.Click
+
+        'Clear grids
+        grdTriggers.CurrentCell = Nothing
+        grdSparks.DataSource = Nothing
+
+        txtTriggerName.Text = ""
+        cboTriggerEffect.Text = ""
+        cboTriggerResult.Items.Clear()
+
+        ' Save treats any value of zero or less as a new trigger.
+        intSelectedTrigger = -1
+
+        txtTriggerName.Focus()
+
+    End Sub
+
+    Private Sub cboTriggerEffect_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTriggerEffect.SelectedIndexChanged
+
+        Dim objGeneral As New ElrotraGeneral
+        Dim intSelectedEffectType As Integer
+        cboTriggerResult.Items.Clear()
+
+        Try
+            ' With nothing selected, or an item that is not a ListItem, this throws and falls to
+            ' -1, which matches no case.
+            intSelectedEffectType = CType(cboTriggerEffect.SelectedItem, ListItem).ItemData
+        Catch ex As Exception
+            intSelectedEffectType = -1
+        End Try
+        Select Case intSelectedEffectType
+            ' Only effect type 0 fills the result list. Any other effect leaves it empty.
+            Case 0 'Account status change, load account statuses.
+                objGeneral.LoadDropdown_AccountStatuses(cboTriggerResult, pintElrotraBusinessID, True, SortOrder.Ascending)
+        End Select
+
+    End Sub
+
+    Private Sub btnContactSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactSave.Click
+        Dim objTrigger As SoldadexTriggerMaster
+
+        If intSelectedTrigger <= 0 Then
+            objTrigger = New SoldadexTriggerMaster()
+
+        Else
+            objTrigger = New SoldadexTriggerMaster(intSelectedTrigger)
+
+        End If
+
+
+    End Sub
+
+End Class
