@@ -191,6 +191,15 @@ Public Class GGtblUserContact
         InitialiseMe()
     End Sub
 
+    ''' <summary>
+    ''' Sets Gecko's current user for a program that uses Gecko's forms with its own users (BririLio).
+    ''' </summary>
+    Public Shared Sub SetCurrentUser(ByVal UserID As Integer, ByVal UserName As String)
+        pusrCurrent = New GGtblUserContact
+        pusrCurrent.intUserID = UserID
+        pusrCurrent.strUserName = UserName
+    End Sub
+
     Public Sub New(ByVal UserID As Integer)
         GG = New GeckoGeneral
 

@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports System.Net.Mail
+Imports SortOrder = System.Windows.Forms.SortOrder
 
 Partial Public Class GeckoGeneral
 
@@ -182,7 +183,7 @@ Partial Public Class GeckoGeneral
       If DatePart Then
         ' Only minutes are zero-padded. For example, 5 March at 9:07:03 gives "<year>-3-5 9:07:3".
         ' Hour runs from 0 to 23. Trim drops the leading space when DatePart is False.
-        strDate = Year(d) & "-" & Month(d) & "-" & Day(d)
+        strDate = Year(d) & "-" & Month(d) & "-" & Microsoft.VisualBasic.DateAndTime.Day(d)
       End If
 
       If TimePart Then
@@ -206,7 +207,7 @@ Partial Public Class GeckoGeneral
 
       '~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
       'Live Server Details
-      Dim Server As String = "sqlserver.example,8484"
+      Dim Server As String = My.Settings.DatabaseServer
       Dim DatabaseName As String = "PritazaGecko"
       Dim UserID As String = "<db-user>"
       Dim Password As String = "<db-password>"
@@ -757,7 +758,7 @@ Partial Public Class GeckoGeneral
 
                 If blnSendEmail = False Then
 
-                  Dim smtpClient As New System.Net.Mail.SmtpClient("mail.example")
+                  Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
                   smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
 
                   Dim blnEmailStatus As Boolean = False
@@ -868,7 +869,7 @@ Partial Public Class GeckoGeneral
       'Check the email address for validity
       If EmailAddressCheck(EmailAddress) Then
 
-        Dim smtpClient As New System.Net.Mail.SmtpClient("mail.example")
+        Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
         smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
 
         Dim blnEmailStatus As Boolean = False

@@ -16,6 +16,7 @@ Partial Public Class GeckoGeneral
     Public Enum ArrangementType
         Manual = 0
         DirectDebit = 1
+        DD_Recurring = 2
     End Enum
 
     Public Enum BankAccountType

@@ -52,7 +52,7 @@ Public Class clsEmail
         Else
             If dt.Rows.Count > 0 Then
                 Dim dtr As DataRow = dt.Rows(0)
-                Dim client As New SmtpClient("mail.paymail.example")
+                Dim client As New SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
                 client.Credentials = New System.Net.NetworkCredential("mailer@paymail.example", "<SMTP_PASSWORD>")
 
                 Dim strBody As String = strTemplate
@@ -133,7 +133,7 @@ Public Class clsEmail
             blnReturn = False
         Else
             Dim dtr As DataRow = dt.Rows(0)
-            Dim client As New SmtpClient("mail.paymail.example")
+            Dim client As New SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
             client.Credentials = New System.Net.NetworkCredential("mailer@paymail.example", "<SMTP_PASSWORD>")
 
             Dim strBody As String = strTemplate

@@ -257,7 +257,7 @@ Public Class frmArrangementList
                 Exit Sub
             End If
             For Each dr As DataRow In dt.Rows
-                Dim smtpClient As New System.Net.Mail.SmtpClient("mail.example")
+                Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
                 smtpClient.Credentials = New System.Net.NetworkCredential("<smtp-user>", "<smtp-password>")
                 Dim MailWasSentSuccesfully = False
                 ' The body is copied from the template again for each row, so one row's

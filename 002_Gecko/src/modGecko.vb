@@ -13,9 +13,11 @@ Friend Module modGecko
 #Region "Enums"
     Public Enum LoadStage
         Open = 1
+        Created = 1
         SentToWBC = 2
         Cancelled = 3
         Completed = 4
+        FileFailed = 5
     End Enum
 #End Region
     '----------------------------------------------------------------------------------------------------

@@ -1,0 +1,19 @@
+Public Class GeckoStartTests
+
+    Private Shared Function LogIn(ByVal UserName As String, ByVal Password As String) As DialogResult
+        Using f As New Gecko.frmLogin
+            f.Controls("txtUserName").Text = UserName
+            f.Controls("txtPassword").Text = Password
+            CType(f.Controls("btnOK"), Button).PerformClick()
+            Return f.DialogResult
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub LoginAcceptsTheSeededUserAndRefusesAWrongPassword()
+        Assert.Equal(DialogResult.OK, LogIn("admin", "admin"))
+        Assert.NotEqual(DialogResult.OK, LogIn("admin", "wrong"))
+        Assert.NotEqual(DialogResult.OK, LogIn("nobody", "admin"))
+    End Sub
+
+End Class
