@@ -1,0 +1,35 @@
+''' <summary>
+''' Typed wrapper over the crp008_QueryResults report.
+''' </summary>
+Public Class crp008_QueryResults
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "crp008_QueryResults.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "BririLio.crp008_QueryResults.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+End Class

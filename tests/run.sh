@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Builds everything, starts the stand-ins the tests need on fresh data, runs the xunit tests under Mono in Xvfb.
+set -u
+cd "$(dirname "$0")/.."
+dotnet build -c Release stubs/SqlServer -v q -nologo || exit 1
+dotnet build tests -v q -nologo || exit 1
+data=$(mktemp -d)
+dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 14330 --data "$data" --scripts 002_Gecko/db --scripts 001_BririLio/db > "$data/sql.log" 2>&1 &
+pids=$!
+python3 -m aiosmtpd -n -l 127.0.0.1:2525 > "$data/smtp.log" 2>&1 &
+pids="$pids $!"
+trap 'kill $pids 2>/dev/null' EXIT
+for i in $(seq 100); do grep -q listening "$data/sql.log" && break; sleep 0.2; done
+runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+MONO_IOMAP=all SMTP_LOG="$data/smtp.log" xvfb-run -a -s '-screen 0 1280x1024x24' mono "$runner" tests/bin/Debug/net48/Tests.dll -noshadow -xml "$data/results.xml"
+rc=$?
+python3 -c "import sys,xml.etree.ElementTree as E; a=E.parse(sys.argv[1]).getroot().find('assembly'); print(a.get('passed'),'passed,',int(a.get('failed'))+int(a.get('errors')),'failed')" "$data/results.xml" || rc=1
+exit $rc
