@@ -11,9 +11,11 @@ Public Class GeckoStartTests
 
     <Fact>
     Public Sub LoginAcceptsTheSeededUserAndRefusesAWrongPassword()
+        Dialogs.Start()
         Assert.Equal(DialogResult.OK, LogIn("admin", "admin"))
         Assert.NotEqual(DialogResult.OK, LogIn("admin", "wrong"))
         Assert.NotEqual(DialogResult.OK, LogIn("nobody", "admin"))
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("not correct"))
     End Sub
 
 End Class

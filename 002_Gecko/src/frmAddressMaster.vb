@@ -97,9 +97,8 @@ Public Class frmAddressMaster
         txtCountry.Text = ""
         Dim intPcodeID As Integer = 0
         Try
-            ' No selection, an item that is not a ListItem, or non-numeric ItemData all end up as
-            ' -1, so the lookup is skipped.
-            intPcodeID = CInt(CType(cboSuburb.SelectedItem, ListItem).ItemData)
+            ' No selection or a value that is not numeric ends up as -1, so the lookup is skipped.
+            intPcodeID = CInt(cboSuburb.SelectedValue)
         Catch ex As Exception
             intPcodeID = -1
         End Try

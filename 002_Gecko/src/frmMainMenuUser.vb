@@ -90,7 +90,7 @@ Public Class frmMainMenuUser
 
         Dim iteStatus As Integer = 0
         Try
-            iteStatus = CInt(CType(cboAccountStatus.SelectedItem, ListItem).ItemData)
+            iteStatus = CInt(cboAccountStatus.SelectedValue)
         Catch ex As Exception
             iteStatus = -1
         End Try
