@@ -2,6 +2,7 @@ Public Class GeckoStartTests
 
     Private Shared Function LogIn(ByVal UserName As String, ByVal Password As String) As DialogResult
         Using f As New Gecko.frmLogin
+            f.Show()
             f.Controls("txtUserName").Text = UserName
             f.Controls("txtPassword").Text = Password
             CType(f.Controls("btnOK"), Button).PerformClick()

@@ -4,10 +4,10 @@ Imports SQ = System.Data.SqlClient
 Public Class frmMemberMenu
     Private WithEvents dlwMain As DownloadWorker
     ''' <summary>
-    ''' ProcessWebFile reads registrations from this file in the TEMP folder after a download
+    ''' ProcessWebFile reads registrations from this file in the temp folder after a download
     ''' completes.
     ''' </summary>
-    Private strWebPage As String = Environment.GetEnvironmentVariable("TEMP") & "\" & "Web_Enrol.txt"
+    Private strWebPage As String = System.IO.Path.GetTempPath() & "Web_Enrol.txt"
     Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -37,6 +37,12 @@ Public Class frmMemberMenu
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
+    End Sub
+
+    Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
+        ' dlwMain_StatusChanged runs ProcessWebFile once the file is in.
+        dlwMain = New DownloadWorker(My.Settings.WebEnquiryUrl, strWebPage)
+        dlwMain.DownloadFile()
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The form loads the effect list and the trigger list on creation. Save does not yet read the
-''' name, effect or result fields.
+''' The form loads the effect list and the trigger list on creation. Save stores the name, effect
+''' and result fields.
 ''' </summary>
 Public Class frmTriggerMaster
     Dim intSelectedTrigger As Integer
@@ -168,9 +168,8 @@ Public Class frmTriggerMaster
         cboTriggerResult.Items.Clear()
 
         Try
-            ' With nothing selected, or an item that is not a ListItem, this throws and falls to
-            ' -1, which matches no case.
-            intSelectedEffectType = CType(cboTriggerEffect.SelectedItem, ListItem).ItemData
+            ' With nothing selected this falls to -1, which matches no case.
+            intSelectedEffectType = If(cboTriggerEffect.SelectedIndex < 0, -1, CInt(cboTriggerEffect.SelectedValue))
         Catch ex As Exception
             intSelectedEffectType = -1
         End Try
@@ -193,6 +192,21 @@ Public Class frmTriggerMaster
 
         End If
 
+        With objTrigger
+            .Name = txtTriggerName.Text
+            .EffectTypeID = CInt(cboTriggerEffect.SelectedValue)
+            .EffectToID = CInt(cboTriggerResult.SelectedValue)
+            If intSelectedTrigger <= 0 Then
+                .CreateID = pusrCurrent.UserID
+                .CreateTS = Now
+            End If
+        End With
+
+        If objTrigger.Save Then
+            LoadTriggers()
+        Else
+            MessageBox.Show(objTrigger.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
 
     End Sub
 
