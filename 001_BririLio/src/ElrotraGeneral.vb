@@ -1,6 +1,7 @@
 Option Explicit On
 
 Imports System.Data.SqlClient
+Imports SortOrder = System.Windows.Forms.SortOrder
 Imports System.IO
 Imports CrystalDecisions.CrystalReports.Engine
 
@@ -59,6 +60,10 @@ Public Class ElrotraGeneral
 
     Enum TriggerEffectType
         AccountStatusChange = 0
+    End Enum
+
+    Enum GeneralLookupItem
+        PaymentMethods_FromExternalBillingComapny
     End Enum
 
 #Region "Class Level Variables"
@@ -131,7 +136,7 @@ Public Class ElrotraGeneral
 
         Dim strDateOut As String = ""
         If DatePart Then
-            strDateOut = Year(TheDate) & "-" & Month(TheDate) & "-" & Day(TheDate)
+            strDateOut = Year(TheDate) & "-" & Month(TheDate) & "-" & Microsoft.VisualBasic.DateAndTime.Day(TheDate)
         End If
         If TimePart Then
             strDateOut &= " " & Hour(TheDate) & ":" & Format(Minute(TheDate), "00") & ":" & Second(TheDate)
@@ -164,7 +169,7 @@ Public Class ElrotraGeneral
         End If
 
         Try
-            stringDataSource = "dbserver.example,8484"
+            stringDataSource = My.Settings.DatabaseServer
             stringUserName = "<db-user>"
             stringPassword = "<db-password>"
         Catch ex As Exception
@@ -1015,6 +1020,13 @@ Public Class ElrotraGeneral
         Else
             LoadDropdown_GeneralLookup = False
         End If
+    End Function
+
+    ''' <summary>
+    ''' Fills a combobox with a lookup list named by item: the business's payment methods for a billing company's file.
+    ''' </summary>
+    Public Function LoadDropdown_GeneralLookup(ByRef Container As Object, ByVal Item As GeneralLookupItem, ByVal ActiveStatusOnly As Boolean, Optional ByVal Sort As Windows.Forms.SortOrder = Windows.Forms.SortOrder.Ascending) As Boolean
+        Return LoadDropdown_GeneralLookup(Container, pintElrotraBusinessID, "PaymentMethod", Sort)
     End Function
 
     Public Function LoadDropDown_Gradings(ByRef Container As Object, ByRef GradingStyle As Integer) As Boolean

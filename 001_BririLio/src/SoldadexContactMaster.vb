@@ -5,6 +5,12 @@
 ''' </summary>
 Public Class SoldadexContactMaster
 
+    ' Indexes of the ContactDetailType lookup.
+    Public Enum enumCtmCodes
+        MobilePhone = 0
+        Email = 3
+    End Enum
+
     Private SoldadexGen As New ElrotraGeneral
     ''' <summary>
     ''' Stays Nothing until the first message is recorded, so Errors returns Nothing while there are
@@ -241,6 +247,10 @@ Public Class SoldadexContactMaster
             Return GetContactDetails(ContactDetailType, AllContacts)
         End Get
     End Property
+
+    Public Function EmailAddressGet(ByVal ContactDetailType As Integer, ByVal AllContacts As Boolean) As SoldadexContactDetail()
+        Return GetContactDetails(ContactDetailType, AllContacts)
+    End Function
 
     ''' <summary>
     ''' Every read runs a new query; nothing is cached.

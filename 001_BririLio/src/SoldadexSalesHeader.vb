@@ -194,6 +194,12 @@ Public Class SoldadexSalesHeader
         End Get
     End Property
 
+    Default Public ReadOnly Property LineCount(ByVal ActiveStatusOnly As Boolean) As Integer
+        Get
+            Return Lines(ActiveStatusOnly)
+        End Get
+    End Property
+
     Public ReadOnly Property ValidClassTypes As Integer()
         Get
             Return GetValidClassTypes()

@@ -597,8 +597,8 @@ Public Class frmMain
                         penmDisplayMode = DisplayMode.Admin
 
                         'Close any open windows
-                        For Each objFrm As Form In Me.MdiChildren
-                            objFrm.Close()
+                        For Each objChild As Form In Me.MdiChildren
+                            objChild.Close()
                         Next
 
                         'Then load the Main Menu

@@ -2,6 +2,7 @@ Imports System.Collections.Generic
 Imports System.Windows.Forms
 Imports System.Data
 Imports System.Data.SqlClient
+Imports SortOrder = System.Windows.Forms.SortOrder
 Imports System.IO.Path
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports CrystalDecisions.CrystalReports.Engine

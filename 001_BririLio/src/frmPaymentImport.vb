@@ -1,6 +1,7 @@
 Option Explicit On
 Imports System.IO
 Imports System.Data.SqlClient
+Imports SortOrder = System.Windows.Forms.SortOrder
 Imports System.Drawing.Image
 Imports System.Math
 Imports CrystalDecisions.CrystalReports.Engine

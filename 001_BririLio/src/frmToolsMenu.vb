@@ -95,7 +95,7 @@ Public Class frmToolsMenu
     Private Function ConnectToOnlineDB() As SqlConnection
         Dim dbError As String = ""
         Dim cnn As New SqlConnection
-        Dim DataSource As String = "sql.example,8484"
+        Dim DataSource As String = My.Settings.OnlineDatabaseServer
         Dim Database As String = "martial_arts"
         Dim UserID As String = "YOUR_DB_USER"
         Dim Password As String = "YOUR_DB_PASSWORD"
@@ -179,7 +179,7 @@ Public Class frmToolsMenu
         ds.Locale = System.Globalization.CultureInfo.InvariantCulture
         dp.Fill(ds)
         Dim dt = ds.Tables.Item(0)
-        Dim sw As New System.IO.StreamWriter("C:\Users\user\Documents\_zTrash\grade files\" & FileName)
+        Dim sw As New System.IO.StreamWriter(pstrApplicationFolder & "Temp\" & FileName)
         ' With no rows the file is still created and left empty, and that empty file is still
         ' uploaded in place of the one on the server.
         If dt.Rows.Count > 0 Then
@@ -220,7 +220,7 @@ Public Class frmToolsMenu
         End If
         sw.Close()
         ' upload the xml file to the web server
-        FTPFile("C:\Users\user\Documents\_zTrash\grade files\", FileName)
+        FTPFile(pstrApplicationFolder & "Temp\", FileName)
 
     End Function
 
@@ -237,7 +237,7 @@ Public Class frmToolsMenu
     Private Function FTPFile(ByVal LocalFilePath As String, ByVal LocalFileName As String) As Boolean
         ' upload files to the web server
 
-        Dim strURI = "ftp://grades.example/grades.example/wwwroot/db/" & LocalFileName
+        Dim strURI = My.Settings.GradesFtpUrl & LocalFileName
         Dim fileToFTP = LocalFilePath & LocalFileName
 
         Dim FTPUserName = "YOUR_FTP_USER"

@@ -1,0 +1,3 @@
+Public Class frmPassword
+
+End Class
