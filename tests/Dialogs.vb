@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Closes the message boxes and dialogs that a form shows while a test drives it, and keeps their
 ''' captions and texts, so a test can run the form's own code without a person at the screen.

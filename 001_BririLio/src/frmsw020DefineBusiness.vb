@@ -208,14 +208,15 @@ Public Class frmsw020DefineBusiness
     ''' <summary>
     ''' Create the business account in the Elrotra database.
     ''' </summary>
+    Private vError As Integer
+    Private vBusID As Integer
+
     Private Function CreateElrotraAccount(ByVal BusinessNameShort As String) As Boolean
         Dim rtn As Boolean = True
         Dim asp As ElrotraStoredProcedures
 
         asp = New ElrotraStoredProcedures
 
-        Dim vError As Integer
-        Dim vBusID As Integer
 
         rtn = asp.CreateAccount(txtUsername.Text, txtPassword1.Text, txtBusinessName.Text, BusinessNameShort, txtLogo.Text, txtAddress.Text, txtPhone.Text, txtWebsite.Text, txtEmail.Text, txtABN.Text, cboSource.Text, vError, vBusID)
 
@@ -238,7 +239,8 @@ Public Class frmsw020DefineBusiness
         asp = New clsGeckoStoredProcedures
 
         If asp.BusinessCreate(txtBusinessName.Text, BusinessNameShort, txtEmail.Text, BusinessID) Then
-            rtn = True
+            ' The Gecko business ID is kept in the GeckoBusinessID lookup that SetGeckoBusinessID reads.
+            rtn = New ElrotraStoredProcedures().GeneralLookupInsert(vBusID, "GeckoBusinessID", BusinessID.ToString, vError)
         Else
             rtn = False
             MessageBox.Show(asp.ErrorsAll, "Error(s) Creating Gecko Account", MessageBoxButtons.OK, MessageBoxIcon.Error)
