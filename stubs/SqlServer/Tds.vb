@@ -250,7 +250,7 @@ Public Class Session
   End Function
 
   Shared Function Days(n As Integer, b As Byte()) As Date
-    Return New Date(1, 1, 1).AddDays(b(0) Or (b(1) << 8) Or (b(2) << 16))
+    Return New Date(1, 1, 1).AddDays(CInt(b(0)) Or (CInt(b(1)) << 8) Or (CInt(b(2)) << 16))
   End Function
 
   Function TimeOf(scale As Integer, b As Byte()) As TimeSpan

@@ -67,15 +67,16 @@ WHERE gluBusinessID = 0 AND gluStatus = 1 AND gluCode IN ('ContactNoteType', 'Co
 INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
 SELECT @ElrotraBusinessID, 'DefaultAccountStatus', 0, CAST(MIN(acsID) AS varchar(20)), 1, @UserID, GETDATE() FROM tblAccountStatus
 WHERE acsBusinessID = @ElrotraBusinessID AND acsAccountClosed = 0
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessName', 0, @BusinessNameFull, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessLogo', 0, @BusinessLogo, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 0, @BusinessNameFull, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 1, @BusinessLogo, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 2, @BusinessAddress, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 3, @BusinessPhone, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 4, @BusinessWebsite, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 5, @BusinessEmail, 1, @UserID, GETDATE())
-INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES (@ElrotraBusinessID, 'BusinessDefs', 6, @BusinessABN, 1, @UserID, GETDATE())
+INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS) VALUES
+ (@ElrotraBusinessID, 'BusinessName', 0, @BusinessNameFull, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessLogo', 0, @BusinessLogo, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 1, @BusinessNameFull, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 2, @BusinessLogo, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 3, @BusinessAddress, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 4, @BusinessPhone, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 5, @BusinessWebsite, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 6, @BusinessEmail, 1, @UserID, GETDATE()),
+ (@ElrotraBusinessID, 'BusinessDefs', 7, @BusinessABN, 1, @UserID, GETDATE())
 END
 GO
 CREATE PROCEDURE EnrollmentCheckValidSale @BusinessID int, @ClassID int, @ContactID int, @SaleOk bit OUTPUT, @ValidSalesHeaderID int OUTPUT,
