@@ -63,7 +63,7 @@ SELECT acsID, 0 FROM tblAccountStatus WHERE acsBusinessID = @ElrotraBusinessID A
 INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
 SELECT @ElrotraBusinessID, gluCode, gluIndex, gluValue, 1, @UserID, GETDATE() FROM tblGeneralLookup
 WHERE gluBusinessID = 0 AND gluStatus = 1 AND gluCode IN ('ContactNoteType', 'ContactRating', 'GradingStyle', 'TriggerEffectType', 'TriggerSparkType',
- 'CompetitionDivision', 'CompetitionResult', 'EnrollOnlyWithSale', 'EmailSettings', 'Disclaimer', 'DefaultPaymentMethodID') ORDER BY gluID
+ 'CompetitionDivision', 'CompetitionResult', 'EnrollOnlyWithSale', 'EmailSettings', 'Disclaimer', 'DefaultPaymentMethodID', 'PaymentMethod') ORDER BY gluID
 INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
 SELECT @ElrotraBusinessID, 'DefaultAccountStatus', 0, CAST(MIN(acsID) AS varchar(20)), 1, @UserID, GETDATE() FROM tblAccountStatus
 WHERE acsBusinessID = @ElrotraBusinessID AND acsAccountClosed = 0
@@ -160,7 +160,7 @@ GO
 CREATE PROCEDURE PaymentsBySalesHeader @BusinessID int, @SalesHeaderID int AS
 SELECT pmtID, pmbName, pmtDate, gluValue, pmtAmount FROM tblPaymentMaster
 LEFT JOIN tblPaymentBatch ON pmbID = pmtBatchID
-LEFT JOIN tblGeneralLookup ON gluBusinessID = 0 AND gluCode = 'PaymentMethod' AND gluIndex = pmtMethodID
+LEFT JOIN tblGeneralLookup ON gluBusinessID = @BusinessID AND gluCode = 'PaymentMethod' AND gluIndex = pmtMethodID
 WHERE pmtSalesHeaderID = @SalesHeaderID AND pmtStatus = 1 ORDER BY pmtDate, pmtID
 GO
 -- Adds the next period's line after the last line of each auto-generating item on the sale.
@@ -264,15 +264,6 @@ SELECT slhID, slhSaleDate, slhDescription, sllLineNumber, itmName, sllStartDate,
  ISNULL(sllPriceBase,0) + ISNULL(sllPriceTax,0) AS sllTotal
 FROM tblSalesHeader JOIN tblSalesLines ON sllSalesHeaderID = slhID AND sllStatus = 1 LEFT JOIN tblItemMaster ON itmID = sllItemID
 WHERE slhAccountID = @AccountID AND slhStatus = 1 AND sllStartDate >= @DateFrom AND sllStartDate <= @DateTo ORDER BY sllStartDate, slhID, sllLineNumber
-GO
-CREATE PROCEDURE ArrangementsByAccount @BusinessID int, @AccountID int AS
-SELECT rngID, rngPaymentDateFirst, CASE rngStatus WHEN 1 THEN rngPaymentDateNext END AS PaymentDateNext2, rngPaymentDateRebill, rngPaymentDateLast,
- rngPaymentAmount, g.gluValue AS ArngFreq, CASE rngStatus WHEN 1 THEN 'Yes' ELSE 'No' END AS StillActive
-FROM PritazaGecko.dbo.tblArrangementMaster
-LEFT JOIN PritazaGecko.dbo.tblGeneralLookup g ON g.gluCode = 'ArngFrequency' AND g.gluIndex = rngFrequencyID
-WHERE rngAccountID = @AccountID
- AND rngBusinessID = (SELECT TOP 1 CAST(gluValue AS int) FROM tblGeneralLookup WHERE gluBusinessID = @BusinessID AND gluCode = 'GeckoBusinessID' AND gluStatus = 1)
-ORDER BY rngPaymentDateFirst DESC
 GO
 -- Classes counts the classes attended since the previous competition, up to this one.
 CREATE PROCEDURE CompetitionsForContact @ContactID int, @FromDate date = NULL AS

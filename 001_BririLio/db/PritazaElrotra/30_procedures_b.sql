@@ -90,7 +90,7 @@ CREATE PROCEDURE PaymentsByPaymentBatch @BusinessID int, @Batches nvarchar(4000)
 SELECT pmbID, pmbName, pmtID, pmtDate, slhAccountID AS AccountID, accAccountName AS AccountName, gluValue AS PaymentMethod, pmtIdentifier, pmtAmount AS PmtAmount
 FROM tblPaymentMaster JOIN tblPaymentBatch ON pmbID = pmtBatchID JOIN tblSalesHeader ON slhID = pmtSalesHeaderID
 LEFT JOIN tblAccountMaster ON accBusinessID = slhBusinessID AND accAccountID = slhAccountID
-LEFT JOIN tblGeneralLookup ON gluBusinessID = 0 AND gluCode = 'PaymentMethod' AND gluIndex = pmtMethodID
+LEFT JOIN tblGeneralLookup ON gluBusinessID = @BusinessID AND gluCode = 'PaymentMethod' AND gluIndex = pmtMethodID
 WHERE pmbBusinessID = @BusinessID AND pmtStatus = 1 AND CHARINDEX(',' + CAST(pmbID AS varchar(20)) + ',', ',' + REPLACE(@Batches, ' ', '') + ',') > 0
 ORDER BY pmbID, pmtDate, pmtID
 GO
