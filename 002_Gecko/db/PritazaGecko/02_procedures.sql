@@ -175,13 +175,3 @@ UPDATE tblTransactionMaster SET trnReversedReasonID = @ReasonCodeID WHERE trnID 
 UPDATE tblArrangementMaster SET rngPaymentDateRebill = DATEADD(day, 7, @ReversedDate)
 WHERE rngStatus = 1 AND rngID = (SELECT trnArrangementID FROM tblTransactionMaster WHERE trnID = @TransactionID)
 GO
--- BririLio runs this on Gecko with its own business ID, mapped through its GeckoBusinessID lookup.
-CREATE PROCEDURE ArrangementsByAccount @BusinessID int, @AccountID int AS
-SELECT rngID, rngPaymentDateFirst, CASE rngStatus WHEN 1 THEN rngPaymentDateNext END AS PaymentDateNext2, rngPaymentDateRebill, rngPaymentDateLast,
- rngPaymentAmount, g.gluValue AS ArngFreq, CASE rngStatus WHEN 1 THEN 'Yes' ELSE 'No' END AS StillActive
-FROM tblArrangementMaster
-LEFT JOIN tblGeneralLookup g ON g.gluCode = 'ArngFrequency' AND g.gluIndex = rngFrequencyID
-WHERE rngAccountID = @AccountID
- AND rngBusinessID = (SELECT TOP 1 CAST(gluValue AS int) FROM PritazaElrotra.dbo.tblGeneralLookup WHERE gluBusinessID = @BusinessID AND gluCode = 'GeckoBusinessID' AND gluStatus = 1)
-ORDER BY rngPaymentDateFirst DESC
-GO
