@@ -2,12 +2,14 @@
 # Builds everything, starts the stand-ins the tests need on fresh data, runs the xunit tests under Mono in Xvfb.
 set -u
 cd "$(dirname "$0")/.."
-dotnet build -c Release stubs/SqlServer -v q -nologo || exit 1
-dotnet build tests -v q -nologo || exit 1
+dotnet build -c Release stubs/SqlServer -v q -nologo -clp:ErrorsOnly || exit 1
+dotnet build tests -v q -nologo -clp:ErrorsOnly || exit 1
 data=$(mktemp -d)
 dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 14330 --data "$data" --scripts 002_Gecko/db --scripts 001_BririLio/db > "$data/sql.log" 2>&1 &
 pids=$!
 python3 -m aiosmtpd -n -l 127.0.0.1:2525 > "$data/smtp.log" 2>&1 &
+pids="$pids $!"
+python3 -m pyftpdlib -p 2121 -w -d "$data" -u YOUR_FTP_USER -P YOUR_FTP_PASSWORD > "$data/ftp.log" 2>&1 &
 pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT
 for i in $(seq 100); do grep -q listening "$data/sql.log" && break; sleep 0.2; done

@@ -1357,7 +1357,7 @@ Public Class ElrotraGeneral
             intRowCount = FromDT.Rows.Count
             intColumnCount = FromDT.Columns.Count
             Do While Not (intRowIndex > 0 And intRowIndex >= intRowCount)
-                dr = FromDT.Rows(intRowIndex)
+                dr = If(intRowCount > 0, FromDT.Rows(intRowIndex), FromDT.NewRow())
 
                 sw.WriteLine("  <" & RecordsetName & ">")
 

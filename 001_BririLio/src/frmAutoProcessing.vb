@@ -316,7 +316,7 @@ Public Class frmAutoProcessing
 
                 For Each dr In dt.Rows
 
-                    tmpbusinessID = dr("slhBusinessID")
+                    tmpbusinessID = ag.GeneralLookupItemGet(dr("slhBusinessID"), "GeckoBusinessID")(0)
                     ' A failing sale is reported and the loop carries on with the rest; blnOK only
                     ' records that at least one sale failed.
                     If Not gf.SyncGeckoPayments(dr("slhBusinessID"), tmpbusinessID, dr("slhAccountID"), dr("slhGeckoArrangementID"), True) Then
@@ -357,7 +357,7 @@ Public Class frmAutoProcessing
 
         Dim blnOK As Boolean = True
         Dim gf As Gecko.GeckoGeneral
-        Dim stray() As String
+        Dim stray() As String = {}
         Dim tmpString As String
         Dim idx As Integer
 
@@ -387,7 +387,9 @@ Public Class frmAutoProcessing
                         ag = New ElrotraGeneral
 
                         'Use the - placed in string as seperator
-                        intContSiteID = tmpString.Substring(0, idx)
+                        Dim cmdBusiness As New SqlClient.SqlCommand("SELECT gluBusinessID FROM tblGeneralLookup WHERE gluCode = 'GeckoBusinessID' AND gluStatus = 1 AND gluValue = @GeckoBusinessID", ag.ConnectToDatabase)
+                        cmdBusiness.Parameters.AddWithValue("@GeckoBusinessID", tmpString.Substring(0, idx))
+                        intContSiteID = cmdBusiness.ExecuteScalar
                         intContAccountID = tmpString.Substring(idx + 1)
 
                         ac = New SoldadexAccountMaster(intContSiteID, intContAccountID)

@@ -69,7 +69,7 @@ Public Class frmClassAccountStatusPermissions
         ' get the selected class id
         Dim intClassId As Integer = 0
         Try
-            intClassId = lstClassesDenied.SelectedValue
+            intClassId = lstClassesDenied.SelectedItem.ItemData
         Catch ex As Exception
             intClassId = -1
         End Try
@@ -126,7 +126,7 @@ Public Class frmClassAccountStatusPermissions
         ' get the selected class id
         Dim intClassId As Integer = 0
         Try
-            intClassId = lstClassesAllowed.SelectedValue
+            intClassId = lstClassesAllowed.SelectedItem.ItemData
         Catch ex As Exception
             intClassId = -1
         End Try

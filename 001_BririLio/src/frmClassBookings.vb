@@ -728,7 +728,7 @@ Public Class frmClassBookings
     ''' Declared as a Function but returns no value.
     ''' </summary>
     Private Function UpdateEnrollmentCount() As Boolean
-        Me.grdClasses.CurrentRow.Cells("Enrollments").Value = grdEnrollments.Rows.Count
+        If grdClasses.Columns.Contains("Enrollments") Then Me.grdClasses.CurrentRow.Cells("Enrollments").Value = grdEnrollments.Rows.Count
     End Function
 
     Private Sub btnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReport.Click

@@ -184,7 +184,7 @@ Public Class frmEmail
         Me.Cursor = Cursors.WaitCursor
         lngLoop = 0
         ' Specify which SMTP Server to use
-        Dim SmtpMail As New SmtpClient(strSMTPServer)
+        Dim SmtpMail As New SmtpClient(strSMTPServer, My.Settings.SmtpPort)
         SmtpMail.Credentials = New System.Net.NetworkCredential(strSMTPUsername, strSMTPPassword)
 
         'send for each contact...

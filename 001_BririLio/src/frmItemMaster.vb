@@ -357,7 +357,8 @@ Public Class frmItemMaster
     End Sub
 
     Private Sub chkShowActiveOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowActiveOnly.CheckedChanged
-        Call LoadSalesItems()
+        ' Not while InitializeComponent ticks the box: New loads the grid after the lookups.
+        If Me.Created Then Call LoadSalesItems()
     End Sub
 
     Private Sub btnPackages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPackages.Click

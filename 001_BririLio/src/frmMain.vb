@@ -436,6 +436,7 @@ Public Class frmMain
             Case DisplayMode.Admin
                 'Que the Help Titles into the Menus
                 strSQL = "SELECT * FROM tblHelpMaster where hlpTypeId = 2 And hlpStatus = 1 ORDER by hlpName;"
+                OnlineVideosToolStripMenuItem.DropDownItems.Clear()
                 If objGeneral.GetDataTable(strSQL, objDT) Then
                     'We want to drop in the Online Videos
                     For Each objDR As DataRow In objDT.Rows

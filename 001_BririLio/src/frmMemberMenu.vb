@@ -437,6 +437,7 @@ Public Class frmMemberMenu
                 If dtDataDateTime > sdSinceDate Then
 
                     tempAccount.ReferralContactID = "0"
+                    tempAccount.BusinessID = pintElrotraBusinessID
                     tempAccount.AccountName = tempContact.Name
                     tempAccount.CreateTS = dtDataDateTime
                     tempAccount.CreateID = 2 'Admin User
@@ -446,6 +447,7 @@ Public Class frmMemberMenu
                     ' because they all need its AccountID or the contact's ConID.
                     If tempAccount.Save Then
                         tempContact.AccountID = tempAccount.AccountID
+                        tempContact.BusinessID = pintElrotraBusinessID
                         tempContact.CreateTS = dtDataDateTime
                         tempContact.CreateID = 2 'Admin User
                         tempContact.Save()

@@ -48,7 +48,7 @@ Public Class frmRpt0003_PaymentBatch
         Dim ds As DataSet
 
         ' The file name is fixed, so each run overwrites the previous file in TEMP.
-        strXMLfileName = Environment.GetEnvironmentVariable("TEMP") & "\ccrpt003.xml"
+        strXMLfileName = IO.Path.GetTempPath() & "ccrpt003.xml"
         Me.Cursor = Cursors.WaitCursor
         Me.lblStatusBar.Text = "Running Report ... Please Wait"
         ' A count of zero means the procedure returned no payment rows, so no report is built.

@@ -179,6 +179,7 @@ Public Class frmToolsMenu
         ds.Locale = System.Globalization.CultureInfo.InvariantCulture
         dp.Fill(ds)
         Dim dt = ds.Tables.Item(0)
+        Directory.CreateDirectory(pstrApplicationFolder & "Temp\")
         Dim sw As New System.IO.StreamWriter(pstrApplicationFolder & "Temp\" & FileName)
         ' With no rows the file is still created and left empty, and that empty file is still
         ' uploaded in place of the one on the server.

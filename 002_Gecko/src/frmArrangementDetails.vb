@@ -206,6 +206,7 @@ Public Class frmArrangementDetails
 
 
             '  ------ Set Combo Values -----
+            cboArngType.SelectedValue = Rng.TypeID
             cboArngFrequency.SelectedValue = Rng.FrequencyID
             cboBankAccount.SelectedValue = Rng.BankAccountID
 
@@ -766,7 +767,7 @@ Public Class frmArrangementDetails
 
                 FrmTranRev.ShowDialog()
 
-                ' The grid is only reloaded when the reversal form reports OK. The email is
+                ' The arrangement is only reloaded when the reversal form reports OK. The email is
                 ' optional and its failure doesn't undo the reversal.
                 If FrmTranRev.FormReturnValue = Windows.Forms.DialogResult.OK Then
 
@@ -786,7 +787,7 @@ Public Class frmArrangementDetails
                         End With
                     End If
 
-                    LoadTransactions()
+                    LoadArrangement()
                 End If
 
             End If
@@ -810,7 +811,7 @@ Public Class frmArrangementDetails
         Dim FrmPay As New frmPayment(intBusinessID, intAccountID, intArrangementID, PayVal)
         FrmPay.ShowDialog()
 
-        '  ------ Refresh Transactions Grid -----
-        LoadTransactions()
+        '  ------ Refresh the dates, transactions and summary the payment changed -----
+        LoadArrangement()
     End Sub
 End Class

@@ -197,6 +197,7 @@ Public Class frmBankAccount
         ' Delete and the expiry email refuse to run.
         intBankAccountID = 0
         cboAccountType.SelectedItem = Nothing
+        cboAccountType.SelectedItem = Nothing ' again: under Mono the first clear of a bound list lands on row 0
         SetScreenForAccountType(-1)
         txtAccountName.Text = ""
         txtNumber1.Text = ""

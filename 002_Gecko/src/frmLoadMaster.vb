@@ -201,7 +201,7 @@ Public Class frmLoadMaster
 
             dr = oGeneral.GetDataRow("Select Max(ldmLoadID) From tblLoadMaster Where ldmStatus = 1")
             If Not IsNothing(dr) Then
-                intToDoPaymentDay = dr(0) + 1
+                intToDoPaymentDay = If(IsDBNull(dr(0)), 0, dr(0)) + 1
             End If
             Me.txtLoadDescription.Text = "GECKO" & oGeneral.PadNumber(intToDoPaymentDay.ToString(), 5)
             ' The variable was borrowed to hold the number above. It is reset so the first
@@ -423,10 +423,7 @@ Public Class frmLoadMaster
     End Sub
 
     ''' <summary>
-    ''' CheckedChanged fires whenever Checked changes, including when
-    ''' grdLoadPayments_SelectionChanged sets it in code to mirror the selected payment. So moving
-    ''' between payments whose status differs can raise the cancel prompt. Both directions run the
-    ''' same UPDATE to trnStatus = 0.
+    ''' Both directions run the same UPDATE to trnStatus = 0.
     ''' </summary>
     Private Sub CancelPayment(sender As System.Object, e As System.EventArgs) Handles chkPaymentStatus.CheckedChanged
 
@@ -538,9 +535,11 @@ Public Class frmLoadMaster
 
             oTranAccRev = New GGtblTransactionMaster(iPayID)
 
-            ' The button reads "Payment Cancelled", so Checked is the inverse of Status. This
-            ' assignment raises CancelPayment whenever the value changes.
-            Me.chkPaymentStatus.Checked = Not (oTranAccRev.Status)
+            ' The button reads "Payment Cancelled", so Checked is the inverse of Status. Set here
+            ' without raising CancelPayment.
+            RemoveHandler chkPaymentStatus.CheckedChanged, AddressOf CancelPayment
+            Me.chkPaymentStatus.Checked = Not CBool(oTranAccRev.Status)
+            AddHandler chkPaymentStatus.CheckedChanged, AddressOf CancelPayment
 
             If oTranAccRev.ReversedReasonID > 0 Then
 
@@ -556,7 +555,7 @@ Public Class frmLoadMaster
 
             Case LoadStage.Created
 
-                If Not IsNothing(oTranAccRev) AndAlso oTranAccRev.Status = True Then
+                If Not IsNothing(oTranAccRev) AndAlso CBool(oTranAccRev.Status) Then
 
                     Me.btnReversePayment.Enabled = True
                     Me.chkPaymentStatus.Enabled = True      'To be able to disable the payment

@@ -212,6 +212,7 @@ Public Class frmMainMenuUser
         txtFirstName.Text = ""
         txtLastName.Text = ""
         cboAccountStatus.SelectedItem = Nothing
+        cboAccountStatus.SelectedItem = Nothing ' again: under Mono the first clear of a bound list lands on row 0
 
         txtAccountID.Focus()
 

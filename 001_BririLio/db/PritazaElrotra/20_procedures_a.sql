@@ -63,7 +63,10 @@ SELECT acsID, 0 FROM tblAccountStatus WHERE acsBusinessID = @ElrotraBusinessID A
 INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
 SELECT @ElrotraBusinessID, gluCode, gluIndex, gluValue, 1, @UserID, GETDATE() FROM tblGeneralLookup
 WHERE gluBusinessID = 0 AND gluStatus = 1 AND gluCode IN ('ContactNoteType', 'ContactRating', 'GradingStyle', 'TriggerEffectType', 'TriggerSparkType',
- 'CompetitionDivision', 'CompetitionResult', 'EnrollOnlyWithSale', 'EmailSettings', 'Disclaimer', 'DefaultPaymentMethodID', 'PaymentMethod') ORDER BY gluID
+ 'CompetitionDivision', 'CompetitionResult', 'EnrollOnlyWithSale', 'EmailSettings', 'Disclaimer', 'DefaultPaymentMethodID', 'PaymentMethod', 'OnlineRegistration') ORDER BY gluID
+INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
+SELECT @ElrotraBusinessID, 'OnlineRegistration', 2, CAST(MIN(acsID) AS varchar(20)), 1, @UserID, GETDATE() FROM tblAccountStatus
+WHERE acsBusinessID = @ElrotraBusinessID AND acsDescription = 'Enquiry'
 INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluStatus, gluCreateID, gluCreateTS)
 SELECT @ElrotraBusinessID, 'DefaultAccountStatus', 0, CAST(MIN(acsID) AS varchar(20)), 1, @UserID, GETDATE() FROM tblAccountStatus
 WHERE acsBusinessID = @ElrotraBusinessID AND acsAccountClosed = 0
@@ -95,6 +98,12 @@ BEGIN
 END
 SELECT @Acc = conAccountID FROM tblContactMaster WHERE conID = @ContactID
 SELECT @Type = clsTypeID, @Day = CAST(clsStart AS date) FROM tblClassMaster WHERE clsID = @ClassID
+IF NOT EXISTS (SELECT * FROM tblAccountMaster JOIN tblAccountStatusClassPermissions ON scpAccountStatusID = accAccountStatusID
+ WHERE accBusinessID = @BusinessID AND accAccountID = @Acc AND scpClassTypeID IN (0, @Type))
+BEGIN
+ SET @ReasonNo = 'The account status does not permit this class.'
+ RETURN
+END
 SELECT TOP 1 @H = slhID, @L = sllID, @G = slhGeckoArrangementID
 FROM tblSalesLines JOIN tblSalesHeader ON slhID = sllSalesHeaderID JOIN tblItemMaster ON itmID = sllItemID
 WHERE slhBusinessID = @BusinessID AND slhAccountID = @Acc AND slhStatus = 1 AND slhActive = 1 AND sllStatus = 1 AND itmTypeID = 0 AND sllStartDate <= @Day
@@ -114,6 +123,7 @@ BEGIN
  SELECT TOP 1 @GeckoArngID = slhGeckoArrangementID FROM tblSalesHeader
  WHERE slhBusinessID = @BusinessID AND slhAccountID = @Acc AND slhStatus = 1 AND slhActive = 1 AND slhGeckoArrangementID > 0 ORDER BY slhID DESC
  SET @ReasonNo = 'No current paid sale covers this contact for this class.'
+ IF EXISTS (SELECT * FROM tblGeneralLookup WHERE gluBusinessID = @BusinessID AND gluCode = 'EnrollOnlyWithSale' AND gluStatus = 1 AND gluValue = 'False') SET @SaleOk = 1
  RETURN
 END
 SET @SaleOk = 1
@@ -295,12 +305,20 @@ SELECT clsID, clsStart, insName, (SELECT COUNT(*) FROM tblEnrollment WHERE enlCl
 FROM tblClassMaster LEFT JOIN tblInstructors ON insID = clsInstructorID
 WHERE clsTypeID = @ClassTypeID AND clsStatus = 1 AND clsStart >= @Date AND (@InstructorID = 0 OR clsInstructorID = @InstructorID) ORDER BY clsStart
 GO
--- @MemberView 1 (self check-in) leaves out cancelled classes.
+-- @MemberView 1 (self check-in) first makes the day's missing classes from the timetable, as the desk does, and leaves out cancelled classes.
 CREATE PROCEDURE ClassesForDate @BusinessID int, @Date date, @MemberView bit = 0 AS
+BEGIN
+IF @MemberView = 1
+ INSERT INTO tblClassMaster (clsTypeID, clsInstructorID, clsStart, clsNotes, clsNonMembers, clsCancelled, clsStatus, clsCreateID, clsCreateTS)
+ SELECT ctiTypeID, 0, DATEADD(minute, DATEDIFF(minute, '1900-01-01', ctiStartTime), CAST(@Date AS datetime)), '', 0, 0, 1, 0, GETDATE()
+ FROM tblClassTimes JOIN tblClassType ON ctpID = ctiTypeID AND ctpStatus = 1 AND ctpBusinessID = @BusinessID
+ WHERE ctiStatus = 1 AND ctiDayOfWeek = DATEPART(weekday, @Date) AND NOT EXISTS (SELECT * FROM tblClassMaster WHERE clsTypeID = ctiTypeID AND clsStatus = 1
+  AND clsStart = DATEADD(minute, DATEDIFF(minute, '1900-01-01', ctiStartTime), CAST(@Date AS datetime)))
 SELECT clsID, clsTypeID, ctpName, insName, clsStart
 FROM tblClassMaster JOIN tblClassType ON ctpID = clsTypeID LEFT JOIN tblInstructors ON insID = clsInstructorID
 WHERE ctpBusinessID = @BusinessID AND clsStatus = 1 AND CONVERT(varchar(8), clsStart, 112) = CONVERT(varchar(8), @Date, 112)
  AND (@MemberView = 0 OR ISNULL(clsCancelled,0) = 0) ORDER BY clsStart, ctpName
+END
 GO
 CREATE PROCEDURE AttendancesForClass @ClassID int AS
 SELECT enlID, conAccountID, LTRIM(RTRIM(ISNULL(conFirstName,'') + ' ' + ISNULL(conLastName,''))) AS ContactName, acsDescription, itmName,

@@ -209,7 +209,7 @@ ORDER BY clsStart
 GO
 -- Contacts booked into any of the class types (CSV of ctpIDs) in the last three months, with their latest grade.
 CREATE PROCEDURE KidsSignInSheet @BusinessID int, @ClassTypes nvarchar(4000) AS
-SELECT conID, LTRIM(RTRIM(ISNULL(conFirstName,'') + ' ' + ISNULL(conLastName,''))) AS KidName, conFirstName AS FirstName, conLastName AS LastName,
+SELECT conID, LTRIM(RTRIM(ISNULL(conFirstName,'') + ' ' + ISNULL(conLastName,''))) AS ContactName, conFirstName AS FirstName, conLastName AS LastName,
  conAccountID AS AccountID, conMemberCode AS MemberCode,
  (SELECT TOP 1 grdName FROM tblContactGradings JOIN tblGradeMaster ON grdID = cgrGradeID WHERE cgrContactID = conID AND cgrStatus = 1 ORDER BY cgrDate DESC, cgrID DESC) AS Grade
 FROM tblContactMaster JOIN tblAccountMaster ON accBusinessID = conBusinessID AND accAccountID = conAccountID

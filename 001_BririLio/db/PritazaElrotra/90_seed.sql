@@ -32,10 +32,23 @@ INSERT INTO tblGeneralLookup (gluBusinessID, gluCode, gluIndex, gluValue, gluSta
 (0, 'CompetitionResult', 1, 'Gold', 1, 0, GETDATE()), (0, 'CompetitionResult', 2, 'Silver', 1, 0, GETDATE()),
 (0, 'CompetitionResult', 3, 'Bronze', 1, 0, GETDATE()), (0, 'CompetitionResult', 4, 'Participant', 1, 0, GETDATE()),
 (0, 'EnrollOnlyWithSale', 0, 'True', 1, 0, GETDATE()),
-(0, 'EmailSettings', 0, '', 1, 0, GETDATE()), (0, 'EmailSettings', 1, 'False', 1, 0, GETDATE()), (0, 'EmailSettings', 2, '', 1, 0, GETDATE()),
-(0, 'EmailSettings', 3, '', 1, 0, GETDATE()), (0, 'EmailSettings', 4, '', 1, 0, GETDATE()), (0, 'EmailSettings', 5, '', 1, 0, GETDATE()),
+(0, 'EmailSettings', 0, '127.0.0.1', 1, 0, GETDATE()), (0, 'EmailSettings', 1, 'False', 1, 0, GETDATE()), (0, 'EmailSettings', 2, '', 1, 0, GETDATE()),
+(0, 'EmailSettings', 3, '', 1, 0, GETDATE()), (0, 'EmailSettings', 4, 'office@localhost', 1, 0, GETDATE()), (0, 'EmailSettings', 5, 'Dojo Office', 1, 0, GETDATE()),
+(0, 'OnlineRegistration', 0, '', 1, 0, GETDATE()), (0, 'OnlineRegistration', 1, '', 1, 0, GETDATE()),
 (0, 'Disclaimer', 0, 'Martial arts training involves physical contact and a risk of injury. Members train at their own risk.', 1, 0, GETDATE()),
-(0, 'DefaultPaymentMethodID', 0, '1', 1, 0, GETDATE())
+(0, 'DefaultPaymentMethodID', 0, '1', 1, 0, GETDATE()),
+(0, 'ReleaseNotes', 0, 'http://127.0.0.1/help/release-notes.html', 1, 0, GETDATE())
+GO
+INSERT INTO tblHelpMaster (hlpName, hlpLink, hlpTypeId, hlpStatus) VALUES
+('Getting Started', 'http://127.0.0.1/help/videos/getting-started.html', 2, 1), ('Adding A Member', 'http://127.0.0.1/help/videos/adding-a-member.html', 2, 1),
+('Class Registration', 'http://127.0.0.1/help/videos/class-registration.html', 2, 1)
+GO
+-- Business 1's black-belt track: frmToolsMenu pushes grades 6 to 12 to the online list
+INSERT INTO tblGradeMaster (grdBusinessID, grdStyleID, grdName, grdSort, grdEnrollmentsReq, grdStatus, grdCreateID, grdCreateTS) VALUES
+(1, 1, 'White Belt', 1, 0, 1, 0, GETDATE()), (1, 1, 'White Belt 1 Stripe', 2, 10, 1, 0, GETDATE()), (1, 1, 'White Belt 2 Stripes', 3, 10, 1, 0, GETDATE()),
+(1, 1, 'White Belt 3 Stripes', 4, 10, 1, 0, GETDATE()), (1, 1, 'White Belt 4 Stripes', 5, 10, 1, 0, GETDATE()), (1, 1, 'Yellow Belt', 6, 20, 1, 0, GETDATE()),
+(1, 1, 'Orange Belt', 7, 20, 1, 0, GETDATE()), (1, 1, 'Green Belt', 8, 30, 1, 0, GETDATE()), (1, 1, 'Blue Belt', 9, 30, 1, 0, GETDATE()),
+(1, 1, 'Purple Belt', 10, 40, 1, 0, GETDATE()), (1, 1, 'Brown Belt', 11, 40, 1, 0, GETDATE()), (1, 1, 'Black Belt', 12, 50, 1, 0, GETDATE())
 GO
 INSERT INTO tblAccountStatus (acsBusinessID, acsDescription, acsAccountClosed, acsStatus, acsCreateID, acsCreateTS) VALUES
 (0, 'Active', 0, 1, 0, GETDATE()), (0, 'Enquiry', 0, 1, 0, GETDATE()), (0, 'Suspended', 0, 1, 0, GETDATE()), (0, 'Closed', 1, 1, 0, GETDATE())

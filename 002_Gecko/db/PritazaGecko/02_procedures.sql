@@ -122,7 +122,7 @@ CREATE PROCEDURE [pritaza_admin].LoadMasterSummary AS
 SELECT ldmLoadID, ldmBusinessID, ldmLoadDate, ldmDescription, ISNULL(busShortName, 'All') AS BusShortName,
   CASE WHEN ldmExportFileTypeID = 2 THEN 'PAYWAY' ELSE 'DERPS' END AS FileType, COUNT(trnID) AS PaymentCount, ISNULL(SUM(trnPaymentAmount), 0) AS PaymentSum,
   CASE ldmStageID WHEN 1 THEN 'Created' WHEN 2 THEN 'Sent To WBC' WHEN 3 THEN 'Cancelled' WHEN 4 THEN 'Completed' WHEN 5 THEN 'File Failed' END AS LoadStage, ldmStageID
-FROM tblLoadMaster LEFT JOIN tblBusinessMaster ON busID = ldmBusinessID LEFT JOIN tblTransactionMaster ON trnLoadID = ldmLoadID AND trnStatus = 1 AND trnTypeID = 1
+FROM tblLoadMaster LEFT JOIN tblBusinessMaster ON busID = ldmBusinessID LEFT JOIN tblTransactionMaster ON trnLoadID = ldmLoadID AND trnStatus = 1 AND trnTypeID = 1 AND ISNULL(trnReversedReasonID, 0) = 0
 WHERE ldmStatus = 1
 GROUP BY ldmLoadID, ldmBusinessID, ldmLoadDate, ldmDescription, busShortName, ldmExportFileTypeID, ldmStageID
 ORDER BY ldmLoadID DESC

@@ -1,0 +1,303 @@
+Imports BririLio
+Imports BririLio.modElrotra
+
+''' <summary>Answers, in order, the modal forms and Yes/No boxes a form opens while a test waits on it.</summary>
+Public Class Modal
+    Private Shared ReadOnly Acts As New List(Of KeyValuePair(Of String, Action(Of Form)))
+    Private Shared WithEvents tmr As Timer
+
+    Private Shared Sub Pause(ByVal Off As Boolean)
+        Dim t = GetType(Dialogs).GetField("_tmr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        If t IsNot Nothing Then CType(t, Timer).Enabled = Not Off
+    End Sub
+
+    ''' <summary>The next shown form whose type name or caption is Name gets Act.</summary>
+    Public Shared Sub [On](ByVal Name As String, ByVal Act As Action(Of Form))
+        Acts.Add(New KeyValuePair(Of String, Action(Of Form))(Name, Act))
+        If tmr Is Nothing Then tmr = New Timer With {.Interval = 30} : tmr.Start()
+        Pause(True)
+    End Sub
+
+    Public Shared Sub Yes(ByVal Caption As String)
+        [On](Caption, Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick())
+    End Sub
+
+    Private Shared Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+        If Acts.Count = 0 Then Exit Sub
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Visible AndAlso (f.GetType.Name = Acts(0).Key OrElse f.Text = Acts(0).Key) Then
+                Dim a = Acts(0).Value
+                Acts.RemoveAt(0)
+                If Acts.Count = 0 Then Pause(False)
+                a(f)
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    Public Shared Sub Done()
+        Assert.Empty(Acts)
+    End Sub
+End Class
+
+''' <summary>The screens format and read amounts as the Australian desktop they were made for does ($, GST of one eleventh).</summary>
+Public Class BririLioSalesTests
+    Implements IDisposable
+    Private Shared ReadOnly Tag As String = Now.ToString("HHmmssfff")
+    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-AU")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Name As String) As T
+        Return CType(Start.Control(f, Name), T)
+    End Function
+
+    ''' <summary>An account with two contacts, the first primary, as the account screen leaves it.</summary>
+    Friend Shared Function NewAccount(ByVal Name As String) As Integer
+        Dim a As New SoldadexAccountMaster With {.BusinessID = pintElrotraBusinessID, .AccountName = Name, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+        If Not a.Save Then Assert.Fail(a.ErrorsAll)
+        For i As Integer = 0 To 1
+            Dim c As New SoldadexContactMaster With {.BusinessID = pintElrotraBusinessID, .AccountID = a.AccountID, .RelationshipID = i, .FirstName = {"Ann", "Bob"}(i), .LastName = Name, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+            If Not c.Save Then Assert.Fail(c.ErrorsAll)
+        Next
+        Return a.AccountID
+    End Function
+
+    Friend Shared Function NewItem(ByVal Name As String, ByVal Price As Double, Optional ByVal Auto As Boolean = False, Optional ByVal Gecko As Integer = 0) As Integer
+        Dim i As New SoldadexItemMaster With {.BusinessID = pintElrotraBusinessID, .Name = Name, .TypeID = 0, .ValidMonths = 1, .PriceBase = Price, .PriceTax = Price / 10, .AutoGenerates = Auto, .GeckoArngTypeID = Gecko, .Status = True, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+        If Not i.Save Then Assert.Fail(i.ErrorsAll)
+        Return i.ItemID
+    End Function
+
+    ''' <summary>Adds items by name through frmSalesLineAdd, as btnItemsAdd opens it.</summary>
+    Friend Shared Sub AddItems(ByVal f As Form, ByVal ParamArray Names() As String)
+        Modal.On("frmSalesLineAdd", Sub(d)
+                                         Dim p = Ctl(Of ListBox)(d, "lstPackage"), l = Ctl(Of ListBox)(d, "lstItems")
+                                         p.SelectedIndex = 0
+                                         For x As Integer = 0 To l.Items.Count - 1
+                                             l.SetSelected(x, Names.Contains(l.Items(x).ToString))
+                                         Next
+                                         Start.Click(d, "btnAddItems")
+                                     End Sub)
+        Start.Click(f, "btnItemsAdd")
+        Modal.Done()
+    End Sub
+
+    Private Shared Function SaleID(ByVal f As Form) As Integer
+        Return CInt(f.Tag)
+    End Function
+
+    ''' <summary>Types Text into an input box with the given caption and presses OK.</summary>
+    Private Shared Sub Input(ByVal Caption As String, ByVal Text As String)
+        Modal.On(Caption, Sub(d)
+                              Dim all = New List(Of Control)
+                              Dim walk As Action(Of Control) = Sub(c)
+                                                                   all.Add(c)
+                                                                   For Each k As Control In c.Controls : walk(k) : Next
+                                                               End Sub
+                              walk(d)
+                              all.OfType(Of TextBox).First.Text = Text
+                              all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                          End Sub)
+    End Sub
+
+    Private Shared Sub Pick(ByVal l As ListBox, ByVal Name As String)
+        l.SelectedIndex = l.Items.Cast(Of Object).ToList.FindIndex(Function(i) i.ToString = Name)
+    End Sub
+
+    <Fact>
+    Public Sub ItemsAndAPackageOfThemSold()
+        Start.Begin()
+        Dim f As New frmItemMaster
+        f.Show()
+        For Each it In {New With {.Name = "Kata " & Tag, .Months = 1, .Classes = 0, .Total = 110D}, New With {.Name = "Sparring " & Tag, .Months = 0, .Classes = 10, .Total = 55D}}
+            Start.Click(f, "btnNew")
+            Ctl(Of ComboBox)(f, "cboType").SelectedValue = 0
+            Ctl(Of TextBox)(f, "txtName").Text = it.Name
+            Start.Click(f, "btnSave")
+            Assert.Contains(Dialogs.Shown, Function(t) t.Contains("not defined an expiry"))
+            Ctl(Of RadioButton)(f, If(it.Months > 0, "radValidTime", "radValidClasses")).Checked = True
+            Ctl(Of NumericUpDown)(f, "nudMonths").Value = it.Months
+            Ctl(Of NumericUpDown)(f, "nudClasses").Value = it.Classes
+            Ctl(Of NumericUpDown)(f, "nudTotal").Value = it.Total
+            Start.Click(f, "btnSave")
+        Next
+        Dim rows = Ctl(Of DataGridView)(f, "grdItems").Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("itmName").Value) Like "[KS]*" & Tag)
+        Assert.Equal({"Kata " & Tag & " $100.00 $10.00", "Sparring " & Tag & " $50.00 $5.00"}, rows.Select(Function(r) r.Cells("itmName").Value & " " & r.Cells("itmPriceBase").FormattedValue & " " & r.Cells("itmPriceTax").FormattedValue))
+        Start.Click(f, "btnPackages")
+        Dim p = Application.OpenForms.OfType(Of frmPackageItems).First
+        Input("New Package", "Pack " & Tag)
+        Start.Click(p, "btnNew")
+        Pick(Ctl(Of ListBox)(p, "lstPackages"), "Pack " & Tag)
+        For Each n In {"Kata " & Tag, "Sparring " & Tag}
+            Modal.On("frmItemSelect", Sub(d)
+                                           Pick(Ctl(Of ListBox)(d, "lstItemDescriptions"), n)
+                                           Start.Click(d, "btnOK")
+                                       End Sub)
+            Start.Click(p, "btnItemAdd")
+        Next
+        Dim g = Ctl(Of DataGridView)(p, "grdPackageItems")
+        g.CurrentCell = g.Rows(0).Cells(1)
+        Modal.On("frmPriceCalculator", Sub(d)
+                                            Ctl(Of NumericUpDown)(d, "nudNewTotal").Value = 99
+                                            Start.Click(d, "btnSave")
+                                        End Sub)
+        Start.Click(p, "btnPriceChange")
+        Modal.Done()
+        Assert.Equal("$154.00", Ctl(Of TextBox)(p, "txtTotal").Text)
+        Input("Re-Name Package", "Pack2 " & Tag)
+        Start.Click(p, "btnPackageRename")
+        Assert.Contains("Pack2 " & Tag, Ctl(Of ListBox)(p, "lstPackages").Items.Cast(Of Object).Select(Function(i) i.ToString))
+        ' The package sold: its items at the package's prices, under its name.
+        Dim s As New frmAccountSaleDetails(NewAccount("Pkg" & Tag))
+        s.Show()
+        Modal.On("frmSalesLineAdd", Sub(d)
+                                         Pick(Ctl(Of ListBox)(d, "lstPackage"), "Pack2 " & Tag)
+                                         Start.Click(d, "btnAddItems")
+                                     End Sub)
+        Start.Click(s, "btnItemsAdd")
+        Modal.Done()
+        Assert.Equal("Pack2 " & Tag, Ctl(Of TextBox)(s, "txtSaleDesc").Text)
+        Assert.Equal("$154.00", Ctl(Of TextBox)(s, "txtTotal").Text)
+        Pick(Ctl(Of ListBox)(p, "lstPackages"), "Pack2 " & Tag)
+        Modal.Yes("Confirm Delete")
+        Start.Click(p, "btnPackageDelete")
+        Modal.Done()
+        Assert.DoesNotContain("Pack2 " & Tag, Ctl(Of ListBox)(p, "lstPackages").Items.Cast(Of Object).Select(Function(i) i.ToString))
+        p.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SaleWithItemsContactsDatesAndPrices()
+        Start.Begin()
+        NewItem("Karate " & Tag, 100) : NewItem("Judo " & Tag, 50)
+        Dim acc = NewAccount("Sale" & Tag)
+        Dim f As New frmAccountSaleDetails(acc)
+        f.Show()
+        AddItems(f, "Karate " & Tag, "Judo " & Tag)
+        Dim g = Ctl(Of DataGridView)(f, "grdSales")
+        Assert.Equal(2, g.Rows.Count)
+        Assert.Equal("$165.00", Ctl(Of TextBox)(f, "txtTotal").Text)
+        Assert.Equal("Judo " & Tag, Ctl(Of TextBox)(f, "txtSaleDesc").Text)
+        ' A new start date for the first line, then a new price for it.
+        g.CurrentCell = g.Rows(0).Cells(3)
+        Modal.On("frmDateSelect", Sub(d)
+                                       CType(Start.Control(d, "mthSelect"), MonthCalendar).SetDate(#1/15/2030#)
+                                       Start.Click(d, "btnAccept")
+                                   End Sub)
+        Start.Click(f, "btnAlterStartDate")
+        Modal.Done()
+        g.CurrentCell = g.Rows(0).Cells(3)
+        Modal.On("frmPriceCalculator", Sub(d)
+                                            Ctl(Of NumericUpDown)(d, "nudNewTotal").Value = 33
+                                            Start.Click(d, "btnSave")
+                                        End Sub)
+        Start.Click(f, "btnAlterSalePrice")
+        Modal.Done()
+        Dim lines = New ElrotraGeneral().GetDataTable("SELECT sllStartDate, sllPriceBase + sllPriceTax AS T FROM tblSalesLines WHERE sllStatus = 1 AND sllSalesHeaderID = " & SaleID(f) & " ORDER BY sllLineNumber DESC")
+        Assert.Equal(#1/15/2030#, CDate(lines.Rows(0)("sllStartDate")).Date)
+        Assert.Equal(33D, CDec(lines.Rows(0)("T")))
+        ' One contact and one class type chosen; Close saves them.
+        Ctl(Of CheckedListBox)(f, "lstContacts").SetItemChecked(1, False)
+        Start.Click(f, "btnCancel")
+        Dim sh As New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(f))
+        Assert.Equal(1, sh.ValidContacts.Length)
+        Assert.Equal(New Integer() {0}, sh.ValidClassTypes)
+        Assert.Equal(2, sh(True))
+    End Sub
+
+    <Fact>
+    Public Sub GenerateAddsTheNextPeriodOfAutoItems()
+        Start.Begin()
+        NewItem("Monthly " & Tag, 80, True) : NewItem("Belt " & Tag, 20)
+        Dim f As New frmAccountSaleDetails(NewAccount("Gen" & Tag))
+        f.Show()
+        AddItems(f, "Monthly " & Tag, "Belt " & Tag)
+        Start.Click(f, "btnGenerate")
+        Dim g = Ctl(Of DataGridView)(f, "grdSales")
+        Assert.Equal(3, g.Rows.Count)
+        Assert.Equal("Monthly " & Tag, g.Rows(0).Cells("itmName").Value)
+        Assert.Equal(3, g.Rows(0).Cells("sllLineNumber").Value)
+        Assert.Equal(Today.AddMonths(1), CDate(g.Rows(0).Cells("sllStartDate").Value).Date)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsRecordedEditedAndDeleted()
+        Start.Begin()
+        NewItem("Pay " & Tag, 100)
+        Dim f As New frmAccountSaleDetails(NewAccount("Pay" & Tag))
+        f.Show()
+        AddItems(f, "Pay " & Tag)
+        Modal.On("frmPaymentMaster", Sub(d)
+                                          Assert.Equal("110.00", Ctl(Of TextBox)(d, "txtAmount").Text)
+                                          Ctl(Of TextBox)(d, "txtAmount").Text = "60"
+                                          Start.Click(d, "btnSave")
+                                      End Sub)
+        Start.Click(f, "btnPaymentNew")
+        Modal.Done()
+        Assert.Equal("$60.00", Start.Control(f, "lblPaid").Text)
+        Assert.Equal("$50.00", Start.Control(f, "lblBalance").Text)
+        Dim p = Ctl(Of DataGridView)(f, "grdPayments")
+        Assert.Equal("Cash", p.Rows(0).Cells("gluValue").Value)
+        p.CurrentCell = p.Rows(0).Cells(1)
+        Modal.On("frmPaymentMaster", Sub(d)
+                                          Assert.Equal("60.00", Ctl(Of TextBox)(d, "txtAmount").Text)
+                                          Ctl(Of TextBox)(d, "txtAmount").Text = "110"
+                                          Start.Click(d, "btnSave")
+                                      End Sub)
+        Start.Click(f, "btnPayEdit")
+        Modal.Done()
+        Assert.Equal("$0.00", Start.Control(f, "lblBalance").Text)
+        p.CurrentCell = p.Rows(0).Cells(1)
+        Modal.Yes("Confirm Delete")
+        Start.Click(f, "btnPayDelete")
+        Modal.Done()
+        Assert.Equal(0, p.Rows.Count)
+        Assert.Equal("$110.00", Start.Control(f, "lblBalance").Text)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyAmountIsRefused()
+        Start.Begin()
+        Using d As New frmPaymentMaster(1, 0)
+            d.Show()
+            Ctl(Of TextBox)(d, "txtAmount").Text = ""
+            Start.Click(d, "btnSave")
+        End Using
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("amount paid as a number"))
+    End Sub
+
+    <Fact>
+    Public Sub BalanceCountsActivePaymentsAndLines()
+        Start.Begin()
+        NewItem("Bal " & Tag, 200)
+        Dim f As New frmAccountSaleDetails(NewAccount("Bal" & Tag))
+        f.Show()
+        AddItems(f, "Bal " & Tag)
+        Dim sh As New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(f))
+        For Each a In {100.0, 20.0}
+            Assert.True(New SoldadexPaymentMaster With {.SalesHeaderID = sh.slhID, .Amount = a, .MethodID = 1, .PaymentDate = Now, .Status = True, .CreateID = 1, .CreateTS = Now}.Save)
+        Next
+        Assert.Equal(100, sh.SaleBalance)
+    End Sub
+
+    <Fact>
+    Public Sub ADeactivatedSaleIsKeptButNotActive()
+        Start.Begin()
+        NewItem("Off " & Tag, 10)
+        Dim f As New frmAccountSaleDetails(NewAccount("Off" & Tag))
+        f.Show()
+        AddItems(f, "Off " & Tag)
+        Assert.True(New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(f)).Active)
+        Ctl(Of CheckBox)(f, "chkActive").Checked = False
+        Dim sh As New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(f))
+        Assert.False(sh.Active)
+        Assert.True(sh.Status)
+    End Sub
+End Class
