@@ -219,10 +219,10 @@ Public Class BririLioMemberTests
 
     Private Shared Sub Answer(ByVal Caption As String, ByVal Text As String)
         Modal.On(Caption, Sub(d)
-                              Dim all = All(d)
-                              Console.WriteLine(d.GetType.FullName & ": " & String.Join(", ", all.Select(Function(c) c.GetType.Name & "=" & c.Text)))
-                              all.OfType(Of TextBox).First.Text = Text
-                              all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                              Dim cs = All(d)
+                              Console.WriteLine(d.GetType.FullName & ": " & String.Join(", ", cs.Select(Function(c) c.GetType.Name & "=" & c.Text)))
+                              cs.OfType(Of TextBox).First.Text = Text
+                              cs.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
                           End Sub)
     End Sub
 

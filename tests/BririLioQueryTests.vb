@@ -48,15 +48,39 @@ Public Class BririLioQueryTests
     End Function
 
     <Fact>
-    Public Sub QueryListsTheMembersOfTheTickedStatus()
+    Public Sub QueryListsTheMembersOfTheTickedStatusAndSale()
         Start.Begin()
-        Dim s = NewStatus("Query")
-        Member(s, "Ada") : Member(s, "Ben") : Member(NewStatus("Other"), "Cy")
+        Dim s = NewStatus("Query"), item = BririLioSalesTests.NewItem("Item " & Tag, 10)
+        Member(s, "Ada") : Member(s, "Ben")
+        Dim c As New SoldadexContactMaster(Member(NewStatus("Other"), "Cy")), u = pusrCurrent.UserID
+        Dim h As New SoldadexSalesHeader With {.BusinessID = pintElrotraBusinessID, .AccountID = c.AccountID, .SaleDate = Now, .Status = True, .Active = True, .CreateID = u, .CreateTS = Now}
+        Assert.True(h.Save AndAlso New SoldadexSalesLines With {.SalesHeaderID = h.slhID, .LineNumber = 1, .ItemID = item, .StartDate = Now, .Status = True, .CreateID = u, .CreateTS = Now}.Save)
+        Assert.True(New SoldadexSalesContact With {.SalesHeaderID = h.slhID, .ContactID = c.ConID, .Status = True, .CreateID = u, .CreateTS = Now}.Save)
         Using f = Query(s)
             Assert.Equal({"Ada", "Ben"}, Names(f))
-            Assert.Equal("2 Accounts Found", Bar(f))
+            Dim l = CType(Start.Control(f, "lstSales"), CheckedListBox)
+            l.SetItemChecked(l.Items.Cast(Of ListItem).ToList.FindIndex(Function(i) i.ItemData = item.ToString), True)
+            Start.Click(f, "btnQueryBySale")
+            Assert.Equal({"Ada", "Ben", "Cy"}, Names(f))
+            Assert.Equal("3 Accounts Found", Bar(f))
         End Using
     End Sub
+
+    ''' <summary>Sends Subject from frmEmail to the ticked members, as btnEmail opens it.</summary>
+    Private Shared Function Mail(ByVal f As Form, ByVal Subject As String) As String
+        Modal.On("frmEmail", Sub(d)
+                                 Start.Control(d, "txtSubject").Text = Subject
+                                 Start.Control(d, "txtBody").Text = "<p>See you Saturday</p>"
+                                 Start.Click(d, "btnSend")
+                             End Sub)
+        Start.Click(f, "btnEmail")
+        Modal.Done()
+        Return IO.File.ReadAllText(Environment.GetEnvironmentVariable("SMTP_LOG"))
+    End Function
+
+    Private Shared Function Logged(ByVal Contact As Integer) As Integer
+        Return New ElrotraGeneral().GetDataTable("SELECT * FROM tblContactCorrespondence WHERE ccrStatus = 1 AND ccrContactID = " & Contact).Rows.Count
+    End Function
 
     <Fact>
     Public Sub EmailGoesToTheListedMembersAndIsLogged()
@@ -64,20 +88,11 @@ Public Class BririLioQueryTests
         Dim s = NewStatus("Mail")
         Dim c = Member(s, "Dan", "dan" & Tag & "@example.com") : Member(s, "Eve", "eve" & Tag & "@example.com")
         Using f = Query(s)
-            Modal.On("frmEmail", Sub(d)
-                                     Start.Control(d, "txtSubject").Text = "Grading " & Tag
-                                     Start.Control(d, "txtBody").Text = "<p>See you Saturday</p>"
-                                     Start.Click(d, "btnSend")
-                                 End Sub)
-            Start.Click(f, "btnEmail")
-            Modal.Done()
+            Dim log = Mail(f, "Grading " & Tag)
+            Assert.Contains("To: dan" & Tag & "@example.com", log)
+            Assert.Contains("From: ""Dojo Office"" <office@localhost>" & vbLf & "To: eve" & Tag & "@example.com" & vbLf & "Subject: Grading " & Tag, log.Replace(vbCr, ""))
         End Using
-        Dim log = IO.File.ReadAllText(Environment.GetEnvironmentVariable("SMTP_LOG"))
-        Assert.Contains("To: dan" & Tag & "@example.com", log)
-        Assert.Contains("To: eve" & Tag & "@example.com", log)
-        Assert.Contains("Subject: Grading " & Tag, log)
-        Assert.Contains("From: ""Dojo Office"" <office@localhost>", log)
-        Assert.Equal(1, New ElrotraGeneral().GetDataTable("SELECT * FROM tblContactCorrespondence WHERE ccrStatus = 1 AND ccrContactID = " & c).Rows.Count)
+        Assert.Equal(1, Logged(c))
     End Sub
 
     <Fact>
@@ -173,13 +188,11 @@ Public Class BririLioQueryTests
     Public Sub EmailSkipsAContactWithoutAnAddress()
         Start.Begin()
         Dim s = NewStatus("NoMail")
-        Dim c = Member(s, "Ned")
-        Using f As New frmEmail({c})
-            f.Show()
-            Start.Control(f, "txtSubject").Text = "Nobody " & Tag
-            Start.Click(f, "btnSend")
+        Dim c = Member(s, "Ned"), o = Member(s, "Ona", "ona" & Tag & "@example.com")
+        Using f = Query(s)
+            Assert.Single(Text.RegularExpressions.Regex.Matches(Mail(f, "Nobody " & Tag), "Subject: Nobody " & Tag))
         End Using
-        Assert.DoesNotContain("Nobody " & Tag, IO.File.ReadAllText(Environment.GetEnvironmentVariable("SMTP_LOG")))
-        Assert.Equal(0, New ElrotraGeneral().GetDataTable("SELECT * FROM tblContactCorrespondence WHERE ccrContactID = " & c).Rows.Count)
+        Assert.Equal(0, Logged(c))
+        Assert.Equal(1, Logged(o))
     End Sub
 End Class

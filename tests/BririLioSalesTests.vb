@@ -60,7 +60,7 @@ Public Class BririLioSalesTests
 
     ''' <summary>An account with two contacts, the first primary, as the account screen leaves it.</summary>
     Friend Shared Function NewAccount(ByVal Name As String) As Integer
-        Dim a As New SoldadexAccountMaster With {.BusinessID = pintElrotraBusinessID, .AccountName = Name, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+        Dim a As New SoldadexAccountMaster With {.BusinessID = pintElrotraBusinessID, .AccountName = Name, .AccountStatusID = CInt(New ElrotraGeneral().GeneralLookupItemGet(pintElrotraBusinessID, "DefaultAccountStatus")(0)), .CreateID = pusrCurrent.UserID, .CreateTS = Now}
         If Not a.Save Then Assert.Fail(a.ErrorsAll)
         For i As Integer = 0 To 1
             Dim c As New SoldadexContactMaster With {.BusinessID = pintElrotraBusinessID, .AccountID = a.AccountID, .RelationshipID = i, .FirstName = {"Ann", "Bob"}(i), .LastName = Name, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
@@ -77,6 +77,12 @@ Public Class BririLioSalesTests
 
     ''' <summary>Adds items by name through frmSalesLineAdd, as btnItemsAdd opens it.</summary>
     Friend Shared Sub AddItems(ByVal f As Form, ByVal ParamArray Names() As String)
+        Pick(Names)
+        Start.Click(f, "btnItemsAdd")
+        Modal.Done()
+    End Sub
+
+    Private Shared Sub Pick(ByVal Names() As String)
         Modal.On("frmSalesLineAdd", Sub(d)
                                          Dim p = Ctl(Of ListBox)(d, "lstPackage"), l = Ctl(Of ListBox)(d, "lstItems")
                                          p.SelectedIndex = 0
@@ -85,8 +91,6 @@ Public Class BririLioSalesTests
                                          Next
                                          Start.Click(d, "btnAddItems")
                                      End Sub)
-        Start.Click(f, "btnItemsAdd")
-        Modal.Done()
     End Sub
 
     Private Shared Function SaleID(ByVal f As Form) As Integer
@@ -114,7 +118,10 @@ Public Class BririLioSalesTests
     <Fact>
     Public Sub ItemsAndAPackageOfThemSold()
         Start.Begin()
-        Dim f As New frmItemMaster
+        ' Opened as frmMainMenu opens it, inside the MDI window.
+        Dim m As New Form With {.IsMdiContainer = True}
+        m.Show()
+        Dim f As New frmItemMaster With {.MdiParent = m}
         f.Show()
         For Each it In {New With {.Name = "Kata " & Tag, .Months = 1, .Classes = 0, .Total = 110D}, New With {.Name = "Sparring " & Tag, .Months = 0, .Classes = 10, .Total = 55D}}
             Start.Click(f, "btnNew")
@@ -170,7 +177,163 @@ Public Class BririLioSalesTests
         Start.Click(p, "btnPackageDelete")
         Modal.Done()
         Assert.DoesNotContain("Pack2 " & Tag, Ctl(Of ListBox)(p, "lstPackages").Items.Cast(Of Object).Select(Function(i) i.ToString))
-        p.Close()
+        m.Close()
+    End Sub
+
+    Private Shared Sub DoubleClick(ByVal g As DataGridView, ByVal Row As Integer)
+        g.CurrentCell = g.Rows(Row).Cells(2)
+        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellMouseEventArgs(2, Row, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))})
+    End Sub
+
+    ''' <summary>A sale of one item, paid in full through the payment screen.</summary>
+    Private Shared Function PaidSale(ByVal Item As String, ByVal Account As Integer) As frmAccountSaleDetails
+        NewItem(Item, 100)
+        Dim s As New frmAccountSaleDetails(Account)
+        s.Show()
+        AddItems(s, Item)
+        Modal.On("frmPaymentMaster", Sub(d) Start.Click(d, "btnSave"))
+        Start.Click(s, "btnPaymentNew")
+        Modal.Done()
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub BatchesAndTheDefaultOne()
+        Start.Begin()
+        Dim f As New frmPaymentBatch
+        f.Show()
+        Ctl(Of TextBox)(f, "txtName").Text = "Batch " & Tag
+        Start.Click(f, "btnSave")
+        Dim g = Ctl(Of DataGridView)(f, "grdBatches")
+        Dim r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("pmbName").Value = "Batch " & Tag)
+        g.CurrentCell = r.Cells(1)
+        Start.Click(f, "btnSetDefault")
+        r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("pmbName").Value = "Batch " & Tag)
+        Assert.Equal("<--", r.Cells("DefaultBatch").Value)
+        Using d As New frmPaymentMaster(1, 0)
+            Assert.Equal("Batch " & Tag, Ctl(Of ComboBox)(d, "cboBatch").Text)
+        End Using
+        ' Closed, it is no longer offered for new payments.
+        g.CurrentCell = r.Cells(1)
+        Ctl(Of CheckBox)(f, "chkClose").Checked = True
+        Start.Click(f, "btnSave")
+        Using d As New frmPaymentMaster(1, 0)
+            Dim c = Ctl(Of ComboBox)(d, "cboBatch")
+            Assert.DoesNotContain("Batch " & Tag, c.Items.Cast(Of Object).Select(Function(x) c.GetItemText(x)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportPaysCurrentSalesAndAnUnknownAccountIsMatchedByHand()
+        Start.Begin()
+        Dim acc = NewAccount("Imp" & Tag)
+        Dim sh = SaleID(PaidSale("Imp " & Tag, acc))
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath, "billing" & Tag & ".txt")
+        IO.File.WriteAllLines(file, {"No" & vbTab & "x" & vbTab & "Ref", String.Join(vbTab, {"1", "", "R1", "", acc, "Imp", "Ann", "110.00", Format(Today, "dd/MM/yyyy"), "", "Monthly"}),
+                                     String.Join(vbTab, {"2", "", "R2", "", "99999", "Nobody", "No", "55.00", Format(Today, "dd/MM/yyyy"), "", "Monthly"})})
+        Dim f As New frmPaymentImport
+        f.Show()
+        Ctl(Of TextBox)(f, "txtInputFile").Text = file
+        Start.Click(f, "btnProcess")
+        Dim g = Ctl(Of DataGridView)(f, "grdPayments")
+        Assert.Equal({sh.ToString, ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("slhID").Value.ToString))
+        Modal.On("frmContactSelect", Sub(d)
+                                          Ctl(Of TextBox)(d, "txtLastName").Text = "Imp" & Tag
+                                          Start.Click(d, "btnSearch")
+                                          Dim c = Ctl(Of DataGridView)(d, "grdContacts")
+                                          c.CurrentCell = c.Rows(0).Cells(1)
+                                          Start.Click(d, "btnSelect")
+                                      End Sub)
+        DoubleClick(g, 1)
+        Modal.Done()
+        Assert.Equal(acc, CInt(g.Rows(1).Cells("accAccountID").Value))
+        Start.Click(f, "btnSave")
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("No Payment Method"))
+        Ctl(Of ComboBox)(f, "cboMethod").Text = "Direct Deposit"
+        Ctl(Of ComboBox)(f, "cboBatch").SelectedIndex = -1
+        Modal.Yes("No Selection")
+        Start.Click(f, "btnSave")
+        Modal.Done()
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("2 payment(s)"))
+        Assert.Equal(-165, New SoldadexSalesHeader(pintElrotraBusinessID, sh).SaleBalance)
+    End Sub
+
+    <Fact>
+    Public Sub SalesLinkToANewOrAnExistingArrangementAndUnlink()
+        Start.Begin()
+        Dim acc = NewAccount("Arr" & Tag)
+        Dim b As New Gecko.GGtblBankAccount With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 0, .AccountName = "Ann", .Number1 = "062000", .Number2 = "12345678", .Status = 1}
+        Assert.True(b.Save)
+        ' An item that needs an arrangement offers one as it is added.
+        NewItem("Arr " & Tag, 100, False, 1)
+        Dim s1 As New frmAccountSaleDetails(acc)
+        s1.Show()
+        Pick({"Arr " & Tag})
+        Modal.Yes("Arrangement Required")
+        Modal.On("frmArrangementDetails", Sub(d)
+                                               Ctl(Of ComboBox)(d, "cboArngType").SelectedValue = 2
+                                               Ctl(Of ComboBox)(d, "cboArngFrequency").Text = "Monthly"
+                                               Ctl(Of ComboBox)(d, "cboBankAccount").SelectedIndex = 0
+                                               Start.Click(d, "btnSave")
+                                           End Sub)
+        Start.Click(s1, "btnItemsAdd")
+        Modal.Done()
+        Dim rng = New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(s1)).GeckoArrangementID
+        Assert.True(rng > 0)
+        Dim a As New Gecko.GGtblArrangementMaster(pintGeckoBusinessID, rng)
+        Assert.Equal(110, a.PaymentAmount)
+        Assert.Equal(CInt(Gecko.GeckoGeneral.PaymentFrequency.Monthly), a.FrequencyID)
+        Dim s2 As New frmAccountSaleDetails(acc)
+        s2.Show()
+        AddItems(s2, "Arr " & Tag)
+        Modal.Yes("Use Existing?")
+        Modal.On("frmArrangementSelect", Sub(d)
+                                              Dim g = Ctl(Of DataGridView)(d, "grdArrangements")
+                                              g.CurrentCell = g.Rows(0).Cells(0)
+                                              Start.Click(d, "btnOK")
+                                          End Sub)
+        Start.Click(s2, "btnArrangement")
+        Modal.Done()
+        Assert.Equal(rng, New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(s2)).GeckoArrangementID)
+        Modal.Yes("Un-Link?")
+        GetType(Label).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Start.Control(s2, "lblArrangementActive"), {EventArgs.Empty})
+        Modal.Done()
+        Assert.Equal(-1, New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(s2)).GeckoArrangementID)
+    End Sub
+
+    <Fact>
+    Public Sub AGeckoPaymentTakenFromToolsReplacesTheSalePaymentsOnSync()
+        Start.Begin()
+        Dim acc = NewAccount("Dd" & Tag)
+        Dim b As New Gecko.GGtblBankAccount With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 0, .AccountName = "Ann Dd", .Number1 = "062000", .Number2 = "87654321", .Status = 1}
+        Assert.True(b.Save)
+        Dim a As New Gecko.GGtblArrangementMaster With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 2, .FrequencyID = 4, .BankAccountID = b.BacID, .PaymentDateFirst = Today, .PaymentDateNext = Today, .PaymentAmount = 110, .Status = True, .CreateID = 1, .CreateTS = Now}
+        Assert.True(a.Save(True))
+        Dim sh As New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(PaidSale("Dd " & Tag, acc)))
+        sh.GeckoArrangementID = a.RngID
+        Assert.True(sh.Save)
+        ' Tools, Gecko payments due, bank accounts: the arrangement is due today; Take Payment records it.
+        Dim t As New frmToolsMenu
+        t.Show()
+        Start.Click(t, "btnGeckoPayments")
+        Dim due = Application.OpenForms.OfType(Of Gecko.frmPaymentsDue).First
+        Ctl(Of RadioButton)(due, "radTypesBankAccounts").Checked = True
+        Dim g = Ctl(Of DataGridView)(due, "grdPayments")
+        Dim r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("rngID").Value) = a.RngID).Index
+        g.CurrentCell = g.Rows(r).Cells("rngAccountID")
+        Modal.On("frmPayment", Sub(d) Start.Click(d, "btnSave"))
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r)})
+        Modal.Done()
+        due.Close()
+        ' The sale, reopened, syncs: its cash payment gives way to the Gecko one.
+        Dim s As New frmAccountSaleDetails(acc, sh.slhID)
+        s.Show()
+        Modal.Yes("Re-Sync Gecko Payments To Elrotra?")
+        Start.Click(s, "btnGeckoSync")
+        Modal.Done()
+        Dim p = Ctl(Of DataGridView)(s, "grdPayments")
+        Assert.Equal({"Gecko Direct Debit $110.00"}, p.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("gluValue").Value & " " & x.Cells("pmtAmount").FormattedValue))
+        Assert.Equal("$0.00", Start.Control(s, "lblBalance").Text)
     End Sub
 
     <Fact>

@@ -29,6 +29,7 @@ Public Class GeckoAccountTests
     ''' <summary>Runs Act while each modal form it opens, message boxes too, gets the next answer in turn.</summary>
     Private Shared Sub Answer(ByVal Act As Action, ParamArray Answers() As Action(Of Form))
         Dim d As Timer = GetType(Dialogs).GetField("_tmr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Acts.Clear()
         For Each a In Answers : Acts.Enqueue(a) : Next
         If tmrAct Is Nothing Then tmrAct = New Timer With {.Interval = 30} : tmrAct.Start()
         d.Stop()
@@ -173,6 +174,7 @@ Public Class GeckoAccountTests
         Using f = NewAccount("Hal", "Cole")
             AddContact(f, "Ida", "Cole")
             Row(C(f, "grdContacts"), "ContactName", "Ida Cole")
+            C(f, "TabControl1").SelectedIndex = 2
             Answer(Sub() Click(f, "btnNotesAdd"), Sub(n)
                                                      C(n, "txtValue").Text = "Call after 5pm"
                                                      C(n, "chkFlag").Checked = True
@@ -196,6 +198,7 @@ Public Class GeckoAccountTests
         Using f = NewAccount("Jo", "Dale")
             Dim acc As Integer = C(f, "txtAccountID").Text
             Dim bac = Bank(acc)
+            C(f, "TabControl1").SelectedIndex = 1
             Answer(Sub() Click(f, "btnArngAdd"), Sub(a)
                                                     C(a, "nudPaymentAmount").Value = 25
                                                     C(a, "cboArngType").SelectedValue = 0

@@ -9,6 +9,8 @@ dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 14330 --data "$d
 pids=$!
 python3 -m aiosmtpd -n -l 127.0.0.1:2525 > "$data/smtp.log" 2>&1 &
 pids="$pids $!"
+python3 -m http.server 8088 -b 127.0.0.1 -d "$data" > /dev/null 2>&1 &
+pids="$pids $!"
 python3 -m pyftpdlib -p 2121 -w -d "$data" -u YOUR_FTP_USER -P YOUR_FTP_PASSWORD > "$data/ftp.log" 2>&1 &
 pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT

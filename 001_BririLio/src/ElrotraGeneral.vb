@@ -1124,6 +1124,7 @@ Public Class ElrotraGeneral
                                                Optional ByVal Sort As Windows.Forms.SortOrder = Windows.Forms.SortOrder.Ascending) As Boolean
         'Load a package master combobox with relevant pacakges
         LoadDropDown_PackageMaster = False
+        Container.Items.Clear()
         Dim con As SqlConnection = Me.ConnectToDatabase
         If con.State = ConnectionState.Open Then
             Dim strSQL As String = "SELECT pkgID, pkgName FROM tblPackageMaster WHERE pkgBusinessID = " & BusinessID.ToString & " " & Environment.NewLine

@@ -481,8 +481,8 @@ Public Class frmMemberQuery
     Private Sub btnQueryBySale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQueryBySale.Click
         If lstSales.CheckedItems.Count <= 0 Then Return
         Dim strItemIDs As String = ""
-        For Each itemChecked As Data.DataRowView In lstSales.CheckedItems
-            strItemIDs &= itemChecked(0) & ","
+        For Each itemChecked As ListItem In lstSales.CheckedItems
+            strItemIDs &= itemChecked.ItemData & ","
         Next
         strItemIDs = strItemIDs.Substring(0, strItemIDs.Length - 1)
         If Me.intQueryID <= 0 Then

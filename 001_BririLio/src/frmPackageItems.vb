@@ -126,7 +126,7 @@ Public Class frmPackageItems
         Dim blnResult As Boolean
 
         Try
-            intPkgID = CInt(lstPackages.SelectedValue)
+            intPkgID = CInt(CType(lstPackages.SelectedItem, ListItem).ItemData)
         Catch Ex As Exception
             MessageBox.Show("Please Select a Package Description.", "No Package Selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -163,7 +163,7 @@ Public Class frmPackageItems
         Dim blnResult As Boolean
 
         Try
-            intPkgID = CInt(lstPackages.SelectedValue)
+            intPkgID = CInt(CType(lstPackages.SelectedItem, ListItem).ItemData)
         Catch Ex As Exception
             MessageBox.Show("Please Select a Package Description.", "No Package Selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub

@@ -264,7 +264,7 @@ Public Class frmPaymentImport
             Dim ThisStored As New ElrotraStoredProcedures
             Dim lngSaleID As Integer = 0
             Dim lngOutputID As Integer = 0
-            If ThisStored.AccountSaleGetValidForEnrollment(ThisAccountMaster.AccountID, lngSaleID, lngOutputID) = True Then
+            If ThisStored.AccountSaleGetValidForEnrollment(ThisForm.ContactID, lngSaleID, lngOutputID) = True Then
                 'Call stored procedure that finds valid Sale ID
                 ThisPayment.SalesHeaderID = lngSaleID
             End If
