@@ -64,7 +64,7 @@ Public Class BririLioClassTests
         Start.Click(m, "btnClassMenu")
         Dim f = Application.OpenForms.OfType(Of frmClassMaintenance).Single
         Dim name = Unique("Aikido")
-        OnDialog("*Input*", Sub(d)
+        OnDialog("Form", Sub(d)
                                 d.Controls.OfType(Of TextBox).First.Text = name
                                 d.AcceptButton.PerformClick()
                             End Sub)

@@ -21,7 +21,7 @@ Public Class BririLioQueryTests
             d.ContactID = c.ConID : d.Status = True : d.CreateID = pusrCurrent.UserID : d.CreateTS = Now
             If d.Value <> "" Then Assert.True(d.Save)
         Next
-        Dim r As New SoldadexAddressMaster With {.Street1 = "1 " & First & " St", .State = "NSW", .Postcode = "2000", .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+        Dim r As New SoldadexAddressMaster With {.Street1 = "1 " & First & " St", .Suburb = "Town", .State = "NSW", .Postcode = "2000", .CreateID = pusrCurrent.UserID, .CreateTS = Now}
         Assert.True(r.Save AndAlso r.AddToContact(c.ConID))
         Return c.ConID
     End Function

@@ -4,7 +4,7 @@ Imports System.Reflection
 
 Public Class BririLioReportTests
     Private Shared ReadOnly Tag As String = Now.ToString("HHmmssfff")
-    Private Shared D As Dictionary(Of String, Integer)
+    Private Shared Made As Dictionary(Of String, Integer)
 
     Private Shared Sub X(ByVal Sql As String)
         Assert.True(New ElrotraGeneral().ExecCommand(Sql), Sql)
@@ -26,8 +26,8 @@ Public Class BririLioReportTests
     ''' <summary>Once per run: two accounts (the second referred by Ann), classes, a grading, a competition, a note, two sales, two batches, two Gecko distributions.</summary>
     Private Shared Function Data() As Dictionary(Of String, Integer)
         Start.Begin()
-        If D IsNot Nothing Then Return D
-        D = New Dictionary(Of String, Integer)
+        If Made IsNot Nothing Then Return Made
+        Dim D As New Dictionary(Of String, Integer)
         Dim B = pintElrotraBusinessID.ToString
         D("src") = Add("INSERT INTO tblSource (srcParentID, srcBusinessID, srcDescription, srcStatus, srcActive) VALUES (0," & B & ",'Src" & Tag & "',1,1)", "tblSource", "srcID")
         D("gen") = Add("INSERT INTO tblSource (srcParentID, srcBusinessID, srcDescription, srcStatus, srcActive) VALUES (" & D("src") & "," & B & ",'Gen" & Tag & "',1,1)", "tblSource", "srcID")
@@ -60,7 +60,7 @@ Public Class BririLioReportTests
         D("batch") = Add("INSERT INTO tblPaymentBatch (pmbBusinessID, pmbName, pmbOpen, pmbDateOpen, pmbStatus) VALUES (" & B & ",'Batch" & Tag & "',1," & Q(-20) & ",1)", "tblPaymentBatch", "pmbID")
         D("empty") = Add("INSERT INTO tblPaymentBatch (pmbBusinessID, pmbName, pmbOpen, pmbDateOpen, pmbStatus) VALUES (" & B & ",'Empty" & Tag & "',1," & Q(-20) & ",1)", "tblPaymentBatch", "pmbID")
         For Each s In {"sale", "unpaid"}
-            D(s) = Add("INSERT INTO tblSalesHeader (slhBusinessID, slhAccountID, slhSaleDate, slhDescription, slhStatus, slhActive) VALUES (" & B & "," & D("acc") & "," & Q(-3) & ",'" & s & Tag & "',1,1)", "tblSalesHeader", "slhID")
+            D(s) = Add("INSERT INTO tblSalesHeader (slhBusinessID, slhAccountID, slhSaleDate, slhDescription, slhNotes, slhStatus, slhActive) VALUES (" & B & "," & D("acc") & "," & Q(-3) & ",'" & s & Tag & "','',1,1)", "tblSalesHeader", "slhID")
             For Each p In {100, 50}
                 X("INSERT INTO tblSalesLines (sllSalesHeaderID, sllLineNumber, sllItemID, sllStartDate, sllPriceBase, sllPriceTax, sllStatus) VALUES (" & D(s) & "," & If(p = 100, 1, 2) & "," & itm.ItemID & "," & Q(-3) & "," & p & "," & p \ 10 & ",1)")
             Next
@@ -77,12 +77,15 @@ Public Class BririLioReportTests
         For Each amt In {100, 200}
             Assert.True(G.ExecCommand("INSERT INTO tblTransactionMaster (trnBusinessID, trnTypeID, trnAccountName, trnPaymentDate, trnPaymentAmount, trnStatus) VALUES (" & GB & ",1,'acc" & Tag & "'," & Q(-amt \ 10) & "," & amt & ",1)"))
         Next
+        Made = D
         Return D
     End Function
 
-    ''' <summary>The tables the last report viewer shows (its own, then each subreport's as "name: table"), and its title; the viewer is closed.</summary>
-    Private Shared Function Viewer(Optional ByRef Title As String = "") As Dictionary(Of String, DataTable)
-        Dim v = Application.OpenForms.OfType(Of frmReportViewer)().Last()
+    Private Shared Title As String
+
+    ''' <summary>The tables the last report viewer (or the last MDI child of Parent) shows, its own then each subreport's as "name: table"; Title gets its title; the viewer is closed.</summary>
+    Private Shared Function Viewer(Optional ByVal Parent As Form = Nothing) As Dictionary(Of String, DataTable)
+        Dim v = If(Parent Is Nothing, Application.OpenForms.Cast(Of Form)(), Parent.MdiChildren).OfType(Of frmReportViewer)().Last()
         Title = v.Text
         Dim tabs = Start.Control(v, "CrystalReportViewer1").Controls.OfType(Of TabControl)().First()
         Viewer = tabs.TabPages.Cast(Of TabPage).ToDictionary(Function(p) p.Text, Function(p) CType(CType(p.Controls(0), DataGridView).DataSource, DataTable))
@@ -107,9 +110,8 @@ Public Class BririLioReportTests
             Dim l = Ctl(Of CheckedListBox)(f, "lstBatches")
             Check(l, "pmbID", d("batch"))
             Start.Click(f, "btnRun")
-            Dim t As String = ""
-            Assert.Equal({"$30.00", "$10.00"}, Col(Viewer(t)("Payment"), "PmtAmount"))
-            Assert.Equal("Test Dojo", t)
+            Assert.Equal({"$30.00", "$10.00"}, Col(Viewer()("Payment"), "PmtAmount"))
+            Assert.Equal("Test Dojo", Title)
             l.SetItemChecked(l.CheckedIndices(0), False)
             Check(l, "pmbID", d("empty"))
             Start.Click(f, "btnRun")
@@ -133,9 +135,8 @@ Public Class BririLioReportTests
             g.SelectedIndex = g.FindStringExact("Set" & Tag)
             Assert.Equal(d("type"), CInt(CType(c.CheckedItems(0), DataRowView)("ctpID")))
             Start.Click(f, "Button1")
-            Dim t As String = ""
-            Assert.Equal({"Annacc", "Bobacc"}, Col(Viewer(t)("KidName"), "FirstName"))
-            Assert.Equal("Set" & Tag, t)
+            Assert.Equal({"Annacc", "Bobacc"}, Col(Viewer()("KidName"), "FirstName"))
+            Assert.Equal("Set" & Tag, Title)
         End Using
     End Sub
 
@@ -160,8 +161,7 @@ Public Class BririLioReportTests
             f.Show()
             Start.Click(f, "btnRun")
         End Using
-        Assert.Same(m, Application.OpenForms.OfType(Of frmReportViewer)().Last().MdiParent)
-        Dim r = Viewer()
+        Dim r = Viewer(m)
         Assert.Equal({"Annacc"}, Col(r("ContactSummaryHeader"), "FirstName"))
         Assert.Equal({"1"}, Col(r("ContactSummaryHeader"), "Referrals"))
         Assert.Equal({"2"}, Col(r("014sr_ClassEnrollments: ClassEnrollments"), "Classes"))
@@ -172,7 +172,7 @@ Public Class BririLioReportTests
             f.Show()
             Start.Click(f, "btnRun")
         End Using
-        r = Viewer()
+        r = Viewer(m)
         Assert.Equal({"N/A"}, Col(r("014sr_ClassEnrollments: ClassEnrollments"), "ClassType"))
         Assert.Equal({"N/A"}, Col(r("014sr_EnrollmentChart: Week"), "WeekStart"))
         Assert.Equal({""}, Col(r("014sr_Notes: Note"), "NoteText"))
@@ -197,9 +197,8 @@ Public Class BririLioReportTests
         Dim qry = Add("INSERT INTO tblQueryMaster (qryCreateID, qryCreateTS) VALUES (" & pusrCurrent.UserID & ", GETDATE())", "tblQueryMaster", "QryID")
         X("INSERT INTO tblQueryDetail (qrdQueryID, qrdOtherID) VALUES (" & qry & "," & d("acc0") & "), (" & qry & "," & d("ref1") & ")")
         Assert.True(New clsReports().ShowReport(clsReports.ReportName.QueryResults, "EXEC QueryResultsGet " & qry & "; ", "List" & Tag))
-        Dim t As String = ""
-        Assert.Equal({"Annacc", "Bobref"}, Col(Viewer(t)("QueryResult"), "conFirstName"))
-        Assert.Equal("List" & Tag, t)
+        Assert.Equal({"Annacc", "Bobref"}, Col(Viewer()("QueryResult"), "conFirstName"))
+        Assert.Equal("List" & Tag, Title)
     End Sub
 
     <Fact>
@@ -225,9 +224,8 @@ Public Class BririLioReportTests
             For Each dist In {"dist", "nodist"}
                 g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("DistID").Value) = d(dist)).Cells("BusShortName")
                 Start.Click(f, "btnRpt0014")
-                Dim t As String = ""
-                Assert.Equal(If(dist = "dist", {"200.0000", "100.0000"}, {""}), Col(Viewer(t)("GeckoTransactions"), "GrossAmount"))
-                Assert.Equal("Gecko Distribution Report", t)
+                Assert.Equal(If(dist = "dist", {"200.0000", "100.0000"}, {""}), Col(Viewer()("GeckoTransactions"), "GrossAmount"))
+                Assert.Equal("Gecko Distribution Report", Title)
             Next
         End Using
     End Sub

@@ -397,13 +397,21 @@ Public Class BririLioSalesTests
         Dim f As New frmAccountSaleDetails(NewAccount("Pay" & Tag))
         f.Show()
         AddItems(f, "Pay " & Tag)
+        ' The balance is offered; an empty amount is refused and the screen stays open.
+        Dim offered = "", kept = False
         Modal.On("frmPaymentMaster", Sub(d)
-                                          Assert.Equal("110.00", Ctl(Of TextBox)(d, "txtAmount").Text)
+                                          offered = Ctl(Of TextBox)(d, "txtAmount").Text
+                                          Ctl(Of TextBox)(d, "txtAmount").Text = ""
+                                          Start.Click(d, "btnSave")
+                                          kept = d.Visible
                                           Ctl(Of TextBox)(d, "txtAmount").Text = "60"
                                           Start.Click(d, "btnSave")
                                       End Sub)
         Start.Click(f, "btnPaymentNew")
         Modal.Done()
+        Assert.Equal("110.00", offered)
+        Assert.True(kept)
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("amount paid as a number"))
         Assert.Equal("$60.00", Start.Control(f, "lblPaid").Text)
         Assert.Equal("$50.00", Start.Control(f, "lblBalance").Text)
         Dim p = Ctl(Of DataGridView)(f, "grdPayments")
@@ -423,17 +431,6 @@ Public Class BririLioSalesTests
         Modal.Done()
         Assert.Equal(0, p.Rows.Count)
         Assert.Equal("$110.00", Start.Control(f, "lblBalance").Text)
-    End Sub
-
-    <Fact>
-    Public Sub AnEmptyAmountIsRefused()
-        Start.Begin()
-        Using d As New frmPaymentMaster(1, 0)
-            d.Show()
-            Ctl(Of TextBox)(d, "txtAmount").Text = ""
-            Start.Click(d, "btnSave")
-        End Using
-        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("amount paid as a number"))
     End Sub
 
     <Fact>

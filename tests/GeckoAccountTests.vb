@@ -156,6 +156,7 @@ Public Class GeckoAccountTests
                                                        Click(d, "btnSave")
                                                    End Sub)
             AddContact(f, "Gus", "Birch")
+            Assert.Equal(2, C(f, "grdContacts").Rows.Count)
             Row(C(f, "grdContacts"), "ContactName", "Gus Birch")
             Dim g As DataGridView = C(f, "grdDetails")
             Answer(Sub() f.GetType.GetMethod("grdDetails_CellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, Nothing}),
@@ -170,10 +171,8 @@ Public Class GeckoAccountTests
     End Sub
 
     <Fact>
-    Public Sub NoteIsWrittenOnTheChosenContactFlaggedEditedAndDeleted()
+    Public Sub NoteIsWrittenOnThePrimaryContactFlaggedEditedAndDeleted()
         Using f = NewAccount("Hal", "Cole")
-            AddContact(f, "Ida", "Cole")
-            Row(C(f, "grdContacts"), "ContactName", "Ida Cole")
             C(f, "TabControl1").SelectedIndex = 2
             Answer(Sub() Click(f, "btnNotesAdd"), Sub(n)
                                                      C(n, "txtValue").Text = "Call after 5pm"
@@ -181,13 +180,13 @@ Public Class GeckoAccountTests
                                                      Click(n, "btnSave")
                                                  End Sub)
             Dim g As DataGridView = C(f, "grdNotes")
-            Assert.Equal("X Ida Call after 5pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
+            Assert.Equal("X Hal Call after 5pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
             Assert.True(New GGtblAccountMaster(CInt(C(f, "txtAccountID").Text)).HasFlag)
             Answer(Sub() Click(f, "btnNotesEdit"), Sub(n)
                                                       C(n, "txtValue").Text = "Call after 6pm"
                                                       Click(n, "btnSave")
                                                   End Sub)
-            Assert.Equal("X Ida Call after 6pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
+            Assert.Equal("X Hal Call after 6pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
             Answer(Sub() Click(f, "btnNotesDelete"), Yes)
             Assert.Equal(0, g.Rows.Count)
         End Using

@@ -446,9 +446,9 @@ Public Class frmAccountSaleDetails
                 g.Left = Me.Left
                 g.Icon = Me.Icon
 
-                If g.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    ' Only a dialog closed with OK and a positive ArrangementID links the
-                    ' arrangement to the sale.
+                If g.ShowDialog(Me) = Windows.Forms.DialogResult.OK Or g.ArrangementID <> 0 Then
+                    ' The dialog's Save closes it without OK, so a saved or failed ArrangementID
+                    ' counts too; only a positive one links the arrangement to the sale.
                     If g.ArrangementID > 0 Then
                         Dim soldadexSH As New SoldadexSalesHeader(pintElrotraBusinessID, intThisSalesHeaderID)
                         soldadexSH.GeckoArrangementID = g.ArrangementID

@@ -47,7 +47,6 @@ Partial Class frmItemSelect
         '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnOK.Location = New System.Drawing.Point(10, 320)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(96, 33)

@@ -11,7 +11,8 @@ Public Class frmItemSelect
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If IsNothing(lstItemDescriptions.SelectedItem) Then
             MessageBox.Show("Please select an Item from the list.", "No Item Selected", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.DialogResult = DialogResult.None
+        Else
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 

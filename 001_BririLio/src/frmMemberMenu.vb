@@ -279,7 +279,7 @@ Public Class frmMemberMenu
                 Dim tempEMail As SoldadexContactDetail = Nothing, tempHome As SoldadexContactDetail = Nothing
                 Dim tempWkPh As SoldadexContactDetail = Nothing, tempCell As SoldadexContactDetail = Nothing
                 Dim tempEmCont As SoldadexContactDetail = Nothing, tempEmPh As SoldadexContactDetail = Nothing
-                Dim dtDataDateTime As Date
+                Dim dtDataDateTime As Date = Nothing
                 ' The last piece of the split is never read, so each line is expected to end with
                 ' "|"; text after the final bar is ignored.
                 For intField As Integer = 0 To UBound(tempBuff) - 1

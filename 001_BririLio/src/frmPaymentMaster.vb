@@ -70,7 +70,6 @@ Public Class frmPaymentMaster
         Dim pmt As SoldadexPaymentMaster
 
         If Not ValidateForSave() Then
-            Me.DialogResult = DialogResult.None
             Exit Sub
         End If
 
@@ -92,7 +91,8 @@ Public Class frmPaymentMaster
 
         If Not pmt.Save Then
             MessageBox.Show(pmt.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.DialogResult = DialogResult.None
+        Else
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 

@@ -583,19 +583,20 @@ Public Class frmAccountMaster
 
         ' Only a negative ID triggers the fallback. The -1 set by ClearContactFields does, but 0
         ' does not.
-        If intSelectedContactID < 0 And intThisAccountID > 0 Then
+        Dim intContactID As Integer = intSelectedContactID
+        If intContactID < 0 And intThisAccountID > 0 Then
             'use first contact
             Try
                 ' This takes the first contact row. With an empty grid the indexer throws and -1
                 ' is passed to the detail form.
-                intSelectedContactID = CType(Me.grdContacts.Rows(0).Cells("ConID").Value, Integer)
+                intContactID = CType(Me.grdContacts.Rows(0).Cells("ConID").Value, Integer)
             Catch ex As Exception
-                intSelectedContactID = -1
+                intContactID = -1
             End Try
         End If
 
         Dim rtn As DialogResult
-        Dim f As New frmContactDetail(intSelectedContactID)
+        Dim f As New frmContactDetail(intContactID)
         f.Location = Me.Location
 
         rtn = f.ShowDialog()
@@ -715,7 +716,8 @@ Public Class frmAccountMaster
     Private Sub btnNotesAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNotesAdd.Click
         'Add a new note to this account
 
-        Dim f As New frmContactNote(intSelectedContactID)
+        ' With no contact picked the note goes to the primary contact, as an address does.
+        Dim f As New frmContactNote(If(intSelectedContactID > 0, intSelectedContactID, New GGtblAccountMaster(intThisAccountID).GetPrimaryContactID))
         f.Top = 75
         f.Left = 75
         Dim rtn As DialogResult = f.ShowDialog()

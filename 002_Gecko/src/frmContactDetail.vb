@@ -17,6 +17,7 @@ Public Class frmContactDetail
 
     Private Sub InitialiseForm()
         Dim ggen As New GeckoGeneral
+        If intCdtID > 0 Then intContactID = New GGtblContactDetail(intCdtID).ContactID
         Dim acc As New GGtblAccountMaster(New GGtblContactMaster(intContactID).AccountIDGecko)
         acc.LoadDropDown_ContactNames(cboContactName)
         cboContactName.SelectedValue = intContactID

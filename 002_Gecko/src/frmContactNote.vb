@@ -17,6 +17,7 @@ Public Class frmContactNote
 
     Private Sub InitialiseForm()
         Dim ggen As New GeckoGeneral
+        If intCnnID > 0 Then intContactID = New GGtblContactNote(intCnnID).ContactID
         Dim acc As New GGtblAccountMaster(New GGtblContactMaster(intContactID).AccountIDGecko)
         acc.LoadDropDown_ContactNames(cboContactName)
         cboContactName.SelectedValue = intContactID
