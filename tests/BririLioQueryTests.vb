@@ -117,7 +117,7 @@ Public Class BririLioQueryTests
     <Fact>
     Public Sub ExtractWritesTheTickedMembersToAFile()
         Start.Begin()
-        Dim s = NewStatus("Extract"), file = IO.Path.GetTempFileName
+        Dim s = NewStatus("Extract"), file = IO.Path.GetTempPath & Tag & ".txt"
         Member(s, "Hal", "hal@example.com") : Member(s, "Ivy")
         Using f = Query(s)
             CType(f.GetType.GetProperty("SaveFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), SaveFileDialog).FileName = file

@@ -38,6 +38,15 @@ Public Class Modal
     Public Shared Sub Done()
         Assert.Empty(Acts)
     End Sub
+
+    ''' <summary>After a test: nothing left waiting, message boxes closed again, its windows closed.</summary>
+    Public Shared Sub Reset()
+        Acts.Clear()
+        Pause(False)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+    End Sub
 End Class
 
 ''' <summary>The screens format and read amounts as the Australian desktop they were made for does ($, GST of one eleventh).</summary>
@@ -52,6 +61,7 @@ Public Class BririLioSalesTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Threading.Thread.CurrentThread.CurrentCulture = Culture
+        Modal.Reset()
     End Sub
 
     Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Name As String) As T

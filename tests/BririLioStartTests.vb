@@ -39,7 +39,7 @@ Public Class BririLioStartTests
     End Function
 
     Private Shared Function Menu(ByVal f As Form, ByVal Name As String) As ToolStripItem
-        Return f.MainMenuStrip.Items.Find(Name, True)(0)
+        Return CType(f.GetType.GetField("_" & Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripItem)
     End Function
 
     ''' <summary>The next input box or dialog with this caption or type gets Text in its text box, then OK.</summary>

@@ -103,8 +103,8 @@ Public Class BririLioSystemTests
             Start.Click(f, "btnCreateGradeFiles")
         End Using
         Assert.Contains(Dialogs.Shown, Function(t) t.Contains("records inserted"))
-        Using cn = New ElrotraGeneral().ConnectToDatabase()
-            cn.ChangeDatabase("martial_arts")
+        Using cn As New SqlClient.SqlConnection("Data Source=127.0.0.1,14330;Database=martial_arts;User Id=u;Password=p")
+            cn.Open()
             Assert.Equal(1, CInt(New SqlClient.SqlCommand("SELECT COUNT(*) FROM [developer].[tblVALVINORGradings] WHERE scjContactName = 'Yuki Yellowbelt' AND scjGradeDesc = 'Yellow Belt'", cn).ExecuteScalar))
         End Using
         Dim strFtp = IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("SMTP_LOG"))

@@ -41,7 +41,7 @@ Public Class GeckoAccountTests
     Private Shared Sub tmrAct_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrAct.Tick
         If Acts.Count = 0 Then Exit Sub
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Visible AndAlso f.Modal AndAlso Not Seen.Contains(f) Then Seen.Add(f) : Acts.Dequeue()(f) : Exit Sub
+            If f.Visible AndAlso f.Modal AndAlso Not Seen.Contains(f) Then Seen.Add(f) : f.BeginInvoke(Acts.Dequeue(), f) : Exit Sub
         Next
     End Sub
 
@@ -68,13 +68,14 @@ Public Class GeckoAccountTests
         Click(f, "btnContactSave")
     End Sub
 
-    ''' <summary>A savings account (encoded) and a manual arrangement for Acc, saved by their classes as the forms save them.</summary>
+    ''' <summary>A savings account for Acc, saved (encoded) by its class as frmBankAccount saves it.</summary>
     Private Shared Function Bank(ByVal Acc As Integer) As Integer
         Dim b As New GGtblBankAccount With {.TypeID = 0, .BusinessID = 1, .AccountID = Acc, .AccountName = "Kim", .Number1 = "032001", .Number2 = "11112222", .Status = 1, .CreateID = 1}
         Assert.True(b.Save, b.ErrorsAll)
         Return b.BacID
     End Function
 
+    ''' <summary>A manual arrangement of $40 on a new savings account, saved by its class as frmArrangementDetails saves it.</summary>
     Private Shared Function Arrangement(ByVal Acc As Integer, ByVal Due As Date, Optional ByVal Frequency As Integer = 2) As Integer
         Dim r As New GGtblArrangementMaster With {.BusinessID = 1, .AccountID = Acc, .TypeID = 0, .FrequencyID = Frequency, .BankAccountID = Bank(Acc), .PaymentDateFirst = Due,
             .PaymentDateNext = Due, .PaymentAmount = 40, .Status = True, .CreateID = 1, .EmailTo = "Kim", .EmailAddress = "kim" & Acc & "@gecko.example", .Notifications = True}
@@ -133,12 +134,12 @@ Public Class GeckoAccountTests
         Using f = NewAccount("Eve", "Ash")
             Dim pc As String = ""
             Answer(Sub() Click(f, "btnAddressAdd"), Sub(a)
-                                                       Click(a, "btnSuburbLoad")
-                                                       C(a, "cboSuburb").SelectedIndex = C(a, "cboSuburb").FindStringExact("Melbourne")
-                                                       pc = C(a, "txtPostcode").Text & " " & C(a, "cboState").Text
-                                                       C(a, "txtStreet1").Text = "5 Low Rd"
-                                                       Click(a, "btnSave")
-                                                   End Sub)
+                Click(a, "btnSuburbLoad")
+                C(a, "cboSuburb").SelectedIndex = C(a, "cboSuburb").FindStringExact("Melbourne")
+                pc = C(a, "txtPostcode").Text & " " & C(a, "cboState").Text
+                C(a, "txtStreet1").Text = "5 Low Rd"
+                Click(a, "btnSave")
+            End Sub)
             Assert.Equal("3000 VIC", pc)
             Dim g As DataGridView = C(f, "grdAddresses")
             Assert.Equal("5 Low Rd Melbourne", Cells(g, 0, "Street", "adrSuburb"))
@@ -151,19 +152,18 @@ Public Class GeckoAccountTests
     Public Sub ContactDetailIsAddedEditedOnItsOwnContactAndDeleted()
         Using f = NewAccount("Fay", "Birch")
             Answer(Sub() Click(f, "btnDetailsAdd"), Sub(d)
-                                                       C(d, "cboType").SelectedValue = 2
-                                                       C(d, "txtValue").Text = "0400 111 222"
-                                                       Click(d, "btnSave")
-                                                   End Sub)
+                C(d, "cboType").SelectedValue = 2
+                C(d, "txtValue").Text = "0400 111 222"
+                Click(d, "btnSave")
+            End Sub)
             AddContact(f, "Gus", "Birch")
             Assert.Equal(2, C(f, "grdContacts").Rows.Count)
             Row(C(f, "grdContacts"), "ContactName", "Gus Birch")
             Dim g As DataGridView = C(f, "grdDetails")
-            Answer(Sub() f.GetType.GetMethod("grdDetails_CellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, Nothing}),
-                   Sub(d)
-                       C(d, "txtValue").Text = "0400 111 333"
-                       Click(d, "btnSave")
-                   End Sub)
+            Answer(Sub() f.GetType.GetMethod("grdDetails_CellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, Nothing}), Sub(d)
+                C(d, "txtValue").Text = "0400 111 333"
+                Click(d, "btnSave")
+            End Sub)
             Assert.Equal("Fay Mobile Phone 0400 111 333", Cells(g, 0, "ContactName", "ContactDetailType", "ContactDetail"))
             Answer(Sub() Click(f, "btnDetailsDel"), Yes)
             Assert.Equal(0, g.Rows.Count)
@@ -175,17 +175,17 @@ Public Class GeckoAccountTests
         Using f = NewAccount("Hal", "Cole")
             C(f, "TabControl1").SelectedIndex = 2
             Answer(Sub() Click(f, "btnNotesAdd"), Sub(n)
-                                                     C(n, "txtValue").Text = "Call after 5pm"
-                                                     C(n, "chkFlag").Checked = True
-                                                     Click(n, "btnSave")
-                                                 End Sub)
+                C(n, "txtValue").Text = "Call after 5pm"
+                C(n, "chkFlag").Checked = True
+                Click(n, "btnSave")
+            End Sub)
             Dim g As DataGridView = C(f, "grdNotes")
             Assert.Equal("X Hal Call after 5pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
             Assert.True(New GGtblAccountMaster(CInt(C(f, "txtAccountID").Text)).HasFlag)
             Answer(Sub() Click(f, "btnNotesEdit"), Sub(n)
-                                                      C(n, "txtValue").Text = "Call after 6pm"
-                                                      Click(n, "btnSave")
-                                                  End Sub)
+                C(n, "txtValue").Text = "Call after 6pm"
+                Click(n, "btnSave")
+            End Sub)
             Assert.Equal("X Hal Call after 6pm", Cells(g, 0, "Flag", "ContactName", "NoteText"))
             Answer(Sub() Click(f, "btnNotesDelete"), Yes)
             Assert.Equal(0, g.Rows.Count)
@@ -199,25 +199,26 @@ Public Class GeckoAccountTests
             Dim bac = Bank(acc)
             C(f, "TabControl1").SelectedIndex = 1
             Answer(Sub() Click(f, "btnArngAdd"), Sub(a)
-                                                    C(a, "nudPaymentAmount").Value = 25
-                                                    C(a, "cboArngType").SelectedValue = 0
-                                                    C(a, "cboArngFrequency").SelectedValue = 3
-                                                    C(a, "cboBankAccount").SelectedValue = bac
-                                                    Click(a, "btnChangePaymentDateFirst")
-                                                    Click(a, "btnSave")
-                                                End Sub, Sub(d)
-                                                             C(d, "SelectedDate").SetDate(Today.AddDays(3))
-                                                             Click(d, "btnOK")
-                                                         End Sub)
+                C(a, "nudPaymentAmount").Value = 25
+                C(a, "cboArngType").SelectedValue = 0
+                C(a, "cboArngFrequency").SelectedValue = 3
+                C(a, "cboBankAccount").SelectedValue = bac
+                Click(a, "btnChangePaymentDateFirst")
+                Click(a, "btnSave")
+            End Sub, Sub(d)
+                C(d, "SelectedDate").SetDate(Today.AddDays(3))
+                Click(d, "btnOK")
+            End Sub)
             Dim g As DataGridView = C(f, "grdArrangements")
             Dim r As New GGtblArrangementMaster(1, g.Rows(0).Cells("rngID").Value)
-            Assert.Equal("0 3 25 " & Today.AddDays(3), String.Join(" ", r.TypeID, r.FrequencyID, r.PaymentAmount, r.PaymentDateNext))
+            Assert.Equal("0 3 25", String.Join(" ", r.TypeID, r.FrequencyID, r.PaymentAmount))
+            Assert.Equal(Today.AddDays(3), r.PaymentDateNext)
             Assert.Equal(2, New GGtblAccountMaster(acc).AccountStatusID)
             Dim t As String = ""
             Answer(Sub() Click(f, "btnArngEdit"), Sub(a)
-                                                     t = C(a, "cboArngType").Text
-                                                     Click(a, "btnClose")
-                                                 End Sub)
+                t = C(a, "cboArngType").Text
+                Click(a, "btnClose")
+            End Sub)
             Assert.Equal("Manual", t)
             Answer(Sub() Click(f, "btnArngDelete"), Yes)
             Assert.False(g.Rows(0).Cells("rngStatus").Value)
@@ -252,22 +253,22 @@ Public Class GeckoAccountTests
         Using a As New frmArrangementDetails(1, 910010)
             a.Show()
             Answer(Sub() Click(a, "btnBankAccountAdd"), Sub(b)
-                                                           C(b, "cboAccountType").SelectedValue = 2
-                                                           C(b, "txtAccountName").Text = "K Lee"
-                                                           C(b, "txtNumber1").Text = "4111111111111111"
-                                                           C(b, "txtNumber2").Text = "0930"
-                                                           Click(b, "btnSave")
-                                                       End Sub)
+                C(b, "cboAccountType").SelectedValue = 2
+                C(b, "txtAccountName").Text = "K Lee"
+                C(b, "txtNumber1").Text = "4111111111111111"
+                C(b, "txtNumber2").Text = "0930"
+                Click(b, "btnSave")
+            End Sub)
             Assert.Equal("Visa - 0930", C(a, "cboBankAccount").Text)
             Dim id As Integer = C(a, "cboBankAccount").SelectedValue
             Assert.DoesNotContain("4111", CStr(New GeckoGeneral().GetDataRow("SELECT bacNumber1 FROM tblBankAccountMaster WHERE bacID = " & id)(0)))
             Dim shown As String = "", idx As Integer
             Answer(Sub() Click(a, "btnBankAccountAdd"), Sub(b)
-                                                           shown = C(b, "txtNumber1").Text
-                                                           Click(b, "btnCancelArng")
-                                                           idx = C(b, "cboAccountType").SelectedIndex
-                                                           Click(b, "btnCancel")
-                                                       End Sub, Yes)
+                shown = C(b, "txtNumber1").Text
+                Click(b, "btnCancelArng")
+                idx = C(b, "cboAccountType").SelectedIndex
+                Click(b, "btnCancel")
+            End Sub, Yes)
             Assert.Equal("4111111111111111", shown)
             Assert.Equal(-1, idx)
             Assert.Equal(0, C(a, "cboBankAccount").Items.Count)
@@ -283,14 +284,14 @@ Public Class GeckoAccountTests
             Answer(Sub() Click(a, "btnManualPayment"), Sub(p) Click(p, "btnSave"))
             Assert.Equal(Format(Today.AddDays(7), "dddd dd-MMM-yyyy"), C(a, "lblPaymentDateNext").Text)
             Answer(Sub() Click(a, "btnManualPayment"), Sub(p)
-                                                          C(p, "chkFailedPayment").Checked = True
-                                                          C(p, "cboFailureReason").Text = "Declined"
-                                                          C(p, "chkFailureAddCost").Checked = True
-                                                          Click(p, "btnSave")
-                                                      End Sub)
+                C(p, "chkFailedPayment").Checked = True
+                C(p, "cboFailureReason").Text = "Declined"
+                C(p, "chkFailureAddCost").Checked = True
+                Click(p, "btnSave")
+            End Sub)
             Dim g As DataGridView = C(a, "grdTransactions")
             Assert.Equal("Payment Payment Reversed Payment Dishonour Charge", String.Join(" ", g.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("TransactionType").Value)))
-            Assert.Equal(Format(Today.AddDays(7), "dddd dd-MMM-yyyy") & " 51", C(a, "lblPaymentDateRebill").Text & " " & CDec(C(a, "lblSummaryBalance").Text))
+            Assert.Equal(Format(Today.AddDays(7), "dddd dd-MMM-yyyy") & " 51", C(a, "lblPaymentDateRebill").Text & " " & CDbl(C(a, "lblSummaryBalance").Text))
             Answer(Sub() Click(a, "btnManualPayment"), Sub(p) Click(p, "btnSave"))
             Assert.Equal("Not Set " & Format(Today.AddDays(7), "dddd dd-MMM-yyyy"), C(a, "lblPaymentDateRebill").Text & " " & C(a, "lblPaymentDateNext").Text)
         End Using
@@ -305,9 +306,9 @@ Public Class GeckoAccountTests
             Answer(Sub() Click(a, "btnManualPayment"), Sub(p) Click(p, "btnSave"))
             Dim trn As Integer = C(a, "grdTransactions").Rows(0).Cells("trnID").Value
             Answer(Sub() Click(a, "btnReversePayment"), Yes, Sub(r)
-                                                                 C(r, "cboReasonCode").SelectedValue = 3
-                                                                 Click(r, "btnOK")
-                                                             End Sub, Yes)
+                C(r, "cboReasonCode").SelectedValue = 3
+                Click(r, "btnOK")
+            End Sub, Yes)
             Assert.Equal(3, New GGtblTransactionMaster(trn).ReversedReasonID)
             Assert.Equal(Format(Today.AddDays(7), "dddd dd-MMM-yyyy"), C(a, "lblPaymentDateRebill").Text)
         End Using
@@ -348,8 +349,7 @@ Public Class GeckoAccountTests
             C(f, "radTypesAll").Checked = True
             Dim g As DataGridView = C(f, "grdPayments")
             Dim r = Row(g, "rngID", id)
-            Answer(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r.Index)}),
-                   Sub(p) Click(p, "btnSave"))
+            Answer(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r.Index)}), Sub(p) Click(p, "btnSave"))
             Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow), Function(x) CInt(x.Cells("rngID").Value) = id)
         End Using
         Assert.Equal(Today.AddDays(-3).AddMonths(1), New GGtblArrangementMaster(1, id).PaymentDateNext)
@@ -363,9 +363,9 @@ Public Class GeckoAccountTests
         Using s As New frmArrangementSelect(1, 910050)
             Dim res As DialogResult
             Answer(Sub() res = s.ShowDialog(), Sub(f)
-                                                  Row(C(f, "grdArrangements"), "rngID", id)
-                                                  Click(f, "btnOK")
-                                              End Sub)
+                Row(C(f, "grdArrangements"), "rngID", id)
+                Click(f, "btnOK")
+            End Sub)
             Assert.Equal(DialogResult.Yes, res)
             Assert.Equal(id, s.ArrangementID)
         End Using
