@@ -13,11 +13,11 @@ dotnet build "$proj" -v q -nologo >/dev/null || exit 1
 mkdir -p data/web
 dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 14330 --data data --scripts 002_Gecko/db --scripts 001_BririLio/db > data/sqlserver.log 2>&1 &
 pids=$!
-python3 -m aiosmtpd -n -l 127.0.0.1:2525 > data/smtp.log 2>&1 &
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:2525 > data/smtp.log 2>&1 &
 pids="$pids $!"
-python3 -m http.server 8088 -b 127.0.0.1 -d data/web > /dev/null 2>&1 &
+/usr/bin/python3 -m http.server 8088 -b 127.0.0.1 -d data/web > /dev/null 2>&1 &
 pids="$pids $!"
-python3 -m pyftpdlib -p 2121 -w -d data -u YOUR_FTP_USER -P YOUR_FTP_PASSWORD > data/ftp.log 2>&1 &
+/usr/bin/python3 -m pyftpdlib -p 2121 -w -d data -u YOUR_FTP_USER -P YOUR_FTP_PASSWORD > data/ftp.log 2>&1 &
 pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT
 for i in $(seq 100); do grep -q listening data/sqlserver.log && break; sleep 0.2; done

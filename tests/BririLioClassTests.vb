@@ -70,6 +70,8 @@ Public Class BririLioClassTests
                             End Sub)
         Start.Click(f, "btnClassTypeNew")
         Dim lst = CType(Start.Control(f, "lstClassTypes"), ListBox)
+        Dim names = lst.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("ctpName"))).ToList
+        Assert.Equal(names.OrderBy(Function(n) n, StringComparer.OrdinalIgnoreCase), names)
         lst.SelectedIndex = lst.FindStringExact(name)
         OnDialog("frmClassTime", Sub(d)
                                      CType(Start.Control(d, "cboDayOfWeek"), ComboBox).SelectedValue = 5

@@ -8,8 +8,9 @@ Public Class BririLioMemberTests
     ''' <summary>Main menu → Members, then the member menu's button Btn, as a user clicks; returns the newest T.</summary>
     Private Shared Function Open(Of T As Form)(Optional ByVal Btn As String = Nothing) As T
         Start.Begin()
-        If Mdi Is Nothing Then Mdi = New Form With {.IsMdiContainer = True} : Mdi.Show()
-        For Each c In Mdi.MdiChildren : c.Dispose() : Next
+        If Mdi IsNot Nothing Then Mdi.Dispose()
+        Mdi = New Form With {.IsMdiContainer = True}
+        Mdi.Show()
         Dim m As New frmMainMenu With {.MdiParent = Mdi}
         m.Show()
         Start.Click(m, "btnMembers")

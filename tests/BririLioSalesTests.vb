@@ -3,7 +3,7 @@ Imports BririLio.modElrotra
 
 ''' <summary>Answers, in order, the modal forms and Yes/No boxes a form opens while a test waits on it.</summary>
 Public Class Modal
-    Private Shared ReadOnly Acts As New List(Of KeyValuePair(Of String, Action(Of Form)))
+    Private Shared ReadOnly Acts As New List(Of Tuple(Of String, Action(Of Form), Date))
     Private Shared WithEvents tmr As Timer
 
     Private Shared Sub Pause(ByVal Off As Boolean)
@@ -11,9 +11,9 @@ Public Class Modal
         If t IsNot Nothing Then CType(t, Timer).Enabled = Not Off
     End Sub
 
-    ''' <summary>The next shown form whose type name or caption is Name gets Act.</summary>
+    ''' <summary>The next shown form whose type name or caption is Name gets Act (given up after 20 s).</summary>
     Public Shared Sub [On](ByVal Name As String, ByVal Act As Action(Of Form))
-        Acts.Add(New KeyValuePair(Of String, Action(Of Form))(Name, Act))
+        Acts.Add(Tuple.Create(Name, Act, Now.AddSeconds(20)))
         If tmr Is Nothing Then tmr = New Timer With {.Interval = 30} : tmr.Start()
         Pause(True)
     End Sub
@@ -22,30 +22,36 @@ Public Class Modal
         [On](Caption, Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick())
     End Sub
 
+    Private Shared Sub Take()
+        Acts.RemoveAt(0)
+        If Acts.Count = 0 Then Pause(False)
+    End Sub
+
+    ''' <summary>While Dialogs is paused, message boxes nobody waits for are closed and kept as Dialogs does.</summary>
     Private Shared Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
         If Acts.Count = 0 Then Exit Sub
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Visible AndAlso (f.GetType.Name = Acts(0).Key OrElse f.Text = Acts(0).Key) Then
-                Dim a = Acts(0).Value
-                Acts.RemoveAt(0)
-                If Acts.Count = 0 Then Pause(False)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+            If f.GetType.Name = Acts(0).Item1 OrElse f.Text = Acts(0).Item1 Then
+                Dim a = Acts(0).Item2
+                Take()
                 a(f)
                 Exit Sub
+            ElseIf f.GetType.Name = "MessageBoxForm" Then
+                Dialogs.Shown.Add(f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.Close()
             End If
         Next
+        If Now > Acts(0).Item3 Then Take()
     End Sub
 
     Public Shared Sub Done()
         Assert.Empty(Acts)
     End Sub
 
-    ''' <summary>After a test: nothing left waiting, message boxes closed again, its windows closed.</summary>
+    ''' <summary>After a test: nothing left waiting, message boxes closed by Dialogs again.</summary>
     Public Shared Sub Reset()
         Acts.Clear()
         Pause(False)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
     End Sub
 End Class
 

@@ -50,15 +50,32 @@ Public Class BririLioStartTests
                        End Sub)
     End Sub
 
-    ''' <summary>Runs frmMain's start for pusrCurrent up to its licence message, which stops it before End.</summary>
-    Private Shared Function StartToLicenceCheck() As String
+    ''' <summary>Runs frmMain's start for pusrCurrent up to its licence message (a throw there stops it before End): the business ID it left, and the message.</summary>
+    Private Shared Function StartToLicenceCheck(Optional ByVal Business As String = "") As String
         IO.File.WriteAllText(pstrApplicationFolder & "Elrotra.xml", "<BririLio><config><Registered>1</Registered></config></BririLio>")
         Dim intBusiness = pintElrotraBusinessID
-        Modal.On("Error(s) Logging On to Database", Sub(d) Throw New OperationCanceledException(CStr(d.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d))))
+        Dim d = CType(GetType(Dialogs).GetField("_tmr", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Timer)
+        Dim t As New Timer With {.Interval = 10}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If TypeOf f Is frmBusinessSelect Then
+                                       Dim lst = CType(Start.Control(f, "lstBusinesses"), ListBox)
+                                       lst.SelectedIndex = lst.FindStringExact(Business)
+                                       Start.Click(f, "btnOK")
+                                   ElseIf f.Text = "Error(s) Logging On to Database" Then
+                                       t.Stop()
+                                       f.Close()
+                                       Throw New OperationCanceledException(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                   End If
+                               Next
+                           End Sub
+        d.Stop()
+        t.Start()
         Try
-            Return Assert.Throws(Of OperationCanceledException)(Function() New frmMain()).Message
+            Dim strMessage = Assert.Throws(Of OperationCanceledException)(Function() New frmMain()).Message
+            Return pintElrotraBusinessID & ": " & strMessage
         Finally
-            Assert.True(pintElrotraBusinessID <= 0)
+            d.Start()
             pintElrotraBusinessID = intBusiness
         End Try
     End Function
@@ -88,7 +105,7 @@ Public Class BririLioStartTests
     <Fact>
     Public Sub TheStartEndsAtTheLicenceCheck()
         Start.Begin()
-        Assert.Contains("cannot locate your database", StartToLicenceCheck())
+        Assert.StartsWith("0: Unfortunately we cannot locate your database", StartToLicenceCheck())
     End Sub
 
     <Fact>
@@ -99,14 +116,9 @@ Public Class BririLioStartTests
         Dim g As New ElrotraGeneral
         g.ExecCommand("UPDATE tblBusinessMaster SET busExpiry = '2001-01-01' WHERE busFullName = 'Licence Dojo'")
         g.ExecCommand("INSERT INTO tblUserBusinessPermissions (ubpUserID, ubpBusinessID) VALUES (" & pusrCurrent.UserID & ", " & pintElrotraBusinessID & ")")
-        Modal.On("frmBusinessSelect", Sub(d)
-                                         Dim lst = CType(Start.Control(d, "lstBusinesses"), ListBox)
-                                         lst.SelectedIndex = lst.FindStringExact("Licence")
-                                         Start.Click(d, "btnOK")
-                                     End Sub)
-        Assert.Contains("cannot locate your database", StartToLicenceCheck())
+        Assert.StartsWith("0: Unfortunately", StartToLicenceCheck("Licence"))
         g.ExecCommand("DELETE FROM tblUserBusinessPermissions WHERE ubpUserID = " & pusrCurrent.UserID)
-        Assert.Contains("cannot locate your database", StartToLicenceCheck())
+        Assert.StartsWith("-1: Unfortunately", StartToLicenceCheck())
         pusrCurrent = usr
     End Sub
 

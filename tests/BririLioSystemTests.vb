@@ -112,6 +112,17 @@ Public Class BririLioSystemTests
         Assert.True(IO.File.Exists(IO.Path.Combine(strFtp, "BrownBelt.xml")))
     End Sub
 
+    <Fact>
+    Public Sub SetVersionStampsTheRunningBuild()
+        Start.Begin()
+        Using f = Open(Of frmToolsMenu)("btnTools")
+            Start.Click(f, "btnUpdateVersion")
+        End Using
+        Dim strVersion = Value("SELECT gluValue FROM tblGeneralLookup WHERE gluCode = 'Version' AND gluBusinessID = 0")
+        Assert.NotEqual("1.0.0", strVersion)
+        Assert.Contains("Success: Version updated to: " & strVersion, Dialogs.Shown)
+    End Sub
+
     Private Shared Function AutoProcessing() As frmAutoProcessing
         Using f = Open(Of frmToolsMenu)("btnTools")
             Start.Click(f, "btnRunAuto")
