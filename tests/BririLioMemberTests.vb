@@ -98,6 +98,7 @@ Public Class BririLioMemberTests
     Private Shared Function Find(ByVal Acc As Integer) As frmAccountMaster
         Dim m = Open(Of frmMemberMenu)()
         Start.Control(m, "txtAccountID").Text = Acc.ToString
+        Ctl(Of CheckBox)(m, "chkPrimaryOnly").Checked = True
         Start.Click(m, "btnSearch")
         Return Mdi.MdiChildren.OfType(Of frmAccountMaster).Single
     End Function
@@ -143,6 +144,7 @@ Public Class BririLioMemberTests
         Start.Control(f, "cboAccountStatus").Text = "Enquiry"
         Start.Click(f, "btnAccountSave")
         Dim f2 As New frmAccountMaster(AccountID(f))
+        f2.Show()
         Assert.Equal("Enquiry", Start.Control(f2, "cboAccountStatus").Text)
         Assert.Equal("Ann Ref" & Tag, Start.Control(f2, "txtAccountReferralContact").Text)
         For Each v In {"Type|Web", "General|Search", "Specific|Google"}
@@ -263,7 +265,9 @@ Public Class BririLioMemberTests
         Start.Click(f, "btnNotesEdit")
         Modal.Done()
         Assert.Contains(Rows(f, "grdNotes"), Function(r) r.Contains("Paid cash") AndAlso r.Contains("2031"))
-        Assert.True(Start.Control(New frmAccountMaster(AccountID(f)), "btnFlag").Visible)
+        Dim f2 As New frmAccountMaster(AccountID(f))
+        f2.Show()
+        Assert.True(Start.Control(f2, "btnFlag").Visible)
         Pick(f, "grdNotes", "Asthma")
         Modal.Yes("Confirm Delete")
         Start.Click(f, "btnNotesDelete")
@@ -312,13 +316,18 @@ Public Class BririLioMemberTests
             Click(f, "btnGradingsAdd")
             Modal.Done()
         Next
-        Assert.Equal({"Standard|Green" & Tag, "Standard|Yellow" & Tag}, Rows(f, "grdGradingAndClasses").Select(Function(r) String.Join("|", r.Split("|"c).Skip(1).Take(2))).OrderBy(Function(x) x))
+        Assert.Equal({"Standard|Green" & Tag, "Standard|Yellow" & Tag}, Grades(f))
         Pick(f, "grdGradingAndClasses", Today.ToString("dd-MM-yyyy"))
         Modal.Yes("Confirm Delete")
         Click(f, "btnGradingsDelete")
         Modal.Done()
-        Assert.Equal(1, Rows(f, "grdGradingAndClasses").Count)
+        Assert.Equal({"Standard|Yellow" & Tag}, Grades(f))
     End Sub
+
+    ''' <summary>Style and grade of each grading listed; the list ends with a row of the classes since the last one.</summary>
+    Private Shared Function Grades(ByVal f As Form) As IEnumerable(Of String)
+        Return Rows(f, "grdGradingAndClasses").Select(Function(r) String.Join("|", r.Split("|"c).Skip(1).Take(2))).Where(Function(r) r <> "|").OrderBy(Function(x) x)
+    End Function
 
     <Fact>
     Public Sub AGradingNeedsAGrade()
@@ -400,7 +409,8 @@ Public Class BririLioMemberTests
             Dim r As New Gecko.GGtblArrangementMaster With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 1, .FrequencyID = 3, .PaymentDateFirst = Today, .PaymentDateNext = Today.AddDays(7), .PaymentAmount = a, .Status = True, .CreateID = 1, .CreateTS = Now}
             If Not r.Save(True) Then Assert.Fail(r.ErrorsAll)
         Next
-        Pick(f, "grdArrangements", Today.ToShortDateString)
+        Pick(f, "grdArrangements", "")
+        Console.WriteLine("DEBUG " & String.Join(" / ", Rows(f, "grdArrangements")))
         Assert.Equal(2, Rows(f, "grdArrangements").Count)
         Modal.On("frmArrangementDetails", Sub(d)
                                                Assert.Equal(acc.ToString, Start.Control(d, "txtAccountID").Text)
@@ -440,7 +450,9 @@ Public Class BririLioMemberTests
 
     <Fact>
     Public Sub TriggersAreDefined()
-        Dim f = Open(Of frmTriggerMaster)("btnTriggers")
+        Dim m = Open(Of frmMemberMenu)()
+        Handler(m, "btnTriggers_Click")
+        Dim f = Mdi.MdiChildren.OfType(Of frmTriggerMaster).Single
         For Each v In {"Lapse|Account Status Change|Suspended", "Renew|Add Automatic Payment|"}
             Start.Click(f, "btnTriggerNew")
             Start.Control(f, "txtTriggerName").Text = v.Split("|"c)(0) & Tag

@@ -35,10 +35,11 @@ Public Class frmSourceMaint
     ''' </summary>
     Private Sub LoadSource(ByRef DG As DataGridView, ByVal ParentID As Integer)
         ' Load the Source Column with all the values currently defined in the tblSource
+        ' Disabled first: under Mono this repaints at once, which fails while the columns are cleared.
+        DG.Enabled = False
         DG.DataSource = Nothing
         DG.Columns.Clear()
         DG.AutoGenerateColumns = False
-        DG.Enabled = False
 
         ' During construction only level 1 (ParentID 0) loads. A child grid asked for then is left
         ' with no columns and disabled.
