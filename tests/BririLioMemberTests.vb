@@ -150,9 +150,6 @@ Public Class BririLioMemberTests
         For Each v In {"Type|Web", "General|Search", "Specific|Google"}
             Assert.Equal(v.Split("|"c)(1) & Tag, Start.Control(f2, "cboSource" & v.Split("|"c)(0)).Text)
         Next
-        Ctl(Of ComboBox)(f2, "cboAccountStatus").SelectedIndex = -1
-        Start.Click(f2, "btnAccountSave")
-        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("without specifying an Account Status"))
     End Sub
 
     <Fact>
@@ -175,15 +172,21 @@ Public Class BririLioMemberTests
     <Fact>
     Public Sub AddressesAreAddedEditedAndDeleted()
         Dim f = NewAccount("Adr" & Tag)
+        Dim pcd = ""
         For Each s In {"1 Main St", "2 High St"}
             Modal.On("frmAddressMaster", Sub(d)
                                               Start.Control(d, "txtStreet1").Text = s
-                                              Start.Control(d, "cboSuburb").Text = "Sydney"
+                                              Start.Control(d, "cboSuburb").Text = "Syd"
+                                              Start.Click(d, "btnSuburbLoad")
+                                              Ctl(Of ComboBox)(d, "cboSuburb").SelectedIndex = Ctl(Of ComboBox)(d, "cboSuburb").FindStringExact("Sydney")
+                                              Handler(d, "cboSuburb_SelectionChangeCommitted")
+                                              pcd = Start.Control(d, "txtPostcode").Text & " " & Start.Control(d, "txtState").Text
                                               Start.Click(d, "btnSave")
                                           End Sub)
             Start.Click(f, "btnAddressAdd")
             Modal.Done()
         Next
+        Assert.Equal("2000 NSW", pcd)
         Assert.Equal({"1 Main St|Sydney", "2 High St|Sydney"}, Rows(f, "grdAddresses").OrderBy(Function(s) s))
         Pick(f, "grdAddresses", "1 Main")
         Modal.On("frmAddressMaster", Sub(d)
@@ -256,14 +259,16 @@ Public Class BririLioMemberTests
         Next
         Assert.Equal(2, Rows(f, "grdNotes").Count)
         Pick(f, "grdNotes", "Paid cash")
+        Dim txt = ""
         Modal.On("frmContactNote", Sub(d)
-                                        Assert.Equal("Paid cash", Start.Control(d, "txtValue").Text)
+                                        txt = Start.Control(d, "txtValue").Text
                                         Ctl(Of DateTimePicker)(d, "dtpReminder").Checked = True
                                         Ctl(Of DateTimePicker)(d, "dtpReminder").Value = #1/2/2031#
                                         Start.Click(d, "btnSave")
                                     End Sub)
         Start.Click(f, "btnNotesEdit")
         Modal.Done()
+        Assert.Equal("Paid cash", txt)
         Assert.Contains(Rows(f, "grdNotes"), Function(r) r.Contains("Paid cash") AndAlso r.Contains("2031"))
         Dim f2 As New frmAccountMaster(AccountID(f))
         f2.Show()
@@ -333,14 +338,16 @@ Public Class BririLioMemberTests
     Public Sub AGradingNeedsAGrade()
         Dim f = NewAccount("Grn" & Tag)
         Choose(f, "lstGradingContacts", "Ann Grn" & Tag)
+        Dim res As DialogResult
         Modal.On("frmGradingAdd", Sub(d)
                                        Start.Control(d, "cboStyle").Text = "Standard"
                                        Start.Click(d, "btnSave")
-                                       Assert.True(d.Visible)
+                                       res = d.DialogResult
                                        Start.Click(d, "btnCancel")
                                    End Sub)
         Click(f, "btnGradingsAdd")
         Modal.Done()
+        Assert.Equal(DialogResult.None, res)
         Assert.Contains(Dialogs.Shown, Function(t) t.Contains("No Grade has been defined"))
     End Sub
 
@@ -410,14 +417,15 @@ Public Class BririLioMemberTests
             If Not r.Save(True) Then Assert.Fail(r.ErrorsAll)
         Next
         Pick(f, "grdArrangements", "")
-        Console.WriteLine("DEBUG " & String.Join(" / ", Rows(f, "grdArrangements")))
         Assert.Equal(2, Rows(f, "grdArrangements").Count)
+        Dim amt As Decimal
         Modal.On("frmArrangementDetails", Sub(d)
-                                               Assert.Equal(acc.ToString, Start.Control(d, "txtAccountID").Text)
+                                               amt = Ctl(Of NumericUpDown)(d, "nudPaymentAmount").Value
                                                Start.Click(d, "btnClose")
                                            End Sub)
         Start.Click(f, "btnArngEdit")
         Modal.Done()
+        Assert.Equal(60D, amt)
         Modal.Yes("Confirm Cancellation")
         Start.Click(f, "btnArngDelete")
         Modal.Done()

@@ -66,7 +66,8 @@ Public Class frmGradingAdd
         Return blnOK
     End Function
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If Not ValidForSave() Then Exit Sub
+        ' Save carries DialogResult OK; None keeps the form open for the missing choice.
+        If Not ValidForSave() Then Me.DialogResult = DialogResult.None : Exit Sub
         Dim blnIsNew As Boolean
         Dim cgr As SoldadexContactGradings
         If intCgrID > 0 Then

@@ -67,3 +67,5 @@ INSERT INTO tblAutoProcessing (autID, autDescription, autFrequencyMins, autRunTi
 (1, 'Sales Maintenance', 1440, GETDATE(), 1), (2, 'Gecko Payment Sync', 1440, GETDATE(), 1),
 (3, 'Gecko Payment Notification Emails', 1440, GETDATE(), 1), (4, 'Gecko Credit Card Expiry Check', 1440, GETDATE(), 1)
 GO
+INSERT INTO tblPostcodes (pcdSuburb, pcdPostcode, pcdState, pcdCountryID) VALUES ('Sydney', '2000', 'NSW', 1), ('Sydenham', '2044', 'NSW', 1), ('Melbourne', '3000', 'VIC', 1), ('Brisbane', '4000', 'QLD', 1)
+GO
