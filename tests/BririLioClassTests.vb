@@ -59,6 +59,7 @@ Public Class BririLioClassTests
     <Fact>
     Public Sub ClassTypeAndTimetableSlotAreAddedThroughTheMaintenanceScreen()
         Start.Begin()
+        For Each o In Application.OpenForms.Cast(Of Form).ToList : o.Close() : Next
         Dim m As New frmClassMenu
         m.Show()
         Start.Click(m, "btnClassMenu")

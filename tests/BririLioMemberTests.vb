@@ -153,10 +153,26 @@ Public Class BririLioMemberTests
     End Sub
 
     <Fact>
+    Public Sub AnAccountSavedBeforeItsContactsKeepsItsNumber()
+        Dim f = Open(Of frmAccountMaster)("btnNew")
+        Start.Control(f, "txtAccountName").Text = "The Hall" & Tag
+        Start.Click(f, "btnAccountSave")
+        Dim acc = AccountID(f)
+        SaveContact(f, "Cy", "Hall" & Tag, "Primary Contact")
+        Assert.Equal(acc, AccountID(f))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM tblAccountMaster WHERE accAccountName = 'The Hall" & Tag & "'")))
+        Assert.Equal(Today.ToShortDateString, Start.Control(New frmAccountMaster(acc), "txtAccountSince").Text)
+    End Sub
+
+    <Fact>
     Public Sub ContactIsEditedAndDeletedSoftly()
         Dim f = NewAccount("Edit" & Tag)
         Pick(f, "grdContacts", "Bob")
+        Start.Control(f, "cboContactTitle").Text = "Master"
+        Start.Click(f, "btnContactSave")
+        Pick(f, "grdContacts", "Bob")
         Assert.Equal("Bob", Start.Control(f, "txtContactFirstname").Text)
+        Assert.Equal("Master", Start.Control(f, "cboContactTitle").Text)
         Assert.Equal("Child", Start.Control(f, "cboContactRelationship").Text)
         Start.Control(f, "txtContactFirstname").Text = "Rob"
         Start.Click(f, "btnContactSave")
@@ -435,8 +451,10 @@ Public Class BririLioMemberTests
     <Fact>
     Public Sub SalesAreListedDeactivatedAndDeleted()
         Dim f = NewAccount("Sal" & Tag)
+        Dim rng As New Gecko.GGtblArrangementMaster With {.BusinessID = pintGeckoBusinessID, .AccountID = AccountID(f), .TypeID = 1, .FrequencyID = 3, .PaymentDateFirst = Today, .PaymentDateNext = Today, .PaymentAmount = 110, .Status = True, .CreateID = 1, .CreateTS = Now}
+        If Not rng.Save(True) Then Assert.Fail(rng.ErrorsAll)
         For Each d In {"Term 1", "Term 2"}
-            Dim h As New SoldadexSalesHeader With {.BusinessID = pintElrotraBusinessID, .AccountID = AccountID(f), .SaleDate = Today, .Description = d, .Active = True, .Status = True, .CreateID = 1, .CreateTS = Now}
+            Dim h As New SoldadexSalesHeader With {.BusinessID = pintElrotraBusinessID, .AccountID = AccountID(f), .SaleDate = Today, .Description = d, .Active = True, .Status = True, .GeckoArrangementID = If(d = "Term 1", rng.RngID, 0), .CreateID = 1, .CreateTS = Now}
             Assert.True(h.Save)
             Assert.True(New SoldadexSalesLines With {.SalesHeaderID = h.slhID, .LineNumber = 1, .ItemID = 0, .StartDate = Today, .PriceBase = 100, .PriceTax = 10, .Status = True, .CreateID = 1, .CreateTS = Now}.Save)
         Next
@@ -444,7 +462,10 @@ Public Class BririLioMemberTests
         Assert.Equal({"Term 1|$110.00|$0.00|$110.00|0|Yes", "Term 2|$110.00|$0.00|$110.00|0|Yes"}, Rows(f, "grdSales").Select(Function(r) r.Substring(r.IndexOf("|") + 1)).OrderBy(Function(x) x))
         Assert.Equal("$220.00", Start.Control(f, "lblSummTotalBalance").Text)
         Pick(f, "grdSales", "Term 1")
+        Modal.Yes("Cancel Arrangement Too?")
         Click(f, "btnSaleInactivate")
+        Modal.Done()
+        Assert.False(New Gecko.GGtblArrangementMaster(pintGeckoBusinessID, rng.RngID).Status)
         Assert.Contains(Rows(f, "grdSales"), Function(r) r.Contains("Term 1") AndAlso r.EndsWith("|No"))
         Pick(f, "grdSales", "Term 2")
         Modal.Yes("Confirm Delete")

@@ -431,6 +431,7 @@ Partial Public Class frmAccountMaster
         With objAcct
             If .Save() Then
                 Me.lblStatusBar.Text = "Save of account was successful"
+                Me.intThisAccountID = .AccountID
                 Me.txtAccountID.Text = .AccountID.ToString
             Else
                 MessageBox.Show(.ErrorsAll, "Save of Account Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -25,9 +25,10 @@ Partial Public Class frmAccountMaster
                     .AccountName = Me.cboContactTitle.Text & " " & Me.txtContactFirstname.Text & " " & Me.txtContactLastname.Text
                     ' Written back so the screen shows the name that will be stored.
                     Me.txtAccountName.Text = .AccountName
-                    .CreateID = pusrCurrent.UserID
-                    .CreateTS = Now()
                 End If
+                .AccountName = Me.txtAccountName.Text
+                .CreateID = pusrCurrent.UserID
+                .CreateTS = Now()
             End With
         Else
             acm = New SoldadexAccountMaster(pintElrotraBusinessID, Me.intThisAccountID)
