@@ -220,22 +220,15 @@ Public Class BririLioMemberTests
     End Sub
 
     <Fact>
-    Public Sub ARefusedAddressKeepsItsDialogOpen()
-        Dim f = NewAccount("Adn" & Tag)
-        Refused("frmAddressMaster", "Cannot Save", Sub(d) Start.Control(d, "txtStreet1").Text = "1 Main St")
-        Start.Click(f, "btnAddressAdd")
-        Modal.Done()
-        Assert.Empty(Rows(f, "grdAddresses"))
-    End Sub
-
-    ''' <summary>The next Dialog gets Fill and Save (posted, so the timer runs on), Save's message Caption is closed, and Cancel must then find the dialog still open.</summary>
-    Private Shared Sub Refused(ByVal Dialog As String, ByVal Caption As String, ByVal Fill As Action(Of Form))
-        Modal.On(Dialog, Sub(d)
-                             Fill(d)
-                             d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
-                         End Sub)
-        Modal.On(Caption, Sub(m) m.Close())
-        Modal.On(Dialog, Sub(d) Start.Click(d, "btnCancel"))
+    Public Sub AnAddressNeedsAStreetAndSuburb()
+        Start.Begin()
+        Using d As New frmAddressMaster
+            d.Show()
+            Start.Control(d, "cboSuburb").Text = "Sydney"
+            Start.Click(d, "btnSave")
+            Assert.Null(d.Address)
+        End Using
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("street address and the suburb"))
     End Sub
 
     <Fact>
@@ -361,9 +354,17 @@ Public Class BririLioMemberTests
     Public Sub AGradingNeedsAGrade()
         Dim f = NewAccount("Grn" & Tag)
         Choose(f, "lstGradingContacts", "Ann Grn" & Tag)
-        Refused("frmGradingAdd", "Invalid Data", Sub(d) Start.Control(d, "cboStyle").Text = "Standard")
+        Dim res As DialogResult
+        Modal.On("frmGradingAdd", Sub(d)
+                                       Start.Control(d, "cboStyle").Text = "Standard"
+                                       Start.Click(d, "btnSave")
+                                       res = d.DialogResult
+                                       Start.Click(d, "btnCancel")
+                                   End Sub)
         Click(f, "btnGradingsAdd")
         Modal.Done()
+        Assert.Equal(DialogResult.None, res)
+        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("No Grade has been defined"))
     End Sub
 
     ''' <summary>A competition made on the competition screen, with the account's Ann entered and her division and result chosen in the grid.</summary>

@@ -66,7 +66,8 @@ Public Class frmGradingAdd
         Return blnOK
     End Function
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If Not ValidForSave() Then Exit Sub
+        ' Save carries DialogResult OK; None keeps the form open for the missing choice.
+        If Not ValidForSave() Then Me.DialogResult = DialogResult.None : Exit Sub
         Dim blnIsNew As Boolean
         Dim cgr As SoldadexContactGradings
         If intCgrID > 0 Then
@@ -91,9 +92,8 @@ Public Class frmGradingAdd
             .GradeID = cboGrading.SelectedValue
             .DateGraded = dtpGradedAt.Value
         End With
-        ' OK closes the dialog here, not on the button: Mono would close it before a refused save.
         If cgr.Save() Then
-            Me.DialogResult = DialogResult.OK
+            Me.Close()
         Else
             MessageBox.Show(cgr.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
