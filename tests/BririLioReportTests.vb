@@ -52,7 +52,7 @@ Public Class BririLioReportTests
         Next
         Dim grd = Add("INSERT INTO tblGradeMaster (grdBusinessID, grdStyleID, grdName, grdSort, grdStatus) VALUES (" & B & ",1,'Belt" & Tag & "',1,1)", "tblGradeMaster", "grdID")
         X("INSERT INTO tblContactGradings (cgrContactID, cgrGradeID, cgrDate, cgrStatus) VALUES (" & D("acc0") & "," & grd & "," & Q(-10) & ",1)")
-        Dim cmp = Add("INSERT INTO tblCompetitionMaster (cmpBusinessID, cmpName, cmpDateStart, cmpStatus) VALUES (" & B & ",'Cup" & Tag & "'," & Q(-5) & ",1)", "tblCompetitionMaster", "cmpID")
+        Dim cmp = Add("INSERT INTO tblCompetitionMaster (cmpBusinessID, cmpName, cmpDescription, cmpDateStart, cmpStatus) VALUES (" & B & ",'Cup" & Tag & "',''," & Q(-5) & ",1)", "tblCompetitionMaster", "cmpID")
         X("INSERT INTO tblCompetitors (cptCompetitionID, cptContactID, cptDivisionID, cptResultID, cptStatus) VALUES (" & cmp & "," & D("acc0") & ",1,1,1)")
         X("INSERT INTO tblContactNote (cnnContactID, cnnTypeID, cnnText, cnnStatus, cnnCreateTS) VALUES (" & D("acc0") & ",1,'Note" & Tag & "',1," & Q(-2) & ")")
         Dim itm As New SoldadexItemMaster With {.BusinessID = pintElrotraBusinessID, .Name = "Item" & Tag, .ValidMonths = 1, .PriceBase = 100, .PriceTax = 10, .Status = True, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
