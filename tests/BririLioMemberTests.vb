@@ -220,15 +220,17 @@ Public Class BririLioMemberTests
     End Sub
 
     <Fact>
-    Public Sub AnAddressNeedsAStreetAndSuburb()
-        Start.Begin()
-        Using d As New frmAddressMaster
-            d.Show()
-            Start.Control(d, "cboSuburb").Text = "Sydney"
-            Start.Click(d, "btnSave")
-            Assert.Null(d.Address)
-        End Using
-        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("street address and the suburb"))
+    Public Sub ARefusedAddressKeepsItsDialogOpen()
+        Dim f = NewAccount("Adn" & Tag)
+        Modal.On("frmAddressMaster", Sub(d)
+                                         Start.Control(d, "txtStreet1").Text = "1 Main St"
+                                         d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
+                                     End Sub)
+        Modal.On("Cannot Save", Sub(m) m.Close())
+        Modal.On("frmAddressMaster", Sub(d) Start.Click(d, "btnCancel"))
+        Start.Click(f, "btnAddressAdd")
+        Modal.Done()
+        Assert.Empty(Rows(f, "grdAddresses"))
     End Sub
 
     <Fact>

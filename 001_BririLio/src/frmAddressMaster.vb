@@ -63,7 +63,6 @@ Public Class frmAddressMaster
 
         If txtStreet1.Text.Trim.Length = 0 Or cboSuburb.Text.Trim.Length = 0 Then
             MessageBox.Show("Please enter the street address and the suburb.", "Cannot Save", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.DialogResult = DialogResult.None
             Exit Sub
         End If
 
@@ -84,11 +83,12 @@ Public Class frmAddressMaster
         End With
 
         ' The caller links a new address to the primary contact through Address once this returns OK.
+        ' Only a saved address closes the dialog; Mono closes a modal form as soon as a button sets its result.
         If adr.Save Then
             Address = adr
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show(adr.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.DialogResult = DialogResult.None
         End If
     End Sub
 

@@ -45,10 +45,7 @@ Public Class frmClassTime
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim cti As SoldadexClassTimes
 
-        If Not ValidateForSave() Then
-            Me.DialogResult = DialogResult.None
-            Exit Sub
-        End If
+        If Not ValidateForSave() Then Exit Sub
 
         If intClassTimeID > 0 Then
             cti = New SoldadexClassTimes(intClassTimeID)
@@ -65,9 +62,11 @@ Public Class frmClassTime
             If IsNothing(cboInstructor.SelectedValue) Then .InstructorID = 0 Else .InstructorID = CInt(cboInstructor.SelectedValue)
         End With
 
-        If Not cti.Save Then
+        ' Only a saved time closes the dialog; Mono closes a modal form as soon as a button sets its result.
+        If cti.Save Then
+            Me.DialogResult = DialogResult.OK
+        Else
             MessageBox.Show(cti.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.DialogResult = DialogResult.None
         End If
     End Sub
 
