@@ -356,17 +356,14 @@ Public Class BririLioMemberTests
     Public Sub AGradingNeedsAGrade()
         Dim f = NewAccount("Grn" & Tag)
         Choose(f, "lstGradingContacts", "Ann Grn" & Tag)
-        Dim res As DialogResult
         Modal.On("frmGradingAdd", Sub(d)
                                        Start.Control(d, "cboStyle").Text = "Standard"
-                                       Start.Click(d, "btnSave")
-                                       res = d.DialogResult
-                                       Start.Click(d, "btnCancel")
+                                       d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
                                    End Sub)
+        Modal.On("Invalid Data", Sub(m) m.Close())
+        Modal.On("frmGradingAdd", Sub(d) Start.Click(d, "btnCancel"))
         Click(f, "btnGradingsAdd")
         Modal.Done()
-        Assert.Equal(DialogResult.None, res)
-        Assert.Contains(Dialogs.Shown, Function(t) t.Contains("No Grade has been defined"))
     End Sub
 
     ''' <summary>A competition made on the competition screen, with the account's Ann entered and her division and result chosen in the grid.</summary>

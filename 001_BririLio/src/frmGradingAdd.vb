@@ -66,8 +66,7 @@ Public Class frmGradingAdd
         Return blnOK
     End Function
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        ' Save carries DialogResult OK; None keeps the form open for the missing choice.
-        If Not ValidForSave() Then Me.DialogResult = DialogResult.None : Exit Sub
+        If Not ValidForSave() Then Exit Sub
         Dim blnIsNew As Boolean
         Dim cgr As SoldadexContactGradings
         If intCgrID > 0 Then
@@ -92,8 +91,9 @@ Public Class frmGradingAdd
             .GradeID = cboGrading.SelectedValue
             .DateGraded = dtpGradedAt.Value
         End With
+        ' Only a saved grading closes the dialog; Mono closes a modal form as soon as a button sets its result.
         If cgr.Save() Then
-            Me.Close()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show(cgr.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
