@@ -214,6 +214,7 @@ Public Class GeckoAccountTests
             Assert.Equal("0 3 25", String.Join(" ", r.TypeID, r.FrequencyID, r.PaymentAmount))
             Assert.Equal(Today.AddDays(3), r.PaymentDateNext)
             Assert.Equal(2, New GGtblAccountMaster(acc).AccountStatusID)
+            Assert.Equal(2, C(f, "cboAccountStatus").SelectedValue)
             Dim t As String = ""
             Answer(Sub() Click(f, "btnArngEdit"), Sub(a)
                 t = C(a, "cboArngType").Text
@@ -322,6 +323,16 @@ Public Class GeckoAccountTests
     End Sub
 
     <Fact>
+    Public Sub CardExpiryEmailGoesToTheArrangementsAddress()
+        Begin()
+        Using b As New frmBankAccount(1, 910070, New GGtblArrangementMaster(1, Arrangement(910070, Today)).BankAccountID)
+            b.Show()
+            Click(b, "btnSendExpiryEmail")
+        End Using
+        Assert.True(Threading.SpinWait.SpinUntil(Function() IO.File.ReadAllText(Environment.GetEnvironmentVariable("SMTP_LOG")).Contains("kim910070"), 5000))
+    End Sub
+
+    <Fact>
     Public Sub ReversalDatedInTheFutureIsRefused()
         Begin()
         Dim id = Arrangement(910031, Today)
@@ -349,6 +360,7 @@ Public Class GeckoAccountTests
             C(f, "radTypesAll").Checked = True
             Dim g As DataGridView = C(f, "grdPayments")
             Dim r = Row(g, "rngID", id)
+            Assert.True(g.Columns("btnTakePayment").Width > 40)
             Answer(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r.Index)}), Sub(p) Click(p, "btnSave"))
             Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow), Function(x) CInt(x.Cells("rngID").Value) = id)
         End Using

@@ -125,11 +125,21 @@ Public Class clsEmail
     Public Function SendEmail_CreditCardExpiry(ByVal BankAccountID As Integer) As Boolean
         Dim blnReturn As Boolean = True
 
-        Dim dt As DataTable
+        Dim dt As New DataTable
         Dim clsSP As New clsGeckoStoredProcedures
         Dim strTemplate As String = ""
+        Dim g As New GeckoGeneral, con As SqlClient.SqlConnection
+        If g.ConnectToDatabase(con) Then
+            Dim cmd As New SqlClient.SqlCommand("SELECT TOP 1 rngID, rngEmailTo, rngEmailAddress, busFullName, busEmailNotifications FROM tblArrangementMaster JOIN tblBusinessMaster ON busID = rngBusinessID WHERE rngBankAccountID = @BankAccountID ORDER BY rngStatus DESC, rngID DESC", con)
+            cmd.Parameters.AddWithValue("@BankAccountID", BankAccountID)
+            Call New SqlClient.SqlDataAdapter(cmd).Fill(dt)
+            con.Close()
+        End If
         If clsSP.CorrespondenceMasterGetText(strTemplate, GeckoGeneral.EmailType.CreditCardExpiry) = False Then
             AddToErrors("CorrespondenceMasterGetText" & Environment.NewLine & clsSP.ErrorsAll)
+            blnReturn = False
+        ElseIf dt.Rows.Count = 0 Then
+            AddToErrors("No arrangement uses this bank account" & Environment.NewLine & g.ErrorsAll)
             blnReturn = False
         Else
             Dim dtr As DataRow = dt.Rows(0)
@@ -168,9 +178,6 @@ Public Class clsEmail
                 AddToErrors(ex.Message)
             End Try
             Message.Dispose()
-
-            AddToErrors("No data returned from proc TransactionDetailsForReversal")
-            blnReturn = False
         End If
 
 

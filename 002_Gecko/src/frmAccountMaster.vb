@@ -976,6 +976,7 @@ Public Class frmAccountMaster
             Me.Cursor = Cursors.WaitCursor
             ' The list is reloaded whatever the dialog returns.
             LoadArrangements()
+            cboAccountStatus.SelectedValue = New GGtblAccountMaster(intThisAccountID).AccountStatusID
             Me.Cursor = Cursors.Default
         End If
 
@@ -1136,6 +1137,7 @@ Public Class frmAccountMaster
         f.ShowDialog()
         Me.Cursor = Cursors.WaitCursor
         LoadArrangements()
+        cboAccountStatus.SelectedValue = New GGtblAccountMaster(intThisAccountID).AccountStatusID
         Me.Cursor = Cursors.Default
 
     End Sub

@@ -241,6 +241,7 @@ Public Class frmBankAccount
             Dim objeClass As New clsEmail
 
             If objeClass.SendEmail_CreditCardExpiry(intBankAccountID) = False Then
+                MessageBox.Show(objeClass.ErrorsAll, "Error(s) Sending Email", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Else
             MessageBox.Show("Must Save Bank Account First", "Cannont Send Email", MessageBoxButtons.OK, MessageBoxIcon.Information)

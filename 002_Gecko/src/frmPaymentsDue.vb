@@ -130,12 +130,12 @@ Public Class frmPaymentsDue
         Me.grdPayments.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         '-Take Payment
         colButton = New DataGridViewButtonColumn
-        Me.grdPayments.Columns.Add(colButton)
         colButton.HeaderText = "Take Payment"
         colButton.Text = "Take Payment"
         colButton.Name = "btnTakePayment"
         ' Every row's button shows the column text rather than a bound value.
         colButton.UseColumnTextForButtonValue = True
+        Me.grdPayments.Columns.Add(colButton)
 
     End Sub
 
