@@ -127,6 +127,7 @@ Public Class BririLioReportTests
             Ctl(Of TextBox)(f, "txtDescription").Text = "Set" & Tag
             Check(Ctl(Of CheckedListBox)(f, "lstParm007ClassTypes"), "ctpID", d("type"))
             Start.Click(f, "btnSave")
+            Assert.Equal("", Ctl(Of TextBox)(f, "txtDescription").Text)
             Dim g = Ctl(Of ListBox)(f, "lstParamGroups"), c = Ctl(Of CheckedListBox)(f, "lstParm007ClassTypes")
             For i As Integer = 0 To c.Items.Count - 1
                 c.SetItemChecked(i, False)

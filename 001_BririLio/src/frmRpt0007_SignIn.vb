@@ -23,9 +23,9 @@ Public Class frmRpt0007_SignIn
             "AND rpgStatus = 1 ORDER BY rpgName;"
 
         If db.GetDataTable(strSql, dt) Then
-            Me.lstParamGroups.DataSource = dt
             Me.lstParamGroups.ValueMember = "rpgID"
             Me.lstParamGroups.DisplayMember = "rpgName"
+            Me.lstParamGroups.DataSource = dt
             Me.lstParamGroups.SelectedItem = Nothing
         Else
             MessageBox.Show(db.ErrorsAll, "Getting Report Types", MessageBoxButtons.OK, MessageBoxIcon.Error)
