@@ -288,7 +288,6 @@ Public Class BririLioSalesTests
         Modal.Yes("Arrangement Required")
         Modal.On("frmArrangementDetails", Sub(d)
                                                Ctl(Of ComboBox)(d, "cboArngType").SelectedValue = 2
-                                               Ctl(Of ComboBox)(d, "cboArngFrequency").Text = "Monthly"
                                                Ctl(Of ComboBox)(d, "cboBankAccount").SelectedIndex = 0
                                                Start.Click(d, "btnSave")
                                            End Sub)
@@ -296,6 +295,7 @@ Public Class BririLioSalesTests
         Modal.Done()
         Dim rng = New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(s1)).GeckoArrangementID
         Assert.True(rng > 0)
+        Assert.Equal(CStr(rng), Start.Control(s1, "lblArrangementActive").Tag) ' Sync needs it at once
         Dim a As New Gecko.GGtblArrangementMaster(pintGeckoBusinessID, rng)
         Assert.Equal(110, a.PaymentAmount)
         Assert.Equal(CInt(Gecko.GeckoGeneral.PaymentFrequency.Monthly), a.FrequencyID)
@@ -315,6 +315,7 @@ Public Class BririLioSalesTests
         GetType(Label).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Start.Control(s2, "lblArrangementActive"), {EventArgs.Empty})
         Modal.Done()
         Assert.Equal(-1, New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(s2)).GeckoArrangementID)
+        Assert.Equal("", Start.Control(s2, "lblArrangementActive").Tag)
     End Sub
 
     <Fact>

@@ -10,6 +10,9 @@ Public Class Dialogs
 
     Public Shared Sub Start()
         Shown.Clear()
+        ' libgdiplus is not thread-safe: the fonts of earlier tests' forms are finalized here, while no form draws.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         If tmr Is Nothing Then
             tmr = New Timer With {.Interval = 100}
             tmr.Start()

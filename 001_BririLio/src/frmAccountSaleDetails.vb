@@ -454,6 +454,7 @@ Public Class frmAccountSaleDetails
                         soldadexSH.GeckoArrangementID = g.ArrangementID
                         If soldadexSH.Save Then
                             lblArrangementActive.BackColor = colArngActive
+                            lblArrangementActive.Tag = soldadexSH.GeckoArrangementID.ToString
                         End If
                     Else
                         lblArrangementActive.BackColor = colArngError
@@ -1567,6 +1568,7 @@ Public Class frmAccountSaleDetails
             soldadexSH.GeckoArrangementID = (-1)
             If soldadexSH.Save Then
                 lblArrangementActive.BackColor = colArngError
+                lblArrangementActive.Tag = ""
             End If
         End If
     End Sub

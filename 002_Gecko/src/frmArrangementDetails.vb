@@ -61,7 +61,7 @@ Public Class frmArrangementDetails
             Case GeckoGeneral.PaymentFrequency.Unknown
                 cboArngFrequency.SelectedItem = Nothing
             Case Else
-                cboArngFrequency.SelectedValue = PaymentFrequency
+                cboArngFrequency.SelectedValue = CInt(PaymentFrequency)
         End Select
 
         txtEmailTo.Text = ContactName
