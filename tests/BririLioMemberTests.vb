@@ -222,15 +222,20 @@ Public Class BririLioMemberTests
     <Fact>
     Public Sub ARefusedAddressKeepsItsDialogOpen()
         Dim f = NewAccount("Adn" & Tag)
-        Modal.On("frmAddressMaster", Sub(d)
-                                         Start.Control(d, "txtStreet1").Text = "1 Main St"
-                                         d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
-                                     End Sub)
-        Modal.On("Cannot Save", Sub(m) m.Close())
-        Modal.On("frmAddressMaster", Sub(d) Start.Click(d, "btnCancel"))
+        Refused("frmAddressMaster", "Cannot Save", Sub(d) Start.Control(d, "txtStreet1").Text = "1 Main St")
         Start.Click(f, "btnAddressAdd")
         Modal.Done()
         Assert.Empty(Rows(f, "grdAddresses"))
+    End Sub
+
+    ''' <summary>The next Dialog gets Fill and Save (posted, so the timer runs on), Save's message Caption is closed, and Cancel must then find the dialog still open.</summary>
+    Private Shared Sub Refused(ByVal Dialog As String, ByVal Caption As String, ByVal Fill As Action(Of Form))
+        Modal.On(Dialog, Sub(d)
+                             Fill(d)
+                             d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
+                         End Sub)
+        Modal.On(Caption, Sub(m) m.Close())
+        Modal.On(Dialog, Sub(d) Start.Click(d, "btnCancel"))
     End Sub
 
     <Fact>
@@ -356,12 +361,7 @@ Public Class BririLioMemberTests
     Public Sub AGradingNeedsAGrade()
         Dim f = NewAccount("Grn" & Tag)
         Choose(f, "lstGradingContacts", "Ann Grn" & Tag)
-        Modal.On("frmGradingAdd", Sub(d)
-                                       Start.Control(d, "cboStyle").Text = "Standard"
-                                       d.BeginInvoke(New Action(Sub() Start.Click(d, "btnSave")))
-                                   End Sub)
-        Modal.On("Invalid Data", Sub(m) m.Close())
-        Modal.On("frmGradingAdd", Sub(d) Start.Click(d, "btnCancel"))
+        Refused("frmGradingAdd", "Invalid Data", Sub(d) Start.Control(d, "cboStyle").Text = "Standard")
         Click(f, "btnGradingsAdd")
         Modal.Done()
     End Sub

@@ -274,12 +274,17 @@ Public Class BririLioSalesTests
         Assert.Equal(-165, New SoldadexSalesHeader(pintElrotraBusinessID, sh).SaleBalance)
     End Sub
 
+    ''' <summary>A savings account of the account's in Gecko, for its arrangements.</summary>
+    Private Shared Function BankAccount(ByVal Acc As Integer, ByVal Name As String, ByVal Number As String) As Gecko.GGtblBankAccount
+        BankAccount = New Gecko.GGtblBankAccount With {.BusinessID = pintGeckoBusinessID, .AccountID = Acc, .TypeID = 0, .AccountName = Name, .Number1 = "062000", .Number2 = Number, .Status = 1}
+        Assert.True(BankAccount.Save)
+    End Function
+
     <Fact>
     Public Sub SalesLinkToANewOrAnExistingArrangementAndUnlink()
         Start.Begin()
         Dim acc = NewAccount("Arr" & Tag)
-        Dim b As New Gecko.GGtblBankAccount With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 0, .AccountName = "Ann", .Number1 = "062000", .Number2 = "12345678", .Status = 1}
-        Assert.True(b.Save)
+        BankAccount(acc, "Ann", "12345678")
         ' An item that needs an arrangement offers one as it is added.
         NewItem("Arr " & Tag, 100, False, 1)
         Dim s1 As New frmAccountSaleDetails(acc)
@@ -322,8 +327,7 @@ Public Class BririLioSalesTests
     Public Sub AGeckoPaymentTakenFromToolsReplacesTheSalePaymentsOnSync()
         Start.Begin()
         Dim acc = NewAccount("Dd" & Tag)
-        Dim b As New Gecko.GGtblBankAccount With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 0, .AccountName = "Ann Dd", .Number1 = "062000", .Number2 = "87654321", .Status = 1}
-        Assert.True(b.Save)
+        Dim b = BankAccount(acc, "Ann Dd", "87654321")
         Dim a As New Gecko.GGtblArrangementMaster With {.BusinessID = pintGeckoBusinessID, .AccountID = acc, .TypeID = 2, .FrequencyID = 4, .BankAccountID = b.BacID, .PaymentDateFirst = Today, .PaymentDateNext = Today, .PaymentAmount = 110, .Status = True, .CreateID = 1, .CreateTS = Now}
         Assert.True(a.Save(True))
         Dim sh As New SoldadexSalesHeader(pintElrotraBusinessID, SaleID(PaidSale("Dd " & Tag, acc)))
