@@ -21,5 +21,7 @@ pids="$pids $!"
 pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT
 for i in $(seq 100); do grep -q listening data/sqlserver.log && break; sleep 0.2; done
-export MONO_IOMAP=all LANG=en_AU.UTF-8  # the Australian desktop the programs were made for: $ amounts, GST
+# en-NZ gives the $ amounts and dates of the Australian desktop the programs were made for; Mono's en-AU
+# writes "Dec." for MMM, which they put into SQL dates.
+export MONO_IOMAP=all LANG=en_NZ.UTF-8
 if [ -n "${DISPLAY:-}" ]; then mono "$proj/bin/Debug/net48/$exe"; else xvfb-run -a -s '-screen 0 1280x1024x24' mono "$proj/bin/Debug/net48/$exe"; fi

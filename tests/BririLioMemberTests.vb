@@ -109,14 +109,19 @@ Public Class BririLioMemberTests
         Dim acc = AccountID(f)
         Assert.Equal(" Ann Find" & Tag, Start.Control(f, "txtAccountName").Text)
         Assert.Equal({"Ann Find" & Tag & "|Primary Contact", "Bob Find" & Tag & "|Child"}, Rows(f, "grdContacts").OrderBy(Function(s) s))
+        Start.Control(f, "cboAccountStatus").Text = "Suspended"
+        Start.Click(f, "btnAccountSave")
+        ' Clear leaves no status filter.
         Dim m = Open(Of frmMemberMenu)()
+        Start.Control(m, "cboAccountStatus").Text = "Enquiry"
+        Start.Click(m, "btnClear")
         Start.Control(m, "txtLastName").Text = "Find" & Tag
         Start.Click(m, "btnSearch")
         Assert.Equal(2, Rows(m, "grdMembers").Count)
         Assert.Empty(Mdi.MdiChildren.OfType(Of frmAccountMaster))
         Ctl(Of CheckBox)(m, "chkPrimaryOnly").Checked = True
         Start.Click(m, "btnSearch")
-        Assert.Equal(acc & "|Ann|Find" & Tag & "|Active|Primary Contact|$0.00", Rows(m, "grdMembers").Single)
+        Assert.Equal(acc & "|Ann|Find" & Tag & "|Suspended|Primary Contact|$0.00", Rows(m, "grdMembers").Single)
         Assert.Equal(acc, AccountID(Mdi.MdiChildren.OfType(Of frmAccountMaster).Single))
     End Sub
 

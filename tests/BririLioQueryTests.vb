@@ -47,6 +47,16 @@ Public Class BririLioQueryTests
         Return CType(Start.Control(f, "grdResults"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("conFirstName").Value)).OrderBy(Function(n) n).ToArray
     End Function
 
+    ''' <summary>Queries by enrolment in classes of Type in the form's range, or with Absent by no enrolment.</summary>
+    Private Shared Sub Enrolled(ByVal f As Form, ByVal Type As Integer, ByVal Absent As Boolean)
+        Dim l = CType(Start.Control(f, "lstClassTypes"), CheckedListBox)
+        For i As Integer = 0 To l.Items.Count - 1
+            l.SetItemChecked(i, l.Items(i)("ctpID") = Type)
+        Next
+        CType(Start.Control(f, "chkEnrollmentNo"), CheckBox).Checked = Absent
+        Start.Click(f, "btnQueryByEnrollment")
+    End Sub
+
     <Fact>
     Public Sub QueryListsTheMembersOfTheTickedStatusAndSale()
         Start.Begin()
@@ -56,6 +66,12 @@ Public Class BririLioQueryTests
         Dim h As New SoldadexSalesHeader With {.BusinessID = pintElrotraBusinessID, .AccountID = c.AccountID, .SaleDate = Now, .Status = True, .Active = True, .CreateID = u, .CreateTS = Now}
         Assert.True(h.Save AndAlso New SoldadexSalesLines With {.SalesHeaderID = h.slhID, .LineNumber = 1, .ItemID = item, .StartDate = Now, .Status = True, .CreateID = u, .CreateTS = Now}.Save)
         Assert.True(New SoldadexSalesContact With {.SalesHeaderID = h.slhID, .ContactID = c.ConID, .Status = True, .CreateID = u, .CreateTS = Now}.Save)
+        ' Dee is enrolled in a class of a new type three days ago, inside the default range of a month.
+        Dim t As New SoldadexClassType With {.BusinessID = pintElrotraBusinessID, .Name = "Kata" & Tag, .Status = True, .CreateID = u, .CreateTS = Now}
+        Dim k As New SoldadexClassMaster With {.StartTime = Today.AddDays(-3).AddHours(18), .EndTime = Today.AddDays(-3).AddHours(19), .Status = True, .CreateID = u, .CreateTS = Now}
+        Assert.True(t.Save)
+        k.TypeID = CInt(New ElrotraGeneral().GetDataRow("SELECT MAX(ctpID) FROM tblClassType")(0))
+        Assert.True(k.Save AndAlso New SoldadexEnrollment With {.ContactID = Member(NewStatus("Class"), "Dee"), .ClassID = k.ClsID, .Status = True, .CreateID = u, .CreateTS = Now}.Save)
         Using f = Query(s)
             Assert.Equal({"Ada", "Ben"}, Names(f))
             Dim l = CType(Start.Control(f, "lstSales"), CheckedListBox)
@@ -63,6 +79,15 @@ Public Class BririLioQueryTests
             Start.Click(f, "btnQueryBySale")
             Assert.Equal({"Ada", "Ben", "Cy"}, Names(f))
             Assert.Equal("3 Accounts Found", Bar(f))
+            Enrolled(f, k.TypeID, False)
+            Assert.Equal({"Ada", "Ben", "Cy", "Dee"}, Names(f))
+        End Using
+        ' Not enrolled: every other member, but not Dee.
+        Using f As New frmMemberQuery
+            f.Show()
+            Enrolled(f, k.TypeID, True)
+            Assert.Contains("Ada", Names(f))
+            Assert.DoesNotContain("Dee", Names(f))
         End Using
     End Sub
 

@@ -283,6 +283,9 @@ Public Class BririLioReportTests
             Assert.Equal({"Gen" & Tag}, Col(g2.DataSource, "SourceDesc"))
             g1.CurrentCell = g1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("SourceDesc").Value) = "Referral").Cells("SourceDesc")
             Assert.Contains("Annacc " & Tag, Col(g2.DataSource, "ContactName"))
+            ' Month by month: this month's key holds the account of the test's source.
+            Dim m = CType(Ctl(Of DataGridView)(f, "grdColSource1").DataSource, DataTable)
+            Assert.Single(m.Select("LeadDesc = 'Src" & Tag & "' AND MonthName = '" & Format(Now, "yyyy-MMM") & "' AND Leads = 1"))
         End Using
     End Sub
 
@@ -291,6 +294,8 @@ Public Class BririLioReportTests
         Start.Begin()
         Using f As New frmReportsMenu
             f.Show()
+            ' Only reports that open a form are offered.
+            Assert.Equal({2, 3, 7, 103, 104, 112, 113}, CType(Ctl(Of ListBox)(f, "lstReportTypes").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("rptID"))).OrderBy(Function(i) i))
             For Each kv In {(7, GetType(frmRpt0007_SignIn)), (2, GetType(frmMemberClassAttendances)), (3, GetType(frmClassEnrollmentSummary)), (103, GetType(frmRpt0003_PaymentBatch)),
                             (104, GetType(frmRpt0004_SalesAndPayments)), (112, GetType(frmRpt0012_OutstandingBalances)), (113, GetType(frmRpt0013_AccountSource))}
                 Ctl(Of ListBox)(f, "lstReportTypes").SelectedValue = kv.Item1

@@ -55,18 +55,11 @@ Public Class Modal
     End Sub
 End Class
 
-''' <summary>The screens format and read amounts as the Australian desktop they were made for does ($, GST of one eleventh).</summary>
 Public Class BririLioSalesTests
     Implements IDisposable
     Private Shared ReadOnly Tag As String = Now.ToString("HHmmssfff")
-    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-
-    Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-AU")
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
         Modal.Reset()
     End Sub
 
@@ -149,6 +142,7 @@ Public Class BririLioSalesTests
             Ctl(Of NumericUpDown)(f, "nudMonths").Value = it.Months
             Ctl(Of NumericUpDown)(f, "nudClasses").Value = it.Classes
             Ctl(Of NumericUpDown)(f, "nudTotal").Value = it.Total
+            Ctl(Of CheckBox)(f, "chkGecko").Checked = it.Months > 0 ' paid by a Gecko arrangement
             Start.Click(f, "btnSave")
         Next
         Dim rows = Ctl(Of DataGridView)(f, "grdItems").Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("itmName").Value) Like "[KS]*" & Tag)
@@ -188,6 +182,7 @@ Public Class BririLioSalesTests
         Modal.Done()
         Assert.Equal("Pack2 " & Tag, Ctl(Of TextBox)(s, "txtSaleDesc").Text)
         Assert.Equal("$154.00", Ctl(Of TextBox)(s, "txtTotal").Text)
+        Assert.Contains(Dialogs.Shown, Function(t) t.StartsWith("Arrangement Required"))
         Pick(Ctl(Of ListBox)(p, "lstPackages"), "Pack2 " & Tag)
         Modal.Yes("Confirm Delete")
         Start.Click(p, "btnPackageDelete")
@@ -292,7 +287,6 @@ Public Class BririLioSalesTests
         Pick({"Arr " & Tag})
         Modal.Yes("Arrangement Required")
         Modal.On("frmArrangementDetails", Sub(d)
-                                               Ctl(Of ComboBox)(d, "cboArngType").SelectedValue = 2
                                                Ctl(Of ComboBox)(d, "cboBankAccount").SelectedIndex = 0
                                                Start.Click(d, "btnSave")
                                            End Sub)
@@ -304,6 +298,8 @@ Public Class BririLioSalesTests
         Dim a As New Gecko.GGtblArrangementMaster(pintGeckoBusinessID, rng)
         Assert.Equal(110, a.PaymentAmount)
         Assert.Equal(CInt(Gecko.GeckoGeneral.PaymentFrequency.Monthly), a.FrequencyID)
+        Assert.Equal(CInt(Gecko.GeckoGeneral.ArrangementType.DD_Recurring), a.TypeID)
+        Assert.Equal(a.PaymentDateFirst, a.PaymentDateNext) ' so it falls due
         Dim s2 As New frmAccountSaleDetails(acc)
         s2.Show()
         AddItems(s2, "Arr " & Tag)

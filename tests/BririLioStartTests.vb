@@ -170,6 +170,7 @@ Public Class BririLioStartTests
             Modal.Done()
             Assert.Equal(DisplayMode.Admin, penmDisplayMode)
             Assert.IsType(Of frmMainMenu)(f.ActiveMdiChild)
+            Assert.True(Menu(f, "MainMenuToolStripMenuItem").Enabled AndAlso Menu(f, "GeckoMenuToolStripMenuItem").Enabled)
         End Using
     End Sub
 

@@ -115,6 +115,8 @@ Public Class BririLioSystemTests
     <Fact>
     Public Sub SetVersionStampsTheRunningBuild()
         Start.Begin()
+        ' BririLio's build carries the seeded version, so its start shows it unmarked (Application.ProductVersion reads this attribute).
+        Assert.Equal(Value("SELECT gluValue FROM tblGeneralLookup WHERE gluCode = 'Version' AND gluBusinessID = 0"), GetType(frmMain).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyInformationalVersionAttribute), False).Cast(Of Reflection.AssemblyInformationalVersionAttribute).Single.InformationalVersion)
         Using f = Open(Of frmToolsMenu)("btnTools")
             Start.Click(f, "btnUpdateVersion")
         End Using

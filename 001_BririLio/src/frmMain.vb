@@ -461,10 +461,13 @@ Public Class frmMain
 
                 'Allow All
                 Dim objItem As ToolStripItem
-                ' Admin mode re-enables every top-level menu that Member mode turned off.
+                ' Admin mode re-enables every top-level menu, and File's Main Menu and Gecko, that
+                ' Member mode turned off.
                 For Each objItem In MainMenuStrip.Items
                     objItem.Enabled = True
                 Next
+                MainMenuToolStripMenuItem.Enabled = True
+                GeckoMenuToolStripMenuItem.Enabled = True
 
             Case DisplayMode.Member
                 'Turn off All bar the Switch View

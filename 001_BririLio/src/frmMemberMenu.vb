@@ -208,6 +208,8 @@ Public Class frmMemberMenu
         ' The checkboxes are left as they are, so the closed and primary filters persist after
         ' clearing.
         cboAccountStatus.SelectedItem = Nothing
+        ' The first clear moves a bound combo to its first row; the second leaves no status filter.
+        cboAccountStatus.SelectedItem = Nothing
         txtAccountID.Focus()
 
     End Sub

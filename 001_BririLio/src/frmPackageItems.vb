@@ -235,6 +235,7 @@ Public Class frmPackageItems
                     ' then be changed per package with btnPriceChange.
                     .PriceBase = M.PriceBase
                     .PriceTax = M.PriceTax
+                    .GeckoArngTypeID = M.GeckoArngTypeID
                     .Status = True
                     .CreateID = pusrCurrent.UserID
                     .CreateTS = Now

@@ -54,7 +54,10 @@ Public Class frmArrangementDetails
 
         '  ------ Set Values -----
         nudPaymentAmount.Value = PaymentAmount
+        cboArngType.SelectedValue = CInt(ArrangementType)
         lblPaymentDateFirst.Text = Format(FirstPaymentDate, cDateFormatTextBox)
+        ' With no transactions yet, the next payment date follows the first, as btnChangePaymentDateFirst sets it.
+        lblPaymentDateNext.Text = lblPaymentDateFirst.Text
         ' An Unknown frequency leaves the combo empty, so validation forces the user to choose
         ' one.
         Select Case PaymentFrequency

@@ -54,7 +54,6 @@ INSERT INTO tblAccountStatus (acsBusinessID, acsDescription, acsAccountClosed, a
 (0, 'Active', 0, 1, 0, GETDATE()), (0, 'Enquiry', 0, 1, 0, GETDATE()), (0, 'Suspended', 0, 1, 0, GETDATE()), (0, 'Closed', 1, 1, 0, GETDATE())
 GO
 INSERT INTO tblReportMaster (rptID, rptBusinessID, rptDesc, rptDescLong, rptStatus) VALUES
-(1, 0, 'Account Check', 'Account check report.', 1),
 (2, 0, 'Member Class Attendances', 'Chart and list of class attendances by member for a date range and class types.', 1),
 (3, 0, 'Class Enrollment Summary', 'Enrollment counts per class for a date range.', 1),
 (7, 0, 'Kids Sign-In Sheet', 'Sign-in sheet for the chosen class types and grading styles, with saved parameter sets.', 1),
