@@ -12,7 +12,7 @@ Public Class CrystalAddOns
         dt.Columns.Add("Images", Type.GetType("System.Byte[]"))
 
         ' Read the file and convert it to Byte.
-        Dim fs As New FileStream(ImageFile, FileMode.Open)
+        Dim fs As New FileStream(ImageFile, FileMode.Open, FileAccess.Read, FileShare.Read)
         Dim br As New BinaryReader(fs)
 
         Dim dr As DataRow = dt.NewRow
