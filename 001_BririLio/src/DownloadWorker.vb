@@ -184,8 +184,19 @@ Public Class DownloadWorker
             fstream.Close()
             ChangeStatus(DownLoadStatus.Completed)
         Catch ex As Exception
+            CloseQuietly(fstream)
+            CloseQuietly(stream)
+            CloseQuietly(resp)
             _errorDescription = ex.Message
             ChangeStatus(DownLoadStatus.ErrorOccured)
+        End Try
+    End Sub
+
+    Private Sub CloseQuietly(ByVal item As IDisposable)
+        If item Is Nothing Then Return
+        Try
+            item.Dispose()
+        Catch
         End Try
     End Sub
 
