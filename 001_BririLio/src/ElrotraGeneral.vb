@@ -91,7 +91,7 @@ Public Class ElrotraGeneral
         Get
             Dim A As String
             ErrorsAll = ""
-            For Each A In Me.Errors
+            For Each A In If(Me.Errors, New String() {})
                 ErrorsAll &= A & Environment.NewLine
             Next
         End Get
@@ -118,8 +118,8 @@ Public Class ElrotraGeneral
 
     Public Function CharacterCheckForXML(ByVal InString As String) As String
         Dim A As String
-        A = InString
-        If A.Contains(" & ") Then A = A.Replace("&", "&amp;")
+        A = If(InString, "")
+        A = A.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
         CharacterCheckForXML = A
     End Function
 
@@ -203,7 +203,7 @@ Public Class ElrotraGeneral
         Dim actContact As New SoldadexContactMaster(intContactID)
 
         Try
-            For Each note As SoldadexContactNote In actContact.ContactNotes
+            For Each note As SoldadexContactNote In If(actContact.ContactNotes, New SoldadexContactNote() {})
                 If note.Flag Then
                     Dim notetext As String = note.Text
                     notetext &= Environment.NewLine & Environment.NewLine
@@ -212,12 +212,13 @@ Public Class ElrotraGeneral
                     res = MessageBox.Show(notetext, "This Contact has the following Flagged Note:", MessageBoxButtons.YesNo, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button2)
                     If res = Windows.Forms.DialogResult.Yes Then
                         note.Flag = False
-                        note.Save()
+                        If Not note.Save() Then MessageBox.Show(note.ErrorsAll, "Flagged Notes", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 End If
             Next
         Catch ex As Exception
-
+            Me.AddToErrors(ex.Message)
+            MessageBox.Show(ex.Message, "Flagged Notes", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -446,7 +447,7 @@ Public Class ElrotraGeneral
 
             modElrotra.WriteLog(SQL, False)
 
-            Dim contSQL As SqlClient.SqlConnection = Me.ConnectToDatabase
+            Using contSQL As SqlClient.SqlConnection = Me.ConnectToDatabase
             If contSQL.State <> ConnectionState.Open Then
                 Return Nothing
             End If
@@ -457,6 +458,7 @@ Public Class ElrotraGeneral
             daSQL.SelectCommand = cmdSQL
             dsMain.Locale = System.Globalization.CultureInfo.InvariantCulture
             daSQL.Fill(dsMain)
+            End Using
 
         Catch ex As Exception
             MessageBox.Show("There was an error getting the data from the database. " & _
@@ -536,7 +538,7 @@ Public Class ElrotraGeneral
         Dim sqlCon As SqlConnection = Me.ConnectToDatabase
         Dim strSQL As String = _
             "Select Top 1 * From tblSource (NoLock) Where srcDescription = '" & _
-            Me.DelimiterCheck(SourceText) & "' And srcStatus = 1 " & _
+            Me.DelimiterCheck(SourceText) & "' And srcStatus = 1 And srcBusinessID = " & BusinessID.ToString & " " & _
             "Order By srcID Desc "
         Dim cmdSQL As New SqlClient.SqlCommand(strSQL, sqlCon)
         Dim sqlReader As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
@@ -565,7 +567,7 @@ Public Class ElrotraGeneral
         sqlCon = Me.ConnectToDatabase
         intSpecLevel = 1
 
-        strSQL = "Select Top 1 * From tblSource (NoLock) Where srcDescription = '" & Me.DelimiterCheck(SourceText) & "' And srcStatus = 1 Order By srcID Desc "
+        strSQL = "Select Top 1 * From tblSource (NoLock) Where srcDescription = '" & Me.DelimiterCheck(SourceText) & "' And srcStatus = 1 And srcBusinessID = " & BusinessId.ToString & " Order By srcID Desc "
 
         Dim cmdSQL As New SqlClient.SqlCommand(strSQL, sqlCon)
         sqlDatREader = cmdSQL.ExecuteReader
@@ -675,10 +677,12 @@ Public Class ElrotraGeneral
         ExecCommand = True
 
         Try
-            Dim sqlConn As SqlConnection = Me.ConnectToDatabase
+            Using sqlConn As SqlConnection = Me.ConnectToDatabase
             Dim cmdSQL As SqlCommand  'Command Object
             cmdSQL = New SqlClient.SqlCommand(SQL, sqlConn)
             Dim NumRows As Integer = cmdSQL.ExecuteNonQuery()
+            cmdSQL.Dispose()
+            End Using
         Catch ex As Exception
             AddToErrors(ex.Message)
             ExecCommand = False
@@ -688,7 +692,7 @@ Public Class ElrotraGeneral
 
     Public Function GetDataRow(ByVal SQL As String) As DataRow
         'Returns a datarow. Will return first row only.
-        Dim sqlConn As SqlConnection = Me.ConnectToDatabase
+        Using sqlConn As SqlConnection = Me.ConnectToDatabase
         Dim sqlCom As New SqlCommand(SQL, sqlConn)
         Dim sqlAdp As New SqlDataAdapter
         sqlAdp.SelectCommand = sqlCom
@@ -701,6 +705,7 @@ Public Class ElrotraGeneral
             drResults = dtResults.Rows(0)
         End If
         Return drResults
+        End Using
     End Function
 
     Public Function GetDataTable(ByVal SQL As String) As DataTable
@@ -718,7 +723,7 @@ Public Class ElrotraGeneral
         ' drRow1("intID").
         WriteLog(SQL, False)
 
-        Dim sqlConn As SqlConnection = Me.ConnectToDatabase
+        Using sqlConn As SqlConnection = Me.ConnectToDatabase
         Dim sqlCom As New SqlCommand(SQL, sqlConn)
         Dim sqlAdp As New SqlDataAdapter
         sqlAdp.SelectCommand = sqlCom
@@ -727,6 +732,7 @@ Public Class ElrotraGeneral
         sqlAdp.Fill(dsResults)
         Dim dtResults As DataTable = dsResults.Tables(0)
         Return dtResults
+        End Using
 
     End Function
 
@@ -775,7 +781,7 @@ Public Class ElrotraGeneral
         'and load data into a datatable object.
         ' ### NOW SIMPLIFIED FUNCTION. Can use
         '  GetData instead.
-        Dim sqlConn As SqlClient.SqlConnection = Me.ConnectToDatabase
+        Using sqlConn As SqlClient.SqlConnection = Me.ConnectToDatabase
         If sqlConn.State <> ConnectionState.Open Then
             Return Nothing
         End If
@@ -790,6 +796,7 @@ Public Class ElrotraGeneral
         sqlAdapter.Fill(dtSQLData)
 
         Return dtSQLData
+        End Using
     End Function
 
     Public Function GetDataSet(ByVal reader As SqlDataReader) As DataSet
@@ -1286,12 +1293,13 @@ Public Class ElrotraGeneral
             Dim cnSQL As New SqlClient.SqlConnection
             Dim SQLCon As ElrotraGeneral = New BririLio.ElrotraGeneral
             cnSQL = SQLCon.ConnectToDatabase
-            Dim sw As New StreamWriter(ToFileName, False)
+            Using cnSQL
+            Using sw As New StreamWriter(ToFileName, False)
             sw.WriteLine("<" & RecordsetName & "s>")
             Dim cmdSQL As New SqlClient.SqlCommand(StoredProcedureCommand, cnSQL)
             cmdSQL.CommandType = CommandType.Text
             cmdSQL.CommandTimeout = 0
-            Dim drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
+            Using drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
             Dim blnHasRows As Boolean = drSQL.HasRows
             Dim strFieldName As String
             Dim strFieldValue As String
@@ -1323,11 +1331,14 @@ Public Class ElrotraGeneral
                 Application.DoEvents()
             Loop
             drSQL.Close()
+            End Using
             cmdSQL.Dispose()
             cnSQL.Dispose()
             SQLCon.Dispose()
             sw.WriteLine("</" & RecordsetName & "s>")
             sw.Close()
+            End Using
+            End Using
         Catch ex As Exception
             Me.AddToErrors(ex.Message)
             CreateXMLFile = False
