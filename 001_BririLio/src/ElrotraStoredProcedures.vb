@@ -57,6 +57,7 @@ Public Class ElrotraStoredProcedures
         blnOk = True
         agen = New ElrotraGeneral
         conPipe = agen.ConnectToDatabase
+        Try
         If conPipe.State = ConnectionState.Open Then
 
             cmd = New SqlCommand(SQL, conPipe)
@@ -74,6 +75,11 @@ Public Class ElrotraStoredProcedures
             blnOk = False
             dt = Nothing
         End If
+        Finally
+            If da IsNot Nothing Then da.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            conPipe.Dispose()
+        End Try
         Return blnOk
     End Function
 
@@ -97,6 +103,7 @@ Public Class ElrotraStoredProcedures
 
         SoldadexGen = New ElrotraGeneral
         conAccSale = SoldadexGen.ConnectToDatabase()
+        Try
         ' The procedure is run as command text, and @ContactID inside the text is bound by name to
         ' the parameter added below.
         cmdAccSale = New SqlCommand("Exec spAccountSaleGetValidForEnrollment @ContactID", conAccSale)
@@ -109,8 +116,11 @@ Public Class ElrotraStoredProcedures
             SalesHeaderID = drAccSale.Item("ValidSalesHeaderID")
             SalesLineID = drAccSale.Item("ValidSalesLineID")
         End If
-        cmdAccSale.Dispose()
-        conAccSale.Dispose()
+        Finally
+            If drAccSale IsNot Nothing Then drAccSale.Dispose()
+            If cmdAccSale IsNot Nothing Then cmdAccSale.Dispose()
+            conAccSale.Dispose()
+        End Try
         ' The result depends only on SalesHeaderID being positive. SalesLineID is not checked.
         If SalesHeaderID > 0 Then Return True Else Return False
     End Function
