@@ -123,10 +123,12 @@ Public Class SoldadexAccountMaster
     Public ReadOnly Property GetPrimaryContactID() As Integer
         Get
             Dim ReturnValue As Integer = 0
+            Dim acrGeneral As ElrotraGeneral = Nothing
+            Dim acnConnection As SqlConnection = Nothing
 
             Try
-                Dim acrGeneral As New ElrotraGeneral
-                Dim acnConnection As SqlConnection = acrGeneral.ConnectToDatabase
+                acrGeneral = New ElrotraGeneral
+                acnConnection = acrGeneral.ConnectToDatabase
                 ' The contact with conRelationshipID 0 is taken as the primary one. Only active
                 ' contacts (conStatus 1) are considered, and only the first row returned is used.
                 Dim strSQL As String = "Select ConID From tblContactMaster Where conRelationshipID = 0 And conBusinessID = " & intBusinessID.ToString & " And conAccountID = " & AccountID.ToString & " And conStatus = 1 "
@@ -142,10 +144,13 @@ Public Class SoldadexAccountMaster
                     ReturnValue = -1
                 End If
 
+                achReader.Close()
                 acmCommand.Dispose()
-                acrGeneral.Dispose()
             Catch ex As Exception
                 ReturnValue = -1
+            Finally
+                If acnConnection IsNot Nothing Then acnConnection.Close()
+                If acrGeneral IsNot Nothing Then acrGeneral.Dispose()
             End Try
 
             Return ReturnValue
@@ -223,9 +228,11 @@ Public Class SoldadexAccountMaster
 
 		Dim intCount As Integer = 0
 
+		Dim acrGeneral As ElrotraGeneral = Nothing
+		Dim acnConnection As SqlConnection = Nothing
 		Try
-			Dim acrGeneral As New ElrotraGeneral
-			Dim acnConnection As SqlConnection = acrGeneral.ConnectToDatabase
+			acrGeneral = New ElrotraGeneral
+			acnConnection = acrGeneral.ConnectToDatabase
 
 			Dim strSQL As String
 			' The name joins title, first and last name with spaces and trims the ends. Under SQL
@@ -251,6 +258,10 @@ Public Class SoldadexAccountMaster
 
 		Catch ex As Exception
 			AddToErrors(ex.Message)
+			ReturnValue = False
+		Finally
+			If acnConnection IsNot Nothing Then acnConnection.Close()
+			If acrGeneral IsNot Nothing Then acrGeneral.Dispose()
 		End Try
 		Return ReturnValue
 
@@ -490,16 +501,19 @@ Public Class SoldadexAccountMaster
         Dim SQL As String = BuildUpdateSQL()
 
         Command = New SqlCommand(SQL, Connection)
-        Command.CommandType = CommandType.Text
-        Dim Affected As Integer = Command.ExecuteNonQuery()
+        Try
+            Command.CommandType = CommandType.Text
+            Dim Affected As Integer = Command.ExecuteNonQuery()
 
-        ReturnValue = False
-        ' True when at least one row was changed. An account number with no matching row returns
-        ' False.
-        If Affected > 0 Then ReturnValue = True
-        Command.Dispose()
-        Connection.Close()
-        SoldadexGen.Dispose()
+            ReturnValue = False
+            ' True when at least one row was changed. An account number with no matching row returns
+            ' False.
+            If Affected > 0 Then ReturnValue = True
+        Finally
+            Command.Dispose()
+            Connection.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         Return ReturnValue
     End Function
@@ -516,7 +530,7 @@ Public Class SoldadexAccountMaster
 
         strFields = ""
 
-        If Not IsDBNull(strAccountName) Then
+        If Not IsNothing(strAccountName) Then
             If Not Trim(strFields) = "" Then strFields = strFields & ","
             strFields = strFields & "accAccountName = " & "'" & SoldadexGen.DelimiterCheck(strAccountName) & "' "
         End If
@@ -544,7 +558,7 @@ Public Class SoldadexAccountMaster
             If Not Trim(strFields) = "" Then strFields = strFields & ","
             strFields = strFields & "accCreateID = " & intCreateID & " "
         End If
-        If Not IsDBNull(dttCreateTS) Then
+        If Not dttCreateTS = Nothing Then
             If Not Trim(strFields) = "" Then strFields = strFields & ","
             strFields = strFields & "accCreateTS = " & "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
         End If
