@@ -164,24 +164,27 @@ Public Class SoldadexAccountStatus
         Dim cn As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase
         ' If the connection is not open, the requested ID is kept but no fields are loaded.
         If cn.State <> ConnectionState.Open Then Exit Sub
-        Dim cm As SqlClient.SqlCommand
-        Dim sqlReader As SqlClient.SqlDataReader
+        Dim cm As SqlClient.SqlCommand = Nothing
+        Dim sqlReader As SqlClient.SqlDataReader = Nothing
         Dim sql As String
         sql = "SELECT * FROM tblAccountStatus (NOLOCK) " & _
          "WHERE AcsID = " & AcsID.ToString
-        cm = New SqlClient.SqlCommand(sql, cn)
-        sqlReader = cm.ExecuteReader
-        If sqlReader.HasRows Then
-            sqlReader.Read()
-            PopulateObjectFromRecord(sqlReader)
-        Else
-            ' Resetting the ID makes a later Save insert rather than update.
-            intAcsID = 0
-        End If
-        sqlReader.Close()
-        cm.Dispose()
-        cn.Close()
-        cn.Dispose()
+        Try
+            cm = New SqlClient.SqlCommand(sql, cn)
+            sqlReader = cm.ExecuteReader
+            If sqlReader.HasRows Then
+                sqlReader.Read()
+                PopulateObjectFromRecord(sqlReader)
+            Else
+                ' Resetting the ID makes a later Save insert rather than update.
+                intAcsID = 0
+            End If
+        Finally
+            If sqlReader IsNot Nothing Then sqlReader.Close()
+            If cm IsNot Nothing Then cm.Dispose()
+            cn.Close()
+            cn.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -270,7 +273,7 @@ Public Class SoldadexAccountStatus
                 ' description and business is read back. If several rows match, the highest AcsID
                 ' is taken.
                 sql = "SELECT TOP 1 AcsID FROM tblAccountStatus (NOLOCK) " & _
-                 " WHERE AcsDescription = @AcsDescription" & _
+                 " WHERE ISNULL(AcsDescription, '') = @AcsDescription" & _
                  " AND AcsBusinessID = " & intBusinessID.ToString & _
                  " ORDER BY AcsID DESC"
                 cm = New SqlClient.SqlCommand(sql, cn)
@@ -353,19 +356,22 @@ Public Class SoldadexAccountStatus
         Dim cn As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase
         Dim sql As String = BuildUpdateSQL()
         Dim command As New SqlClient.SqlCommand(sql, cn)
-        command.CommandType = CommandType.Text
-        ' The SET clause always names @AcsDescription, so it is always bound. Nothing is stored as
-        ' an empty string.
-        command.Parameters.AddWithValue("@AcsDescription", If(strDescription, ""))
-        Dim intResult As Integer = command.ExecuteNonQuery
         UpdateRecord = False
-        ' True only when a row with this AcsID exists to be updated.
-        If intResult > 0 Then
-            UpdateRecord = True
-        End If
-        command.Dispose()
-        cn.Close()
-        SoldadexGen.Dispose()
+        Try
+            command.CommandType = CommandType.Text
+            ' The SET clause always names @AcsDescription, so it is always bound. Nothing is stored as
+            ' an empty string.
+            command.Parameters.AddWithValue("@AcsDescription", If(strDescription, ""))
+            Dim intResult As Integer = command.ExecuteNonQuery
+            ' True only when a row with this AcsID exists to be updated.
+            If intResult > 0 Then
+                UpdateRecord = True
+            End If
+        Finally
+            command.Dispose()
+            cn.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     Private Function BuildUpdateSQL() As String
@@ -402,7 +408,11 @@ Public Class SoldadexAccountStatus
             If Trim(sqlParams) <> "" Then
                 sqlParams += ","
             End If
-            sqlParams += "AcsCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If dttCreateTS = Nothing Then
+                sqlParams += "AcsCreateTS = NULL "
+            Else
+                sqlParams += "AcsCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            End If
         End If
         If Not IsDBNull(intInactiveID) Then
             If Trim(sqlParams) <> "" Then
@@ -414,7 +424,11 @@ Public Class SoldadexAccountStatus
             If Trim(sqlParams) <> "" Then
                 sqlParams += ","
             End If
-            sqlParams += "AcsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS = Nothing Then
+                sqlParams += "AcsInactiveTS = NULL "
+            Else
+                sqlParams += "AcsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            End If
         End If
         If Not IsDBNull(intBusinessID) Then
             If Trim(sqlParams) <> "" Then
