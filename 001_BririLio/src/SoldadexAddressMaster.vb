@@ -166,9 +166,8 @@ Public Class SoldadexAddressMaster
         Get
             Dim strReturn As String = ""
             Dim strMessage As String
-            ' Errors stays Nothing until the first message is added, and For Each over Nothing
-            ' throws. Read this only once Errors is set.
-            For Each strMessage In Errors
+            ' Errors stays Nothing until the first message is added; an empty string is returned then.
+            For Each strMessage In If(Errors, New String() {})
                 strReturn &= strMessage & Environment.NewLine
             Next
             ErrorsAll = strReturn
@@ -228,9 +227,10 @@ Public Class SoldadexAddressMaster
         strSQL = strSQL & pusrCurrent.UserID & ", '"
         strSQL = strSQL & SoldadexGen.ConvertDateToSQLServerFormat(Now(), True, True) & "') "
         cmdStatusWork = New SqlCommand(strSQL, cnnElrotra)
+        Try
         ' ContactID is untyped, so it is sent through its ToString text.
         cmdStatusWork.Parameters.AddWithValue("@ContactID", ContactID.ToString)
-        ' No Try here; any insert error goes to the caller.
+        ' No Catch here; any insert error goes to the caller.
         intRowsAdded = cmdStatusWork.ExecuteNonQuery()
 
         ' True when at least one link row was written.
@@ -240,8 +240,11 @@ Public Class SoldadexAddressMaster
             AddToContact = False
         End If
 
-        cmdStatusWork.Dispose()
-        SoldadexGen.Dispose()
+        Finally
+            cmdStatusWork.Dispose()
+            cnnElrotra.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     '----------------------------------------------------------
@@ -401,13 +404,10 @@ Public Class SoldadexAddressMaster
         If intRowsAffected > 0 Then
             Try
                 'since record added, need to save the AdrID
-                strSQL = "SELECT TOP 1 AdrID FROM tblAddressMaster (NOLOCK) " & _
-                " WHERE adrSuburb = @Suburb" & _
-                " ORDER BY AdrID DESC"
+                ' The identity read back is the one made by the insert above on this same
+                ' connection.
+                strSQL = "SELECT CAST(@@IDENTITY AS int) AS AdrID"
                 cmdAddClient = New SqlCommand(strSQL, cnnElrotra)
-                ' Same Nothing-to-empty mapping as AddAddressParameters, so the lookup compares
-                ' against the value that was sent.
-                cmdAddClient.Parameters.AddWithValue("@Suburb", If(strSuburb, String.Empty))
 
                 Dim rdrTemp As SqlDataReader = cmdAddClient.ExecuteReader()
 
@@ -525,9 +525,10 @@ Public Class SoldadexAddressMaster
 
         'build sql command
         cmdRecords = New SqlCommand(strSQL, cnnElrotra)
+        Try
         cmdRecords.CommandType = CommandType.Text
         Call AddAddressParameters(cmdRecords)
-        ' There is no Try here, so a database error reaches the caller instead of Errors.
+        ' There is no Catch here, so a database error reaches the caller instead of Errors.
         intRowsAffected = cmdRecords.ExecuteNonQuery()
 
         UpdateRecord = False
@@ -536,10 +537,12 @@ Public Class SoldadexAddressMaster
             UpdateRecord = True
         End If
 
-        'cleanup
-        cmdRecords.Dispose()
-        cnnElrotra.Close()
-        SoldadexGen.Dispose()
+        Finally
+            'cleanup
+            cmdRecords.Dispose()
+            cnnElrotra.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     'build the sql update syntax to update all the changed fields
@@ -615,7 +618,11 @@ Public Class SoldadexAddressMaster
             If Trim(strFieldsToUpdate) <> "" Then
                 strFieldsToUpdate = strFieldsToUpdate & ","
             End If
-            strFieldsToUpdate = strFieldsToUpdate & "adrCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If dttCreateTS = Nothing Then
+                strFieldsToUpdate = strFieldsToUpdate & "adrCreateTS = NULL "
+            Else
+                strFieldsToUpdate = strFieldsToUpdate & "adrCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            End If
         End If
 
         If Not IsDBNull(intInactiveID) Then
@@ -629,7 +636,11 @@ Public Class SoldadexAddressMaster
             If Trim(strFieldsToUpdate) <> "" Then
                 strFieldsToUpdate = strFieldsToUpdate & ","
             End If
-            strFieldsToUpdate = strFieldsToUpdate & "adrInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS = Nothing Then
+                strFieldsToUpdate = strFieldsToUpdate & "adrInactiveTS = NULL "
+            Else
+                strFieldsToUpdate = strFieldsToUpdate & "adrInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            End If
         End If
 
         If Trim(strFieldsToUpdate) <> "" Then
