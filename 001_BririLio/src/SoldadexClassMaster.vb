@@ -158,6 +158,9 @@ Public Class SoldadexClassMaster
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim all As String = ""
+            If Errors Is Nothing Then
+                Return all
+            End If
             For Each strError As String In Errors
                 all &= strError & Environment.NewLine
             Next
@@ -334,9 +337,9 @@ Public Class SoldadexClassMaster
         End Try
         If (intReturn > 0) Then
             Try
-                ' The new ID is read back as the highest clsID with the same type, taken to be the
-                ' row just inserted.
-                strSQL = "SELECT TOP 1 clsID FROM tblClassMaster (NOLOCK)  WHERE clsTypeID = " & intTypeID.ToString & " ORDER BY clsID DESC"
+                ' The new ID is read back as the last identity value created on this connection,
+                ' which is the row just inserted.
+                strSQL = "SELECT @@IDENTITY"
                 cmd = New SqlCommand(strSQL, cnn)
                 Dim dr As SqlDataReader
                 dr = cmd.ExecuteReader
@@ -427,25 +430,28 @@ Public Class SoldadexClassMaster
     Private Function UpdateRecord() As Boolean
         Dim cmd As SqlCommand
         Dim cnn As SqlConnection = SoldadexGen.ConnectToDatabase
-        Dim strSQL As String = BuildUpdateSQL()
-        cmd = New SqlCommand(strSQL, cnn)
-        cmd.CommandType = CommandType.Text
-        ' The SET clause always contains @clsNotes, so the parameter must always be added. A
-        ' Nothing note is stored as an empty string, not NULL.
-        cmd.Parameters.AddWithValue("@clsNotes", If(strNotes, ""))
-        Dim intRowsEffected As Integer = cmd.ExecuteNonQuery
-        UpdateRecord = False
-        If intRowsEffected > 0 Then
-            UpdateRecord = True
-        End If
-        cmd.Dispose()
-        cnn.Close()
-        SoldadexGen.Dispose()
+        Try
+            Dim strSQL As String = BuildUpdateSQL()
+            cmd = New SqlCommand(strSQL, cnn)
+            cmd.CommandType = CommandType.Text
+            ' The SET clause always contains @clsNotes, so the parameter must always be added. A
+            ' Nothing note is stored as an empty string, not NULL.
+            cmd.Parameters.AddWithValue("@clsNotes", If(strNotes, ""))
+            Dim intRowsEffected As Integer = cmd.ExecuteNonQuery
+            UpdateRecord = False
+            If intRowsEffected > 0 Then
+                UpdateRecord = True
+            End If
+            cmd.Dispose()
+        Finally
+            cnn.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     ''' <summary>
     ''' IsDBNull is never True for these fields, so every column, including the audit fields, is
-    ''' written on each update. An unset date is written in its default form.
+    ''' written on each update. An unset date is written as NULL.
     ''' </summary>
     Private Function BuildUpdateSQL() As String
         Dim strSQL As String = "UPDATE tblClassMaster "
@@ -508,7 +514,7 @@ Public Class SoldadexClassMaster
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
-            strSet &= "clsCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strSet &= "clsCreateTS = " & If(dttCreateTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "'") & " "
         End If
         If Not IsDBNull(intInactiveID) Then
             If Trim(strSet) <> "" Then
@@ -520,7 +526,7 @@ Public Class SoldadexClassMaster
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
-            strSet &= "clsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strSet &= "clsInactiveTS = " & If(dttInactiveTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "'") & " "
         End If
         If Trim(strSet) <> "" Then
             strSQL &= "SET " & strSet & " "
