@@ -136,6 +136,8 @@ Public Class SoldadexClassTimes
             Dim strMessages As String = ""
             Dim strItem As String
 
+            If Errors Is Nothing Then Return strMessages
+
             For Each strItem In Errors
                 ' Each message is followed by a line break, including the last.
                 strMessages = strMessages & strItem & Environment.NewLine
@@ -157,8 +159,8 @@ Public Class SoldadexClassTimes
 
         InitialiseObject()
 
-        ' The ID is set before loading, so if the database connection does not open, the object
-        ' keeps this ID with default fields and a later Save updates that row.
+        ' The ID is set before loading; if the database connection does not open, the ID is
+        ' cleared again so a later Save does not update that row with default fields.
         intCtiID = ClassTimeID
         LoadByClassTimeID()
 
@@ -214,7 +216,10 @@ Public Class SoldadexClassTimes
         'Open connection to database
         Dim cn As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase
         ' Without an open connection nothing is read and all fields keep their initial values.
-        If cn.State <> ConnectionState.Open Then Exit Sub
+        If cn.State <> ConnectionState.Open Then
+            intCtiID = Nothing
+            Exit Sub
+        End If
 
         strSql = "SELECT * FROM tblClassTimes (NOLOCK) WHERE CtiID = " & CtiID.ToString
 
@@ -301,8 +306,9 @@ Public Class SoldadexClassTimes
         AddNew = False
         intRows = 0
         Try
-            cm = New SqlClient.SqlCommand(strSql, cn)
+            cm = New SqlClient.SqlCommand(strSql & "; SET @NewID = SCOPE_IDENTITY()", cn)
             cm.CommandType = CommandType.Text
+            cm.Parameters.Add("@NewID", SqlDbType.Int).Direction = ParameterDirection.Output
             intRows = cm.ExecuteNonQuery
         Catch ex As Exception
             ' A failed insert leaves intRows at 0, so the ID lookup below is skipped and the
@@ -316,16 +322,9 @@ Public Class SoldadexClassTimes
 
             'LOAD INSERTED RECORD INTO OBJECT
             Try
-                ' The new ID is taken as the highest CtiID that has this type ID, read on the same
-                ' connection straight after the insert.
-                strSql = "SELECT TOP 1 CtiID FROM tblClassTimes (NOLOCK) " & _
-                         " WHERE ctiTypeID = '" & SoldadexGen.DelimiterCheck(intTypeID) & "' " & _
-                         "ORDER BY CtiID DESC"
-                cm = New SqlClient.SqlCommand(strSql, cn)
-                dr = cm.ExecuteReader()
-
-                If dr.Read Then
-                    intCtiID = dr(0)
+                ' The new ID is the identity value returned by the insert batch itself.
+                If Not IsDBNull(cm.Parameters("@NewID").Value) Then
+                    intCtiID = cm.Parameters("@NewID").Value
                 End If
 
                 AddNew = True
@@ -438,7 +437,14 @@ Public Class SoldadexClassTimes
         cm = New SqlClient.SqlCommand(strSql, cn)
         cm.CommandType = CommandType.Text
         ' Failures here are not caught or added to Errors; they reach the caller.
-        intRows = cm.ExecuteNonQuery
+        Try
+            intRows = cm.ExecuteNonQuery
+        Finally
+            'CLEANUP
+            cm.Dispose()
+            cn.Close()
+            SoldadexGen.Dispose()
+        End Try
 
 
         'DETERMINE WHETHER ANY ROWS WERE UPDATED (Which determines whether the record was updated)
@@ -447,12 +453,6 @@ Public Class SoldadexClassTimes
         If intRows > 0 Then
             UpdateRecord = True
         End If
-
-
-        'CLEANUP
-        cm.Dispose()
-        cn.Close()
-        SoldadexGen.Dispose()
 
 
     End Function
@@ -468,7 +468,8 @@ Public Class SoldadexClassTimes
 
 
         ' IsDBNull is never True for these value-type fields, so every column is always in the SET
-        ' list and unset fields overwrite the row with their defaults.
+        ' list and unset fields overwrite the row with their defaults, except an unset create or
+        ' inactive stamp, which is written as NULL.
         If Not IsDBNull(intTypeID) Then
             If (Trim(sText) <> "") Then sText += ","
             sText += "ctiTypeID = " & intTypeID.ToString & " "
@@ -506,7 +507,11 @@ Public Class SoldadexClassTimes
 
         If Not IsDBNull(dttCreateTS) Then
             If (Trim(sText) <> "") Then sText += ","
-            sText += "ctiCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If dttCreateTS = Nothing Then
+                sText += "ctiCreateTS = NULL "
+            Else
+                sText += "ctiCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            End If
         End If
 
         If Not IsDBNull(intInactiveID) Then
@@ -516,7 +521,11 @@ Public Class SoldadexClassTimes
 
         If Not IsDBNull(dttInactiveTS) Then
             If (Trim(sText) <> "") Then sText += ","
-            sText += "ctiInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS = Nothing Then
+                sText += "ctiInactiveTS = NULL "
+            Else
+                sText += "ctiInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            End If
         End If
 
 
