@@ -105,6 +105,9 @@ Public Class SoldadexClassType
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strAllErrors As String = ""
+            If Errors Is Nothing Then
+                Return strAllErrors
+            End If
             For Each lst As String In Errors
                 strAllErrors &= lst & Environment.NewLine
             Next
@@ -245,7 +248,7 @@ Public Class SoldadexClassType
             Try
                 'get the ID
                 strSQL = "SELECT TOP 1 ctpID FROM tblClassType (NOLOCK) " & _
-                    " WHERE ctpName = @ctpName" & _
+                    " WHERE ISNULL(ctpName, '') = @ctpName" & _
                     " AND ctpBusinessId = " & intBusinessID.ToString & _
                     " ORDER BY ctpID DESC"
                 objCommand = New SqlCommand(strSQL, objConnection)
@@ -328,18 +331,21 @@ Public Class SoldadexClassType
         Dim objConnection As SqlConnection = SoldadexGen.ConnectToDatabase
         Dim strSQL As String = BuildUpdateSQL()
         Dim objCommand As New SqlCommand(strSQL, objConnection)
-        objCommand.CommandType = CommandType.Text
-        ' Exceptions here are not caught, so they reach the caller and do not go to Errors.
-        objCommand.Parameters.AddWithValue("@ctpName", If(strName, ""))
-        Dim intReturn As Integer = objCommand.ExecuteNonQuery
         Dim booReturn As Boolean = False
-        ' True only when at least one row matched the WHERE clause.
-        If intReturn > 0 Then
-            booReturn = True
-        End If
-        objCommand.Dispose()
-        objConnection.Close()
-        SoldadexGen.Dispose()
+        Try
+            objCommand.CommandType = CommandType.Text
+            ' Exceptions here are not caught, so they reach the caller and do not go to Errors.
+            objCommand.Parameters.AddWithValue("@ctpName", If(strName, ""))
+            Dim intReturn As Integer = objCommand.ExecuteNonQuery
+            ' True only when at least one row matched the WHERE clause.
+            If intReturn > 0 Then
+                booReturn = True
+            End If
+        Finally
+            objCommand.Dispose()
+            objConnection.Close()
+            SoldadexGen.Dispose()
+        End Try
         Return booReturn
     End Function
 
@@ -377,7 +383,7 @@ Public Class SoldadexClassType
             End If
             strUpdateSQL &= "ctpCreateID = " & intCreateID & " "
         End If
-        If Not IsDBNull(dttCreateTS) Then
+        If Not IsDBNull(dttCreateTS) And Not dttCreateTS = Nothing Then
             If Not Trim(strUpdateSQL) = "" Then
                 strUpdateSQL &= ","
             End If
@@ -390,7 +396,7 @@ Public Class SoldadexClassType
             End If
             strUpdateSQL &= "ctpInactiveID = " & intInactiveID & " "
         End If
-        If Not IsDBNull(dttInactiveTS) Then
+        If Not IsDBNull(dttInactiveTS) And Not dttInactiveTS = Nothing Then
             If Not Trim(strUpdateSQL) = "" Then
                 strUpdateSQL &= ","
             End If
