@@ -261,14 +261,17 @@ Public Class SoldadexContactCorrespondence
         Dim cmdContactCorrespondence As SqlCommand
         Dim strSQL As String
         Dim intRetVal As Integer = 0
+        Dim prmNewCcrID As New SqlParameter("@NewCcrID", SqlDbType.Int)
+        prmNewCcrID.Direction = ParameterDirection.Output
 
         'Create Record
-        strSQL = BuildInsertSQL()
+        strSQL = BuildInsertSQL() & "; SET @NewCcrID = CAST(SCOPE_IDENTITY() AS INT)"
 
         Try
 
             cmdContactCorrespondence = New SqlCommand(strSQL, dbConn)
             cmdContactCorrespondence.CommandType = CommandType.Text
+            cmdContactCorrespondence.Parameters.Add(prmNewCcrID)
             intRetVal = cmdContactCorrespondence.ExecuteNonQuery()
 
         Catch ex As Exception
@@ -279,13 +282,15 @@ Public Class SoldadexContactCorrespondence
         'Retrieve CcrID for New Record
         If intRetVal > 0 Then
             Try
-                ' The new key is taken as the highest CcrID whose ccrCorrespondenceID matches this
-                ' object, read back on the same connection after the insert.
+                ' The new key is the identity created by the insert above, read back on the same
+                ' connection after the insert.
                 strSQL = "SELECT TOP 1 CcrID FROM tblContactCorrespondence (NOLOCK) " & _
                             " WHERE ccrCorrespondenceID = @CorrespondenceID" & _
+                            " AND CcrID = @NewCcrID" & _
                             " ORDER BY CcrID DESC"
                 cmdContactCorrespondence = New SqlCommand(strSQL, dbConn)
                 cmdContactCorrespondence.Parameters.AddWithValue("@CorrespondenceID", Me.CorrespondenceID)
+                cmdContactCorrespondence.Parameters.AddWithValue("@NewCcrID", prmNewCcrID.Value)
 
                 Dim drFields As SqlDataReader = cmdContactCorrespondence.ExecuteReader()
 
@@ -334,7 +339,7 @@ Public Class SoldadexContactCorrespondence
             strSQLFields = strSQLFields & ", ccrActionedBy "
             strSQLValues = strSQLValues & ", " & intActionedBy.ToString & " "
         End If
-        If IsNothing(dttActionedDate) = False Then
+        If IsNothing(dttActionedDate) = False And dttActionedDate <> Nothing Then
             strSQLFields = strSQLFields & ", ccrActionedDate "
             strSQLValues = strSQLValues & ", '" & SoldadexGen.ConvertDateToSQLServerFormat(dttActionedDate, True, False) & "' "
         End If
@@ -371,7 +376,7 @@ Public Class SoldadexContactCorrespondence
     End Function
 
     ''' <summary>
-    ''' No Try here, so any database exception goes to the caller and nothing is added to Errors.
+    ''' No Catch here, so any database exception goes to the caller and nothing is added to Errors.
     ''' </summary>
     Private Function UpdateRecord() As Boolean
         'Turn off Default Return Value
@@ -379,18 +384,20 @@ Public Class SoldadexContactCorrespondence
 
         Dim dbConn As SqlConnection = SoldadexGen.ConnectToDatabase
         Dim strSQL As String
-        Dim cmdContactCorrespondence As SqlCommand
+        Dim cmdContactCorrespondence As SqlCommand = Nothing
         Dim intRetVal As Integer
 
-        strSQL = BuildUpdateSQL()
-        cmdContactCorrespondence = New SqlCommand(strSQL, dbConn)
-        cmdContactCorrespondence.CommandType = CommandType.Text
-        intRetVal = cmdContactCorrespondence.ExecuteNonQuery()
-
-        'Close database and exit
-        cmdContactCorrespondence.Dispose()
-        dbConn.Close()
-        SoldadexGen.Dispose()
+        Try
+            strSQL = BuildUpdateSQL()
+            cmdContactCorrespondence = New SqlCommand(strSQL, dbConn)
+            cmdContactCorrespondence.CommandType = CommandType.Text
+            intRetVal = cmdContactCorrespondence.ExecuteNonQuery()
+        Finally
+            'Close database and exit
+            If cmdContactCorrespondence IsNot Nothing Then cmdContactCorrespondence.Dispose()
+            dbConn.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         UpdateRecord = False
         ' True only when at least one row matched CcrID.
@@ -421,7 +428,7 @@ Public Class SoldadexContactCorrespondence
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrActionedBy = " & SoldadexGen.DelimiterCheck(intActionedBy) & " "
         End If
-        If IsDBNull(dttActionedDate) = False Then
+        If IsDBNull(dttActionedDate) = False And dttActionedDate <> Nothing Then
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrActionedDate = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttActionedDate, True, False) & "' "
         End If
@@ -433,7 +440,7 @@ Public Class SoldadexContactCorrespondence
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrCreateID = " & intCreateID & " "
         End If
-        If IsDBNull(dttCreateTS) = False Then
+        If IsDBNull(dttCreateTS) = False And dttCreateTS <> Nothing Then
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
         End If
@@ -441,7 +448,7 @@ Public Class SoldadexContactCorrespondence
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrInactiveID = " & intInactiveID & " "
         End If
-        If IsDBNull(dttInactiveTS) = False Then
+        If IsDBNull(dttInactiveTS) = False And dttInactiveTS <> Nothing Then
             If Trim(strSQLUpdateFields) <> "" Then strSQLUpdateFields = strSQLUpdateFields & ","
             strSQLUpdateFields = strSQLUpdateFields & "ccrInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
         End If
