@@ -289,30 +289,34 @@ Public Class SoldadexContactDetail
 		Dim dbConnection As SqlConnection = SoldadexGen.ConnectToDatabase
 		Dim strSQL As String = BuildInsertSQL()
 		Dim intRecordsAffected As Integer
+		Dim objNewID As Object = Nothing
 
 		AddNew = False
 		intRecordsAffected = 0
 
 		Try
-			comInsert = New SqlCommand(strSQL, dbConnection)
+			comInsert = New SqlCommand(strSQL & "; SELECT CAST(SCOPE_IDENTITY() AS int)", dbConnection)
 			comInsert.CommandType = CommandType.Text
 			' BuildInsertSQL only names @cdtValue when strValue is not Nothing, so this parameter
 			' must be added under the same test or the command refers to an undeclared parameter.
 			If Not IsNothing(strValue) Then
 				comInsert.Parameters.AddWithValue("@cdtValue", strValue)
 			End If
-			intRecordsAffected = comInsert.ExecuteNonQuery
+			objNewID = comInsert.ExecuteScalar
+			If Not IsNothing(objNewID) AndAlso Not IsDBNull(objNewID) Then
+				intRecordsAffected = 1
+			End If
 		Catch ex As Exception
 			AddToErrors(ex.Message)
 		End Try
 
-		' The insert does not return the new key, so the highest CdtID for this contact is read
-		' back and taken as the key of the row just added.
+		' The insert batch returns the new key, which is read back and taken as the key of the
+		' row just added.
 		If intRecordsAffected > 0 Then
 			Dim dr As SqlDataReader
 			Try
 				' record added successfully so retrieve the auto number (which is the primary key) that was created when the recods was added
-				strSQL = "SELECT TOP 1 CdtID FROM tblContactDetail (NOLOCK)  WHERE cdtContactID = " & Me.ContactID.ToString & " ORDER BY CdtID DESC"
+				strSQL = "SELECT CdtID FROM tblContactDetail (NOLOCK)  WHERE CdtID = " & CInt(objNewID).ToString
 				comInsert = New SqlCommand(strSQL, dbConnection)
 				dr = comInsert.ExecuteReader
 				If dr.Read Then
@@ -390,24 +394,28 @@ Public Class SoldadexContactDetail
 	End Function
 	Private Function UpdateRecord() As Boolean
 		Dim dbConnection As SqlConnection = SoldadexGen.ConnectToDatabase
-		Dim comUpdate As SqlCommand
+		Dim comUpdate As SqlCommand = Nothing
 		Dim strSQL As String = BuildUpdateSQL()
 		Dim intRecordsAffected As Integer
-		comUpdate = New SqlCommand(strSQL, dbConnection)
-		comUpdate.CommandType = CommandType.Text
-		' @cdtValue always appears in the SET list, so a missing value is stored as an empty
-		' string.
-		comUpdate.Parameters.AddWithValue("@cdtValue", If(strValue, ""))
-		intRecordsAffected = comUpdate.ExecuteNonQuery()
-
 		UpdateRecord = False
-		If intRecordsAffected > 0 Then
-			UpdateRecord = True
-		End If
+		Try
+			comUpdate = New SqlCommand(strSQL, dbConnection)
+			comUpdate.CommandType = CommandType.Text
+			' @cdtValue always appears in the SET list, so a missing value is stored as an empty
+			' string.
+			comUpdate.Parameters.AddWithValue("@cdtValue", If(strValue, ""))
+			intRecordsAffected = comUpdate.ExecuteNonQuery()
 
-		comUpdate.Dispose()
-		dbConnection.Close()
-		SoldadexGen.Dispose()
+			If intRecordsAffected > 0 Then
+				UpdateRecord = True
+			End If
+		Finally
+			If comUpdate IsNot Nothing Then
+				comUpdate.Dispose()
+			End If
+			dbConnection.Close()
+			SoldadexGen.Dispose()
+		End Try
 	End Function
 	Private Function BuildUpdateSQL() As String
 		Dim strSet As String
@@ -451,7 +459,11 @@ Public Class SoldadexContactDetail
 			If Trim(strFields) <> "" Then
 				strFields = strFields & ","
 			End If
-			strFields &= "cdtCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+			If dttCreateTS = Nothing Then
+				strFields &= "cdtCreateTS = NULL "
+			Else
+				strFields &= "cdtCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+			End If
 		End If
 		If Not IsDBNull(intInactiveID) Then
 			If Trim(strFields) <> "" Then
@@ -463,7 +475,11 @@ Public Class SoldadexContactDetail
 			If Trim(strFields) <> "" Then
 				strFields = strFields & ","
 			End If
-			strFields &= "cdtInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+			If dttInactiveTS = Nothing Then
+				strFields &= "cdtInactiveTS = NULL "
+			Else
+				strFields &= "cdtInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+			End If
 		End If
 
 		If Trim(strFields) <> "" Then
