@@ -229,7 +229,7 @@ Public Class SoldadexContactMaster
             Dim strError As String
             Dim str As String = ""
 
-            For Each strError In Me.Errors
+            For Each strError In If(Me.Errors, New String() {})
                 str = str & strError & Environment.NewLine
             Next
 
@@ -328,17 +328,20 @@ Public Class SoldadexContactMaster
         Dim SqlDR As SqlClient.SqlDataReader
         Dim strSQL = "SELECT * FROM tblContactMaster WHERE conID = " & Me.ConID
         SqlCmd = New SqlClient.SqlCommand(strSQL, SqlCon)
-        SqlDR = SqlCmd.ExecuteReader()
-        If SqlDR.HasRows Then
-            SqlDR.Read()
-            PopulateObjectFromRecord(SqlDR)
-        Else
-            intAccountID = 0
-        End If
-        SqlDR.Close()
-        SqlCmd.Dispose()
-        SqlCon.Close()
-        SqlCon.Dispose()
+        Try
+            SqlDR = SqlCmd.ExecuteReader()
+            If SqlDR.HasRows Then
+                SqlDR.Read()
+                PopulateObjectFromRecord(SqlDR)
+            Else
+                intAccountID = 0
+            End If
+        Finally
+            If SqlDR IsNot Nothing Then SqlDR.Close()
+            SqlCmd.Dispose()
+            SqlCon.Close()
+            SqlCon.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -402,11 +405,8 @@ Public Class SoldadexContactMaster
         ' The new ID is read back only when the INSERT reported affected rows.
         If intRecordsAffected > 0 Then
             Try
-                ' The new ID is taken as the highest conID with the same business and account IDs.
-                strSql = "SELECT TOP 1 conID FROM tblContactMaster (NOLOCK) " &
-                         " WHERE conBusinessID = " & intBusinessID &
-                         "   AND conAccountID = " & intAccountID &
-                         " ORDER BY conID DESC"
+                ' The new ID is the identity made by the insert above on this same connection.
+                strSql = "SELECT CAST(@@IDENTITY AS int)"
                 SqlCmd = New SqlClient.SqlCommand(strSql, SqlCon)
                 Dim SqlDR As SqlClient.SqlDataReader = SqlCmd.ExecuteReader()
                 If SqlDR.Read Then intConID = SqlDR(0)
@@ -548,14 +548,17 @@ Public Class SoldadexContactMaster
         AddTextParameters(SqlCmd)
         ' Exceptions here are not caught, so a failed update reaches the caller and is not added
         ' to Errors. The method returns True only when a row matched.
-        intRecordsAffected = SqlCmd.ExecuteNonQuery()
-        '
-        UpdateRecord = False
-        If intRecordsAffected > 0 Then UpdateRecord = True
-        '
-        SqlCmd.Dispose()
-        SqlCon.Close()
-        SoldadexGen.Dispose()
+        Try
+            intRecordsAffected = SqlCmd.ExecuteNonQuery()
+            '
+            UpdateRecord = False
+            If intRecordsAffected > 0 Then UpdateRecord = True
+            '
+        Finally
+            SqlCmd.Dispose()
+            SqlCon.Close()
+            SoldadexGen.Dispose()
+        End Try
         '
     End Function
 
@@ -569,8 +572,8 @@ Public Class SoldadexContactMaster
         Dim strField As String = ""
 
         ' IsDBNull is True only for DBNull.Value, and no field here ever holds it. Every column
-        ' below is therefore always written, including unset strings as '' and unset dates as the
-        ' formatted Date default.
+        ' below is therefore always written, including unset strings as '' and unset dates as
+        ' NULL.
         If Not IsDBNull(intRelationshipID) Then
             ' A comma is added only once the list already holds an assignment.
             If Trim(strField) <> "" Then strField = strField & ","
@@ -599,7 +602,7 @@ Public Class SoldadexContactMaster
 
         If Not IsDBNull(datDOB) Then
             If Trim(strField) <> "" Then strField = strField & ","
-            strField = strField & "conDOB = '" & SoldadexGen.ConvertDateToSQLServerFormat(datDOB, True, False) & "' "
+            strField = strField & "conDOB = " & If(datDOB = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(datDOB, True, False) & "'") & " "
         End If
 
         If Not IsDBNull(strGender) Then
@@ -619,7 +622,7 @@ Public Class SoldadexContactMaster
 
         If Not IsDBNull(dttCreateTS) Then
             If Trim(strField) <> "" Then strField = strField & ","
-            strField = strField & "conCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strField = strField & "conCreateTS = " & If(dttCreateTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "'") & " "
         End If
 
         If Not IsDBNull(intInactiveID) Then
@@ -629,7 +632,7 @@ Public Class SoldadexContactMaster
         '
         If Not IsDBNull(dttInactiveTS) Then
             If Trim(strField) <> "" Then strField = strField & ","
-            strField = strField & "conInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strField = strField & "conInactiveTS = " & If(dttInactiveTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "'") & " "
         End If
 
         If Not IsDBNull(intRatingID) Then
@@ -703,26 +706,29 @@ Public Class SoldadexContactMaster
         End If
 
         SqlCmd = New SqlClient.SqlCommand(strSQL, SqlCon)
-        SqlDR = SqlCmd.ExecuteReader()
         '
         Dim retContactDetail() As SoldadexContactDetail
         Dim objContactDetail As SoldadexContactDetail
         '
-        While SqlDR.Read
+        Try
+            SqlDR = SqlCmd.ExecuteReader()
+            While SqlDR.Read
 
-            objContactDetail = New SoldadexContactDetail(SqlDR("cdtID"))
+                objContactDetail = New SoldadexContactDetail(SqlDR("cdtID"))
 
-            ReDim Preserve retContactDetail(intCount)
-            retContactDetail(intCount) = objContactDetail
+                ReDim Preserve retContactDetail(intCount)
+                retContactDetail(intCount) = objContactDetail
 
-            intCount = intCount + 1
+                intCount = intCount + 1
 
-        End While
-        '
-        SqlDR.Close()
-        SqlCmd.Dispose()
-        SqlCon.Close()
-        SqlCon.Dispose()
+            End While
+            '
+        Finally
+            If SqlDR IsNot Nothing Then SqlDR.Close()
+            SqlCmd.Dispose()
+            SqlCon.Close()
+            SqlCon.Dispose()
+        End Try
 
         ' Still Nothing when the query returned no rows, because the array is only sized inside
         ' the loop.
@@ -746,11 +752,12 @@ Public Class SoldadexContactMaster
                                 " And cnnStatus = 1"
 
         SqlCmd = New SqlClient.SqlCommand(strSQL, SqlCon)
-        SqlDR = SqlCmd.ExecuteReader()
         '
         Dim retNotes() As SoldadexContactNote
         Dim objNote As SoldadexContactNote
         '
+        Try
+            SqlDR = SqlCmd.ExecuteReader()
         While SqlDR.Read
 
             objNote = New SoldadexContactNote(SqlDR("cnnID"))
@@ -762,10 +769,12 @@ Public Class SoldadexContactMaster
 
         End While
         '
-        SqlDR.Close()
-        SqlCmd.Dispose()
-        SqlCon.Close()
-        SqlCon.Dispose()
+        Finally
+            If SqlDR IsNot Nothing Then SqlDR.Close()
+            SqlCmd.Dispose()
+            SqlCon.Close()
+            SqlCon.Dispose()
+        End Try
 
         ' Nothing when the contact has no active notes.
         GetContactNotes = retNotes
