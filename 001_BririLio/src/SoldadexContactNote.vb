@@ -100,7 +100,7 @@ Public Class SoldadexContactNote
     Public ReadOnly Property ErrorsAll As String
         Get
             Dim strReturn As String = ""
-            For Each strError As String In Errors : strReturn &= strError & Environment.NewLine : Next
+            For Each strError As String In If(Errors, New String() {}) : strReturn &= strError & Environment.NewLine : Next
             Return strReturn
         End Get
     End Property
@@ -184,15 +184,16 @@ Public Class SoldadexContactNote
     Private Sub LoadByCnnID()
         Dim cnn As System.Data.SqlClient.SqlConnection
         Dim strSQL As String
-        Dim drData As SqlClient.SqlDataReader
+        Dim drData As SqlClient.SqlDataReader = Nothing
         Dim cmd As SqlClient.SqlCommand
         cnn = SoldadexGen.ConnectToDatabase
-        ' If the connection is not open, every field keeps its default but CnnID keeps the
-        ' requested id, so Save will run an update.
-        If cnn.State <> ConnectionState.Open Then Exit Sub
+        ' If the connection is not open, every field keeps its default and CnnID is reset to 0,
+        ' so Save will not run an update over the stored row.
+        If cnn.State <> ConnectionState.Open Then intCnnID = Nothing : Exit Sub
         strSQL = "SELECT * FROM tblContactNote (NOLOCK)" & _
                   " WHERE CnnID = " & CnnID
         cmd = New SqlClient.SqlCommand(strSQL, cnn)
+        Try
         drData = cmd.ExecuteReader()
         If drData.HasRows Then
             drData.Read()
@@ -201,10 +202,12 @@ Public Class SoldadexContactNote
             ' No row was found, so the id is reset to 0 and a later Save inserts a new note.
             intCnnID = Nothing
         End If
-        drData.Close()
+        Finally
+        If drData IsNot Nothing Then drData.Close()
         cmd.Dispose()
         cnn.Close()
         cnn.Dispose()
+        End Try
 
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As System.Data.SqlClient.SqlDataReader)
@@ -249,7 +252,7 @@ Public Class SoldadexContactNote
         Dim drData As SqlClient.SqlDataReader
 
         cnn = SoldadexGen.ConnectToDatabase
-        strSQL = BuildInsertSQL()
+        strSQL = BuildInsertSQL() & "; SET @NewID = SCOPE_IDENTITY()"
         AddNew = False
         intRows = 0
         Try
@@ -258,6 +261,7 @@ Public Class SoldadexContactNote
             ' @Text is added only when strText is set, matching BuildInsertSQL, which only names
             ' @Text in that case.
             If Not IsNothing(strText) Then cmd.Parameters.AddWithValue("@Text", strText)
+            cmd.Parameters.Add("@NewID", SqlDbType.Int).Direction = ParameterDirection.Output
 
             intRows = cmd.ExecuteNonQuery
 
@@ -267,9 +271,9 @@ Public Class SoldadexContactNote
 
         If intRows > 0 Then
             Try
-                ' Reads back the new row's id by taking the highest CnnID for this contact.
+                ' Reads back the new row's id using the id returned by the insert.
                 strSQL = "SELECT TOP 1 CnnID FROM tblContactNote (NOLOCK) " & _
-                         " WHERE cnnContactID = " & ContactID.ToString & " ORDER BY CnnID DESC"
+                         " WHERE CnnID = " & cmd.Parameters("@NewID").Value.ToString & " ORDER BY CnnID DESC"
                 cmd = New SqlClient.SqlCommand(strSQL, cnn)
                 drData = cmd.ExecuteReader
                 If drData.Read Then
@@ -362,11 +366,14 @@ Public Class SoldadexContactNote
         ' BuildUpdateSQL always names @Text, so the parameter is always supplied, and Nothing is
         ' sent as an empty string.
         cmd.Parameters.AddWithValue("@Text", If(strText, String.Empty))
-        intRows = cmd.ExecuteNonQuery
+        Try
+            intRows = cmd.ExecuteNonQuery
+        Finally
+            cmd.Dispose()
+            cnn.Close()
+        End Try
         UpdateRecord = False
         If intRows > 0 Then UpdateRecord = True
-        cmd.Dispose()
-        cnn.Close()
         SoldadexGen.Dispose()
     End Function
 
@@ -375,8 +382,8 @@ Public Class SoldadexContactNote
         Dim strFields As String
         strSQL = "UPDATE tblContactNote "
         strFields = ""
-        ' None of these values can be DBNull, so every column is always set, including zeros and
-        ' default dates.
+        ' None of these values can be DBNull, so every column is always set, including zeros; an
+        ' unset date is set to Null.
         If Not IsDBNull(intContactID) Then
             If Trim(strFields) <> "" Then strFields &= ","
             strFields &= "cnnContactID = " & intContactID.ToString & " "
@@ -399,7 +406,7 @@ Public Class SoldadexContactNote
         End If
         If Not IsDBNull(dttCreateTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "cnnCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strFields &= "cnnCreateTS = " & If(dttCreateTS = Nothing, "Null ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' ")
         End If
         If Not IsDBNull(intInactiveID) Then
             If Trim(strFields) <> "" Then strFields &= ","
@@ -407,7 +414,7 @@ Public Class SoldadexContactNote
         End If
         If Not IsDBNull(dttInactiveTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "cnnInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strFields &= "cnnInactiveTS = " & If(dttInactiveTS = Nothing, "Null ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
         End If
         If Not IsDBNull(blnFlag) Then
             If Trim(strFields) <> "" Then strFields &= ","
