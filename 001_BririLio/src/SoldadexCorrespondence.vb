@@ -106,8 +106,9 @@ Public Class SoldadexCorrespondence
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strPassErrorsAll As String = ""
-            ' Errors is Nothing until a message has been added, so this loop relies on at least
-            ' one error having been recorded.
+            ' Errors is Nothing until a message has been added, so an empty string is returned
+            ' in that case.
+            If strErrors Is Nothing Then Return strPassErrorsAll
             For Each strError As String In Errors()
                 strPassErrorsAll &= strError & Environment.NewLine
             Next
@@ -161,23 +162,29 @@ Public Class SoldadexCorrespondence
         Dim sqlCmd As SqlClient.SqlCommand
         Dim connSQL As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase()
         ' Returns without recording an error, so the object keeps its defaults.
-        If connSQL.State <> ConnectionState.Open Then Exit Sub
-        Dim drSelect As SqlClient.SqlDataReader
+        If connSQL.State <> ConnectionState.Open Then
+            connSQL.Dispose()
+            Exit Sub
+        End If
+        Dim drSelect As SqlClient.SqlDataReader = Nothing
         Dim strSQL As String = "SELECT * FROM tblCorrespondenceMaster (NOLOCK) WHERE CrsID = " & CrsID
         sqlCmd = New SqlClient.SqlCommand(strSQL, connSQL)
-        drSelect = sqlCmd.ExecuteReader
+        Try
+            drSelect = sqlCmd.ExecuteReader
 
-        ' Only the first returned row is read.
-        If drSelect.HasRows Then
-            drSelect.Read()
-            PopulateObjectFromRecord(drSelect)
-        Else
-            Me.intCrsID = 0
-        End If
-        drSelect.Close()
-        sqlCmd.Dispose()
-        connSQL.Close()
-        connSQL.Dispose()
+            ' Only the first returned row is read.
+            If drSelect.HasRows Then
+                drSelect.Read()
+                PopulateObjectFromRecord(drSelect)
+            Else
+                Me.intCrsID = 0
+            End If
+        Finally
+            If drSelect IsNot Nothing Then drSelect.Close()
+            sqlCmd.Dispose()
+            connSQL.Close()
+            connSQL.Dispose()
+        End Try
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlClient.SqlDataReader)
         ' A DBNull column leaves the default set by InitialiseObject.
@@ -230,9 +237,9 @@ Public Class SoldadexCorrespondence
 
         If intCount > 0 Then
             Try
-                ' The new number is read back as the highest CrsID that has this record's
-                ' crsTypeID.
-                strInsertSQL = "SELECT TOP 1 CrsID FROM tblCorrespondenceMaster (NOLOCK)  WHERE crsTypeID = " & TypeID.ToString & " ORDER BY CrsID DESC"
+                ' The new number is read back as the identity made by the insert above on this
+                ' same connection.
+                strInsertSQL = "SELECT CAST(@@IDENTITY AS int)"
                 sqlCmd = New SqlClient.SqlCommand(strInsertSQL, connSQL)
                 Dim drCorrespondenceSelect As SqlClient.SqlDataReader = sqlCmd.ExecuteReader
                 If drCorrespondenceSelect.Read() Then
@@ -310,7 +317,7 @@ Public Class SoldadexCorrespondence
         Return strInsertSQL
     End Function
     ''' <summary>
-    ''' There is no Try here, so database exceptions reach the caller and are not added to Errors.
+    ''' There is no Catch here, so database exceptions reach the caller and are not added to Errors.
     ''' The method returns False when no row has this CrsID.
     ''' </summary>
     Private Function UpdateRecord() As Boolean
@@ -321,21 +328,23 @@ Public Class SoldadexCorrespondence
         Dim strUpdateSQL As String = BuildUpdateSQL()
         sqlCmd = New SqlClient.SqlCommand(strUpdateSQL, connSQL)
 
-        sqlCmd.CommandType = CommandType.Text
-        ' BuildUpdateSQL always names both parameters, so Nothing is sent as an empty string.
-        sqlCmd.Parameters.AddWithValue("@crsSubject", If(strSubject, ""))
-        sqlCmd.Parameters.AddWithValue("@crsDetails", If(strDetails, ""))
-        intCount = sqlCmd.ExecuteNonQuery()
+        Try
+            sqlCmd.CommandType = CommandType.Text
+            ' BuildUpdateSQL always names both parameters, so Nothing is sent as an empty string.
+            sqlCmd.Parameters.AddWithValue("@crsSubject", If(strSubject, ""))
+            sqlCmd.Parameters.AddWithValue("@crsDetails", If(strDetails, ""))
+            intCount = sqlCmd.ExecuteNonQuery()
 
-        UpdateRecord = False
-        If intCount > 0 Then
-            UpdateRecord = True
-        End If
+            UpdateRecord = False
+            If intCount > 0 Then
+                UpdateRecord = True
+            End If
+        Finally
+            sqlCmd.Dispose()
 
-        sqlCmd.Dispose()
-
-        connSQL.Close()
-        SoldadexGen.Dispose()
+            connSQL.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
     Private Function BuildUpdateSQL() As String
         Dim strSetSQL As String
@@ -371,7 +380,7 @@ Public Class SoldadexCorrespondence
         End If
         If Not IsDBNull(Me.dttCreateTS) Then
             If Trim(strSetSQL) <> "" Then strSetSQL += ","
-            strSetSQL &= "crsCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(Me.dttCreateTS, True, True) & "' "
+            strSetSQL &= "crsCreateTS = " & If(Me.dttCreateTS = Nothing, "NULL ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(Me.dttCreateTS, True, True) & "' ")
         End If
         If Not IsDBNull(Me.intInactiveID) Then
             If Trim(strSetSQL) <> "" Then strSetSQL += ","
@@ -379,7 +388,7 @@ Public Class SoldadexCorrespondence
         End If
         If Not IsDBNull(Me.dttInactiveTS) Then
             If Trim(strSetSQL) <> "" Then strSetSQL += ","
-            strSetSQL &= "crsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(Me.dttInactiveTS, True, True) & "' "
+            strSetSQL &= "crsInactiveTS = " & If(Me.dttInactiveTS = Nothing, "NULL ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(Me.dttInactiveTS, True, True) & "' ")
         End If
 
         If Trim(strSetSQL) <> "" Then
