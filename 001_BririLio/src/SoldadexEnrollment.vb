@@ -133,9 +133,11 @@ Public Class SoldadexEnrollment
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strReturn As String = ""
-            For Each err As String In Errors()
-                strReturn &= err & Environment.NewLine
-            Next
+            If Not IsNothing(strErrors) Then
+                For Each err As String In Errors()
+                    strReturn &= err & Environment.NewLine
+                Next
+            End If
             Return strReturn
         End Get
     End Property
@@ -192,32 +194,34 @@ Public Class SoldadexEnrollment
     End Sub
 
     Private Sub LoadByEnrollID()
-        Dim cmd As SqlClient.SqlCommand
-        Dim dr As SqlClient.SqlDataReader
+        Dim cmd As SqlClient.SqlCommand = Nothing
+        Dim dr As SqlClient.SqlDataReader = Nothing
 
         Dim con As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase
 
         ' If the connection is not open, nothing is loaded and intEnlID keeps the requested value.
         If con.State = ConnectionState.Open Then
-            Dim strSQL As String = "SELECT * FROM tblEnrollment (NOLOCK) WHERE enlID = " & intEnlID.ToString
+            Try
+                Dim strSQL As String = "SELECT * FROM tblEnrollment (NOLOCK) WHERE enlID = " & intEnlID.ToString
 
-            cmd = New SqlClient.SqlCommand(strSQL, con)
-            dr = cmd.ExecuteReader
+                cmd = New SqlClient.SqlCommand(strSQL, con)
+                dr = cmd.ExecuteReader
 
 
-            If dr.HasRows Then
-                dr.Read()
-                PopulateObjectFromRecord(dr)
-            Else
-                ' When no row matches, the ID is cleared so that a later Save inserts a new row
-                ' instead of updating a missing one.
-                intEnlID = 0
-            End If
-
-            dr.Close()
-            cmd.Dispose()
-            con.Close()
-            con.Dispose()
+                If dr.HasRows Then
+                    dr.Read()
+                    PopulateObjectFromRecord(dr)
+                Else
+                    ' When no row matches, the ID is cleared so that a later Save inserts a new row
+                    ' instead of updating a missing one.
+                    intEnlID = 0
+                End If
+            Finally
+                If Not IsNothing(dr) Then dr.Close()
+                If Not IsNothing(cmd) Then cmd.Dispose()
+                con.Close()
+                con.Dispose()
+            End Try
         End If
     End Sub
 
@@ -304,9 +308,9 @@ Public Class SoldadexEnrollment
 
         If intResult > 0 Then
             Try
-                ' Reads back the new key as the highest enlID for this contact. This assumes the
-                ' row just inserted is the newest one for that contact.
-                strSQL = "SELECT TOP 1 enlID FROM tblEnrollment  WHERE enlContactID = " & intContactID.ToString & " ORDER BY enlID DESC"
+                ' Reads back the new key as the identity made by the insert above on this same
+                ' connection.
+                strSQL = "SELECT CAST(@@IDENTITY AS int)"
                 cmd = New SqlClient.SqlCommand(strSQL, con)
                 Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader
 
@@ -396,18 +400,20 @@ Public Class SoldadexEnrollment
         Dim con As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase()
         Dim strSQL As String = BuildUpdateSQL()
         Dim cmd As New SqlClient.SqlCommand(strSQL, con)
-        cmd.CommandType = CommandType.Text
+        Try
+            cmd.CommandType = CommandType.Text
 
-        Dim intResult As Integer = cmd.ExecuteNonQuery()
+            Dim intResult As Integer = cmd.ExecuteNonQuery()
 
-        UpdateRecord = False
-        If intResult > 0 Then
-            UpdateRecord = True
-        End If
-
-        cmd.Dispose()
-        con.Close()
-        SoldadexGen.Dispose()
+            UpdateRecord = False
+            If intResult > 0 Then
+                UpdateRecord = True
+            End If
+        Finally
+            cmd.Dispose()
+            con.Close()
+            SoldadexGen.Dispose()
+        End Try
 
     End Function
 
@@ -446,7 +452,11 @@ Public Class SoldadexEnrollment
         End If
         If Not IsNothing(dttCreateTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "enlCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If dttCreateTS <> Nothing Then
+                strFields &= "enlCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            Else
+                strFields &= "enlCreateTS = NULL "
+            End If
         End If
         If Not IsNothing(intInactiveID) Then
             If Trim(strFields) <> "" Then strFields &= ","
@@ -454,7 +464,11 @@ Public Class SoldadexEnrollment
         End If
         If Not IsNothing(dttInactiveTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "enlInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS <> Nothing Then
+                strFields &= "enlInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            Else
+                strFields &= "enlInactiveTS = NULL "
+            End If
         End If
         If Not IsNothing(intAttendanceID) Then
             If Trim(strFields) <> "" Then strFields &= ","
