@@ -202,8 +202,10 @@ Public Class SoldadexGeneralLookup
             Dim strSQL As String = "SELECT * FROM tblGeneralLookup (NOLOCK) WHERE GluID = " + GluID.ToString
             'create the command object that will return a DBdatareader
             Dim cmdSQL As New SqlClient.SqlCommand(strSQL, cnnDB)
+            Dim drSQL As SqlClient.SqlDataReader = Nothing
+            Try
             'create the datareader
-            Dim drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
+            drSQL = cmdSQL.ExecuteReader
             ' Only the first returned row is used.
             If drSQL.HasRows Then
                 'there is a result. 
@@ -216,11 +218,13 @@ Public Class SoldadexGeneralLookup
                 'there are no records 
                 intGluID = 0
             End If
+            Finally
             'close and dispose of the temporary resources
-            drSQL.Close()
+            If drSQL IsNot Nothing Then drSQL.Close()
             cmdSQL.Dispose()
             cnnDB.Close()
             cnnDB.Dispose()
+            End Try
         End If
     End Sub
 
@@ -289,14 +293,17 @@ Public Class SoldadexGeneralLookup
         'try to connect to the DB
         Dim cnnDB As SqlConnection = SoldadexGen.ConnectToDatabase
         Dim cmdSQL As SqlCommand
-        Dim strSQL As String = BuildInsertSQL()
+        Dim strSQL As String = BuildInsertSQL() + "; SET @NewGluID = SCOPE_IDENTITY()"
         'assume the insert fails until it is confirmed
         AddNew = False
         'execute the sql to save the data
         Dim intRowsAffected As Integer = 0
+        Dim prmNewGluID As SqlParameter = Nothing
         Try
             cmdSQL = New SqlCommand(strSQL, cnnDB)
             cmdSQL.CommandType = CommandType.Text
+            prmNewGluID = cmdSQL.Parameters.Add("@NewGluID", SqlDbType.Int)
+            prmNewGluID.Direction = ParameterDirection.Output
             ' Parameters are added only when the value is not Nothing. This must match
             ' BuildInsertSQL, which names @gluCode and @gluValue under the same test, so a
             ' change to one test needs the same change in the other.
@@ -316,18 +323,11 @@ Public Class SoldadexGeneralLookup
             'we are then setting this to error trapped due to the small percentage
             'chance of this not working
             Try
-                ' The highest GluID with this code and business is taken as the id of the row
-                ' just inserted. TOP 1 with ORDER BY DESC picks that newest match.
-                strSQL = "SELECT TOP 1 GluID FROM tblGeneralLookup (NOLOCK) " & _
-                         " WHERE gluCode = @Code" + _
-                         " AND gluBusinessID = " & intBusinessID.ToString + _
-                         " ORDER BY GluID DESC"
-                cmdSQL = New SqlCommand(strSQL, cnnDB)
-                cmdSQL.Parameters.AddWithValue("@Code", Code.ToString)
-                Dim drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
-                ' If no row matches, GluID stays zero and the final check below returns False.
-                If drSQL.Read = True Then
-                    intGluID = CInt(drSQL(0))
+                ' The id of the row just inserted comes back in @NewGluID, set from
+                ' SCOPE_IDENTITY() in the same batch as the insert.
+                ' If no id came back, GluID stays zero and the final check below returns False.
+                If Not IsDBNull(prmNewGluID.Value) Then
+                    intGluID = CInt(prmNewGluID.Value)
                 End If
                 AddNew = True
             Catch ex As Exception
@@ -413,7 +413,7 @@ Public Class SoldadexGeneralLookup
     End Function
 
     ''' <summary>
-    ''' ExecuteNonQuery is not inside a Try here, so a database error reaches the caller instead
+    ''' ExecuteNonQuery has no Catch here, so a database error reaches the caller instead
     ''' of Errors. The result is True only when at least one row matched GluID.
     ''' </summary>
     Private Function UpdateRecord() As Boolean
@@ -428,7 +428,15 @@ Public Class SoldadexGeneralLookup
         cmdSQL.Parameters.AddWithValue("@gluCode", If(strCode, ""))
         cmdSQL.Parameters.AddWithValue("@gluValue", If(strValue, ""))
 
-        Dim intRowsAffected As Integer = cmdSQL.ExecuteNonQuery()
+        Dim intRowsAffected As Integer
+        Try
+            intRowsAffected = cmdSQL.ExecuteNonQuery()
+        Finally
+            cmdSQL.Dispose()
+
+            cnnDB.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         'start by assuming that we will have an error
         UpdateRecord = False
@@ -436,10 +444,6 @@ Public Class SoldadexGeneralLookup
             'update was successful records affected
             UpdateRecord = True
         End If
-        cmdSQL.Dispose()
-
-        cnnDB.Close()
-        SoldadexGen.Dispose()
 
     End Function
 
@@ -483,7 +487,7 @@ Public Class SoldadexGeneralLookup
             End If
             strSet += "gluCreateID = " + intCreateID.ToString + " "
         End If
-        If Not IsDBNull(dttCreateTS) Then
+        If dttCreateTS <> Nothing Then
             If Trim(strSet) <> "" Then
                 strSet += ","
             End If
@@ -495,7 +499,7 @@ Public Class SoldadexGeneralLookup
             End If
             strSet += "gluInactiveID = " + intInactiveID.ToString + " "
         End If
-        If Not IsDBNull(dttInactiveTS) Then
+        If dttInactiveTS <> Nothing Then
             If Trim(strSet) <> "" Then
                 strSet += ","
             End If
