@@ -154,8 +154,10 @@ Public Class SoldadexInstructor
             Dim strSQL As String = "SELECT * FROM tblInstructors WHERE insID = " + insID.ToString
             'create the command object that will return a DBdatareader
             Dim cmdSQL As New SqlClient.SqlCommand(strSQL, cnnDB)
+            Dim drSQL As SqlClient.SqlDataReader = Nothing
+            Try
             'create the datareader
-            Dim drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
+            drSQL = cmdSQL.ExecuteReader
             ' Only the first returned row is used.
             If drSQL.HasRows Then
                 'there is a result. 
@@ -168,11 +170,13 @@ Public Class SoldadexInstructor
                 'there are no records 
                 intInsID = 0
             End If
+            Finally
             'close and dispose of the temporary resources
-            drSQL.Close()
+            If drSQL IsNot Nothing Then drSQL.Close()
             cmdSQL.Dispose()
             cnnDB.Close()
             cnnDB.Dispose()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -259,14 +263,14 @@ Public Class SoldadexInstructor
             'we are then setting this to error trapped due to the small percentage
             'chance of this not working
             Try
-                ' This filters on the business id from modElrotra, not on this object's
-                ' BusinessID. The highest insID with this name there is taken as the new row's id.
+                ' This filters on this object's BusinessID, which the insert wrote. The highest
+                ' insID with this name (or with no name) there is taken as the new row's id.
                 strSQL = "SELECT TOP 1 insID FROM tblInstructors" & _
-                         " WHERE insName = @Name " + _
-                         "AND insBusinessID = " & modElrotra.pintElrotraBusinessID.ToString + _
+                         " WHERE (insName = @Name OR (@Name IS NULL AND insName IS NULL)) " + _
+                         "AND insBusinessID = " & intBusinessID.ToString + _
                          " ORDER BY insID DESC"
                 cmdSQL = New SqlClient.SqlCommand(strSQL, cnnDB)
-                cmdSQL.Parameters.AddWithValue("@Name", strName)
+                cmdSQL.Parameters.AddWithValue("@Name", If(CObj(strName), DBNull.Value))
                 Dim drSQL As SqlClient.SqlDataReader = cmdSQL.ExecuteReader
                 ' If nothing matches, insID stays zero and the function returns False.
                 If drSQL.Read = True Then
@@ -350,7 +354,14 @@ Public Class SoldadexInstructor
         cmdSQL.Parameters.AddWithValue("@insName", If(strName, ""))
         cmdSQL.Parameters.AddWithValue("@insTitle", If(strTitle, ""))
 
-        Dim intRowsAffected As Integer = cmdSQL.ExecuteNonQuery()
+        Dim intRowsAffected As Integer
+        Try
+            intRowsAffected = cmdSQL.ExecuteNonQuery()
+        Finally
+            cmdSQL.Dispose()
+            cnnDB.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         'start by assuming that we will have an error
         UpdateRecord = False
@@ -358,10 +369,6 @@ Public Class SoldadexInstructor
             'update was successful records affected
             UpdateRecord = True
         End If
-        cmdSQL.Dispose()
-
-        cnnDB.Close()
-        SoldadexGen.Dispose()
 
         'return a boolean value to the function calling this and let that sub worry about what to do with it
     End Function
@@ -403,7 +410,11 @@ Public Class SoldadexInstructor
             If Trim(strSet) <> "" Then
                 strSet += ","
             End If
-            strSet += "insCreateTS = '" + SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) + "' "
+            If dttCreateTS <> Nothing Then
+                strSet += "insCreateTS = '" + SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) + "' "
+            Else
+                strSet += "insCreateTS = NULL "
+            End If
         End If
         If Not IsDBNull(intInactiveID) Then
             If Trim(strSet) <> "" Then
@@ -415,7 +426,11 @@ Public Class SoldadexInstructor
             If Trim(strSet) <> "" Then
                 strSet += ","
             End If
-            strSet += "insInactiveTS = '" + SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) + "' "
+            If dttInactiveTS <> Nothing Then
+                strSet += "insInactiveTS = '" + SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) + "' "
+            Else
+                strSet += "insInactiveTS = NULL "
+            End If
         End If
         If Not IsDBNull(intBusinessID) Then
             If Trim(strSet) <> "" Then
