@@ -298,6 +298,7 @@ Public Class SoldadexItemMaster
         Get
             Dim ReturnValue As String = ""
 
+            If Errors Is Nothing Then Return ReturnValue
             For Each strValue As String In Errors
                 ReturnValue = ReturnValue & strValue & Environment.NewLine
             Next
@@ -375,21 +376,24 @@ Public Class SoldadexItemMaster
         Dim strSQL As String = "SELECT * FROM tblItemMaster (NOLOCK) WHERE itmID = " & ItemID.ToString
         SQLCmd = New SqlCommand(strSQL, PC_DB)
 
-        Dim dr As SqlDataReader = SQLCmd.ExecuteReader
+        Dim dr As SqlDataReader = Nothing
+        Try
+            dr = SQLCmd.ExecuteReader
 
-        If (dr.HasRows) Then
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            ' If no row matches, the id is reset to 0 so that Save inserts instead of updating a
-            ' record that does not exist.
-            intItmID = 0
-        End If
-
-        dr.Close()
-        SQLCmd.Dispose()
-        PC_DB.Close()
-        PC_DB.Dispose()
+            If (dr.HasRows) Then
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                ' If no row matches, the id is reset to 0 so that Save inserts instead of updating a
+                ' record that does not exist.
+                intItmID = 0
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            SQLCmd.Dispose()
+            PC_DB.Close()
+            PC_DB.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' Expects the reader to be on a row already. A NULL column leaves that field at its current
@@ -469,10 +473,10 @@ Public Class SoldadexItemMaster
         If (intRecsAffected > 0) Then
             Try
                 ' The new id is taken as the highest itmID with this name under
-                ' pintElrotraBusinessID, not under intBusinessID.
+                ' intBusinessID.
                 strCmd = "SELECT TOP 1 itmID FROM tblItemMaster " &
                 " WHERE itmName = '" & SoldadexGen.DelimiterCheck(strName) & "'" &
-                " AND itmBusinessID = " & pintElrotraBusinessID.ToString &
+                " AND itmBusinessID = " & intBusinessID.ToString &
                 " ORDER BY itmID DESC;"
                 ICmd = New SqlCommand(strCmd, PC_DB)
                 Dim dr As SqlDataReader = ICmd.ExecuteReader
@@ -547,13 +551,13 @@ Public Class SoldadexItemMaster
         'itmPriceBase
         If IsNothing(dblPriceBase) = False Then
             strFields = strFields & ", itmPriceBase "
-            strValues = strValues & ", " & dblPriceBase.ToString & " "
+            strValues = strValues & ", " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         'itmPriceTax
         If IsNothing(dblPriceTax) = False Then
             strFields = strFields & ", itmPriceTax "
-            strValues = strValues & ", " & dblPriceTax.ToString & " "
+            strValues = strValues & ", " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         'itmAutoGenerates
@@ -667,21 +671,23 @@ Public Class SoldadexItemMaster
         UCmd = New SqlCommand(strCmd, PC_DB)
         UCmd.CommandType = CommandType.Text
 
-        intRecsAffected = UCmd.ExecuteNonQuery()
+        Try
+            intRecsAffected = UCmd.ExecuteNonQuery()
+        Finally
+            UCmd.Dispose()
+            PC_DB.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         Dim retVal As Boolean = False
         If (intRecsAffected > 0) Then retVal = True
-
-        UCmd.Dispose()
-        PC_DB.Close()
-        SoldadexGen.Dispose()
 
         Return retVal
     End Function
 
     ''' <summary>
-    ''' Writes every field back, including the creation and inactive timestamps, even when they hold
-    ''' the default Date. Only itmName is skipped, and only when it is Nothing.
+    ''' Writes every field back, including the creation and inactive timestamps. A default creation or
+    ''' inactive timestamp is written as NULL. Only itmName is skipped, and only when it is Nothing.
     ''' </summary>
     Private Function BuildUpdateSQL() As String
         Dim strFields As String
@@ -732,13 +738,13 @@ Public Class SoldadexItemMaster
         'itmPriceBase
         If IsNothing(dblPriceBase) = False Then
             If Trim(strFields) <> "" Then strFields = strFields & ","
-            strFields = strFields & "itmPriceBase = " & dblPriceBase.ToString & " "
+            strFields = strFields & "itmPriceBase = " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         'itmPriceTax
         If IsNothing(dblPriceTax) = False Then
             If Trim(strFields) <> "" Then strFields = strFields & ","
-            strFields = strFields & "itmPriceTax = " & dblPriceTax.ToString & " "
+            strFields = strFields & "itmPriceTax = " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         'itmAutoGenerates
@@ -768,7 +774,7 @@ Public Class SoldadexItemMaster
         'itmCreateTS
         If IsNothing(dttCreateTS) = False Then
             If Trim(strFields) <> "" Then strFields = strFields & ","
-            strFields = strFields & "itmCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strFields = strFields & "itmCreateTS = " & If(dttCreateTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "'") & " "
         End If
 
         'itmInactiveID
@@ -780,7 +786,7 @@ Public Class SoldadexItemMaster
         'itmInactiveTS
         If IsNothing(dttInactiveTS) = False Then
             If Trim(strFields) <> "" Then strFields = strFields & ","
-            strFields = strFields & "itmInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strFields = strFields & "itmInactiveTS = " & If(dttInactiveTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "'") & " "
         End If
 
         'itmGeckoArngTypeID
