@@ -140,6 +140,7 @@ Public Class SoldadexPackageItems
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strMessage As String = "" 'If there is an error, you can return the details as a string (plus line break) or if you prefer, as an array of errors
+            If Errors Is Nothing Then Return strMessage
             For Each stritem As String In Errors
                 strMessage += stritem & Environment.NewLine
             Next
@@ -220,24 +221,27 @@ Public Class SoldadexPackageItems
 
         'Get the Record from the database 
         sqlCommand = New SqlCommand(strSQL, sqlConnection)
-        sqlDataReader = sqlCommand.ExecuteReader()
+        Try
+            sqlDataReader = sqlCommand.ExecuteReader()
 
-        If sqlDataReader.HasRows Then
-            'Populate the object
-            sqlDataReader.Read()
+            If sqlDataReader.HasRows Then
+                'Populate the object
+                sqlDataReader.Read()
 
-            PopulateObjectFromRecord(sqlDataReader)
-        Else
-            ' A missing row resets the ID, so Save will insert instead of updating a row that does
-            ' not exist.
-            intPkiID = Nothing
-        End If
+                PopulateObjectFromRecord(sqlDataReader)
+            Else
+                ' A missing row resets the ID, so Save will insert instead of updating a row that does
+                ' not exist.
+                intPkiID = Nothing
+            End If
 
-        'Close the objects 
-        sqlDataReader.Close()
-        sqlCommand.Dispose()
-        sqlConnection.Close()
-        sqlConnection.Dispose()
+            'Close the objects 
+            sqlDataReader.Close()
+        Finally
+            sqlCommand.Dispose()
+            sqlConnection.Close()
+            sqlConnection.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -326,13 +330,15 @@ Public Class SoldadexPackageItems
         AddNew = False
 
         Dim intRowsAffected As Integer = 0
+        Dim objNewID As Object = Nothing
         ' A failed insert is recorded in Errors and leaves intRowsAffected at 0, so no ID is read
         ' back.
         Try
-            sqlCommand = New SqlCommand(strSQl, sqlConnection)
+            sqlCommand = New SqlCommand(strSQl & "; SELECT CAST(SCOPE_IDENTITY() AS INT)", sqlConnection)
             sqlCommand.CommandType = CommandType.Text
 
-            intRowsAffected = sqlCommand.ExecuteNonQuery
+            objNewID = sqlCommand.ExecuteScalar
+            If Not IsNothing(objNewID) Then intRowsAffected = 1
         Catch e As Exception
             'Error adding to the database
             AddToErrors(e.Message)
@@ -341,18 +347,11 @@ Public Class SoldadexPackageItems
         If intRowsAffected > 0 Then
             'The record was submitted successfully, now it needs to be retrieved and populated back into the object to confirm all details.
             Try
-                ' The new ID is taken as the highest PkiID within the same package, which is the
-                ' latest row added to that package at the time of the query.
-                strSQl = "SELECT TOP 1 PkiID FROM tblPackageItems (NOLOCK) " &
-                " WHERE pkiPackageID = " & intPackageID.ToString & " ORDER BY PkiID DESC"
-
-                sqlCommand = New SqlCommand(strSQl, sqlConnection)
-                Dim sqlDataReader As SqlDataReader = sqlCommand.ExecuteReader()
-
-                If sqlDataReader.Read Then
-                    ' Item(0) is an Object. Assigning it to the Int32 field relies on VB's
+                ' The new ID is the identity value selected in the same batch as the insert.
+                If Not IsDBNull(objNewID) Then
+                    ' objNewID is an Object. Assigning it to the Int32 field relies on VB's
                     ' implicit conversion.
-                    intPkiID = sqlDataReader.Item(0) 'Only the PkiID needs to be populated back into the object.
+                    intPkiID = objNewID 'Only the PkiID needs to be populated back into the object.
                 End If
 
                 AddNew = True
@@ -397,12 +396,12 @@ Public Class SoldadexPackageItems
             strFields &= ", pkiPriceBase "
             ' No parameters are used for this insert. Every value is placed directly in the SQL
             ' text.
-            strValues &= ", " & dblPriceBase.ToString & " "
+            strValues &= ", " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         If Not IsNothing(dblPriceTax) Then
             strFields &= ", pkiPriceTax "
-            strValues &= ", " & dblPriceTax.ToString & " "
+            strValues &= ", " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         If Not IsNothing(blnStatus) Then
@@ -458,28 +457,30 @@ Public Class SoldadexPackageItems
 
         sqlConnection = SoldadexGen.ConnectToDatabase 'Connect to the database
 
-        'Build the update SQL
-        Dim strSQL As String = BuildUpdateSQL()
+        Try
+            'Build the update SQL
+            Dim strSQL As String = BuildUpdateSQL()
 
-        myCommand = New SqlCommand(strSQL, sqlConnection)
-        myCommand.CommandType = CommandType.Text
-        Dim intRowsaffected As Int32 = myCommand.ExecuteNonQuery
+            myCommand = New SqlCommand(strSQL, sqlConnection)
+            myCommand.CommandType = CommandType.Text
+            Dim intRowsaffected As Int32 = myCommand.ExecuteNonQuery
 
-        'If the rows affected are greater than 0 the update was successfull. Only 1 row should ever be updated!
-        UpdateRecord = False
-        If intRowsaffected > 0 Then
-            UpdateRecord = True
-        End If
+            'If the rows affected are greater than 0 the update was successfull. Only 1 row should ever be updated!
+            UpdateRecord = False
+            If intRowsaffected > 0 Then
+                UpdateRecord = True
+            End If
+        Finally
+            If myCommand IsNot Nothing Then myCommand.Dispose()
+            sqlConnection.Close()
 
-        myCommand.Dispose()
-        sqlConnection.Close()
-
-        SoldadexGen.Dispose()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     ''' <summary>
-    ''' Every field here is a value type, so every IsNothing check passes. The SET list always names
-    ''' all columns, including dates that still hold the default.
+    ''' Every field here is a value type, so every IsNothing check passes. The SET list names
+    ''' all columns except dates that still hold the default.
     ''' </summary>
     Private Function BuildUpdateSQL() As String
         'This function builds up the update SQL
@@ -505,12 +506,12 @@ Public Class SoldadexPackageItems
 
         If Not IsNothing(dblPriceBase) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkiPriceBase = " & dblPriceBase.ToString & " "
+            strFields &= "pkiPriceBase = " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         If Not IsNothing(dblPriceTax) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkiPriceTax = " & dblPriceTax.ToString & " "
+            strFields &= "pkiPriceTax = " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         If Not IsNothing(blnStatus) Then
@@ -523,7 +524,7 @@ Public Class SoldadexPackageItems
             strFields &= "pkiCreateID = " & CType(intCreateID, Int32) & " " 'Number field 
         End If
 
-        If Not IsNothing(dttCreateTS) Then
+        If Not IsNothing(dttCreateTS) And dttCreateTS <> Nothing Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
             strFields &= "pkiCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' " 'Date field 
         End If
@@ -533,7 +534,7 @@ Public Class SoldadexPackageItems
             strFields &= "pkiInactiveID = " & CType(intInactiveID, Int32) & " " 'Number field 
         End If
 
-        If Not IsNothing(dttInactiveTS) Then
+        If Not IsNothing(dttInactiveTS) And dttInactiveTS <> Nothing Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
             strFields &= "pkiInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' " 'Date field 
         End If
