@@ -189,7 +189,7 @@ Public Class SoldadexPaymentBatch
         dttDateOpen = Nothing
         dttDateClose = Nothing
         ' New batches default to Status True. Dates left as Nothing (Date.MinValue) are skipped by
-        ' both SQL builders, except CreateTS on update.
+        ' both SQL builders.
         blnStatus = True
         intCreateID = 0
         dttCreateTS = Nothing
@@ -214,20 +214,23 @@ Public Class SoldadexPaymentBatch
         ' PaymentBatchID is an Integer, so only digits are concatenated into the SQL.
         strSelectSQL = "SELECT * FROM tblPaymentBatch WHERE pmbID = " & PaymentBatchID.ToString
         objSqlCmd = New SqlCommand(strSelectSQL, objDBConn)
-        objDataReader = objSqlCmd.ExecuteReader
-        If objDataReader.HasRows = True Then
-            objDataReader.Read()
-            PopulateObjectFromRecord(objDataReader)
-        Else  ' The record is not on the database so we initialise to 0
-            ' Resetting to 0 makes a later Save insert a new row rather than update one that is
-            ' not there.
-            intPmbID = 0
-        End If
-
-        objDataReader.Close()
-        objSqlCmd.Dispose()
-        objDBConn.Close()
-        objDBConn.Dispose()
+        objDataReader = Nothing
+        Try
+            objDataReader = objSqlCmd.ExecuteReader
+            If objDataReader.HasRows = True Then
+                objDataReader.Read()
+                PopulateObjectFromRecord(objDataReader)
+            Else  ' The record is not on the database so we initialise to 0
+                ' Resetting to 0 makes a later Save insert a new row rather than update one that is
+                ' not there.
+                intPmbID = 0
+            End If
+        Finally
+            If objDataReader IsNot Nothing Then objDataReader.Close()
+            objSqlCmd.Dispose()
+            objDBConn.Close()
+            objDBConn.Dispose()
+        End Try
     End Sub
 
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlDataReader)
@@ -323,11 +326,11 @@ Public Class SoldadexPaymentBatch
 
             'If you wish to attach more sub-objects to the object, then do it here before returning from the function
             Try
-                ' The new ID is taken as the highest pmbID with the same name under
-                ' pintElrotraBusinessID, not this object's BusinessID. If the two differ or no
-                ' row matches, intPmbID stays 0.
+                ' The new ID is taken as the highest pmbID with the same name (or a NULL name when
+                ' none was set) under this object's BusinessID. If no row matches, intPmbID stays 0.
                 strInsertSQL = "SELECT TOP 1 pmbID FROM tblPaymentBatch " & _
-                "WHERE pmbName = @pmbName AND pmbBusinessID = " & pintElrotraBusinessID.ToString & _
+                "WHERE " & If(strName Is Nothing, "pmbName IS NULL", "pmbName = @pmbName") & _
+                " AND pmbBusinessID = " & intBusinessID.ToString & _
                 " ORDER BY pmbID DESC"
 
                 objSqlCmd = New SqlCommand(strInsertSQL, objDBConn)
@@ -445,23 +448,24 @@ Public Class SoldadexPaymentBatch
         objSqlCmd = New SqlCommand(strSQL, objDBConn)
         objSqlCmd.CommandType = CommandType.Text
         objSqlCmd.Parameters.AddWithValue("@pmbName", If(strName, ""))
-        ' This is not wrapped in Try, so a database exception here reaches the caller instead of
-        ' Errors.
-        intRows = objSqlCmd.ExecuteNonQuery()
+        ' There is no Catch, so a database exception here reaches the caller instead of Errors.
+        Try
+            intRows = objSqlCmd.ExecuteNonQuery()
 
-        UpdateRecord = False
-        If intRows > 0 Then
-            'The record is correctly updated on the database
+            UpdateRecord = False
+            If intRows > 0 Then
+                'The record is correctly updated on the database
 
-            'If you wish to attach more sub-objects to the object, then do it here before returning from the function
+                'If you wish to attach more sub-objects to the object, then do it here before returning from the function
 
-            UpdateRecord = True
-        End If
-
-        'Release our database resources
-        objSqlCmd.Dispose()
-        objDBConn.Close()
-        SoldadexGen.Dispose()
+                UpdateRecord = True
+            End If
+        Finally
+            'Release our database resources
+            objSqlCmd.Dispose()
+            objDBConn.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
 
     Private Function BuildUpdateSQL() As String
@@ -508,9 +512,8 @@ Public Class SoldadexPaymentBatch
             End If
             strFields += "pmbCreateID = " & intCreateID & " "
         End If
-        ' Unlike the other dates, CreateTS has no "<> Nothing" test. It is always written,
-        ' including Date.MinValue when it was never set.
-        If Not IsNothing(dttCreateTS) Then
+        ' Like the other dates, CreateTS is only written when it was set or loaded.
+        If Not IsNothing(dttCreateTS) And dttCreateTS <> Nothing Then
             If Trim(strFields) <> "" Then
                 strFields += ","
             End If
