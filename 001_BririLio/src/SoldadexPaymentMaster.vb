@@ -154,6 +154,7 @@ Public Class SoldadexPaymentMaster
         Get
             Dim strReturnString As String = ""
             Dim strError As String
+            If IsNothing(Errors) Then Return strReturnString
             For Each strError In Errors
                 strReturnString = strReturnString & strError & Environment.NewLine
             Next
@@ -224,21 +225,25 @@ Public Class SoldadexPaymentMaster
         Dim strSQL As String
         strSQL = "SELECT * FROM tblPaymentMaster (NOLOCK) WHERE pmtID = " & Me.PaymentID.ToString()
         Dim cmd As SqlCommand = New SqlCommand(strSQL, constr)
-        Dim dr As SqlDataReader = cmd.ExecuteReader()
+        Dim dr As SqlDataReader = Nothing
+        Try
+            dr = cmd.ExecuteReader()
 
-        ' Only the first row is read. With no row, the ID is cleared so that the object counts
-        ' as unsaved.
-        If dr.HasRows Then
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            intPmtID = 0
-        End If
+            ' Only the first row is read. With no row, the ID is cleared so that the object counts
+            ' as unsaved.
+            If dr.HasRows Then
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                intPmtID = 0
+            End If
 
-        dr.Close()
-        cmd.Dispose()
-        constr.Close()
-        constr.Dispose()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            constr.Close()
+            constr.Dispose()
+        End Try
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlDataReader)
         ' A DBNull column keeps the value set by InitialiseObject, so a null pmtBatchID stays
@@ -284,14 +289,19 @@ Public Class SoldadexPaymentMaster
         blnSuccess = False
 
         Dim rowSql As Integer = 0
+        Dim intNewID As Integer = 0
         Try
-            cmd = New SqlCommand(SQL, constr)
+            cmd = New SqlCommand(SQL & "; SELECT CAST(SCOPE_IDENTITY() AS INT)", constr)
             cmd.CommandType = CommandType.Text
             ' This parameter is added only when Identifier is set, which matches
             ' BuildInsertSQL naming @pmtIdentifier only in that case. Both checks must change
             ' together.
             If Not IsNothing(strIdentifier) Then cmd.Parameters.AddWithValue("@pmtIdentifier", strIdentifier)
-            rowSql = cmd.ExecuteNonQuery
+            Dim objNewID As Object = cmd.ExecuteScalar
+            If Not IsNothing(objNewID) AndAlso Not IsDBNull(objNewID) Then
+                intNewID = objNewID
+                rowSql = 1
+            End If
         Catch ex As Exception
             AddToErrors(ex.Message)
         End Try
@@ -299,10 +309,10 @@ Public Class SoldadexPaymentMaster
         ' rowSql stays 0 when the insert threw, so the ID lookup is skipped.
         If rowSql > 0 Then
             Try
-                ' The new row's ID is read back as the highest pmtID recorded for this
-                ' SalesHeaderID.
+                ' The new row's ID is read back using the identity value returned by the
+                ' insert.
                 SQL = "SELECT TOP 1 pmtID FROM tblPaymentMaster (NOLOCK) " & _
-                       " WHERE pmtSalesHeaderID = " & Me.SalesHeaderID.ToString & _
+                       " WHERE pmtID = " & intNewID.ToString & _
                        " ORDER BY pmtID DESC"
                 cmd = New SqlCommand(SQL, constr)
                 Dim drGetID As SqlDataReader = cmd.ExecuteReader
@@ -360,7 +370,7 @@ Public Class SoldadexPaymentMaster
         End If
         If Not IsNothing(dblAmount) Then
             strFirstPart &= ", pmtAmount "
-            strSecondPart &= ", " & dblAmount.ToString & " "
+            strSecondPart &= ", " & dblAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(strIdentifier) Then
             strFirstPart &= ", pmtIdentifier "
@@ -417,22 +427,24 @@ Public Class SoldadexPaymentMaster
         strSQL = BuildUpdateSQL()
 
         cmd = New SqlCommand(strSQL, constr)
-        cmd.CommandType = CommandType.Text
-        ' This follows the same rule as the insert: the parameter exists only when
-        ' BuildUpdateSQL names @pmtIdentifier.
-        If Not IsNothing(strIdentifier) Then cmd.Parameters.AddWithValue("@pmtIdentifier", strIdentifier)
-        rowSql = cmd.ExecuteNonQuery
+        Try
+            cmd.CommandType = CommandType.Text
+            ' This follows the same rule as the insert: the parameter exists only when
+            ' BuildUpdateSQL names @pmtIdentifier.
+            If Not IsNothing(strIdentifier) Then cmd.Parameters.AddWithValue("@pmtIdentifier", strIdentifier)
+            rowSql = cmd.ExecuteNonQuery
 
-        blnSuccess = False
+            blnSuccess = False
 
-        If rowSql > 0 Then
-            blnSuccess = True
-        End If
+            If rowSql > 0 Then
+                blnSuccess = True
+            End If
+        Finally
+            cmd.Dispose()
 
-        cmd.Dispose()
-
-        constr.Close()
-        SoldadexGen.Dispose()
+            constr.Close()
+            SoldadexGen.Dispose()
+        End Try
 
         Return blnSuccess
     End Function
@@ -466,7 +478,7 @@ Public Class SoldadexPaymentMaster
         End If
         If Not IsNothing(dblAmount) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "pmtAmount = " & dblAmount.ToString & " "
+            strFields &= "pmtAmount = " & dblAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(blnStatus) Then
             If Trim(strFields) <> "" Then strFields &= ","
@@ -476,11 +488,11 @@ Public Class SoldadexPaymentMaster
             If Trim(strFields) <> "" Then strFields &= ","
             strFields &= "pmtCreateID = " & intCreateID.ToString & " "
         End If
-        ' There is no DateTime.MinValue check here, unlike the insert, so CreateTS and
-        ' InactiveTS are always in the SET list.
+        ' CreateTS and InactiveTS are always in the SET list; an unset one (DateTime.MinValue)
+        ' is written as NULL.
         If Not IsNothing(dttCreateTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "pmtCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strFields &= "pmtCreateTS = " & If(dttCreateTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "'") & " "
         End If
         If Not IsNothing(intInactiveID) Then
             If Trim(strFields) <> "" Then strFields &= ","
@@ -488,7 +500,7 @@ Public Class SoldadexPaymentMaster
         End If
         If Not IsNothing(dttInactiveTS) Then
             If Trim(strFields) <> "" Then strFields &= ","
-            strFields &= "pmtInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strFields &= "pmtInactiveTS = " & If(dttInactiveTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "'") & " "
         End If
 
         ' The value-type fields above are always included, so the SET list is never empty.
