@@ -178,17 +178,21 @@ Public Class SoldadexSalesContact
 
         Dim strSQL As String = "SELECT * FROM tblSalesContact (NOLOCK) WHERE slcID = " & intSlcID.ToString
         Dim oCmd As New SqlClient.SqlCommand(strSQL, oConn)
-        Dim dr As SqlClient.SqlDataReader = oCmd.ExecuteReader()
-        If dr.HasRows = True Then
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            intSlcID = 0
-        End If
-        dr.Close()
-        oCmd.Dispose()
-        oConn.Close()
-        oConn.Dispose()
+        Dim dr As SqlClient.SqlDataReader = Nothing
+        Try
+            dr = oCmd.ExecuteReader()
+            If dr.HasRows = True Then
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                intSlcID = 0
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            oCmd.Dispose()
+            oConn.Close()
+            oConn.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -203,18 +207,22 @@ Public Class SoldadexSalesContact
         ' one with the highest slcID is loaded.
         Dim strSQL As String = "SELECT Top 1 * FROM tblSalesContact (NOLOCK) WHERE slcSalesHeaderID = " & intSalesHeaderID.ToString & " AND slcContactID = " & intContactID.ToString & " AND slcStatus = 1 ORDER By slcID DESC"
         Dim oCmd As New SqlClient.SqlCommand(strSQL, oConn)
-        Dim dr As SqlClient.SqlDataReader = oCmd.ExecuteReader()
-        If dr.HasRows = True Then
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            'no sales record
-            intSlcID = 0
-        End If
-        dr.Close()
-        oCmd.Dispose()
-        oConn.Close()
-        oConn.Dispose()
+        Dim dr As SqlClient.SqlDataReader = Nothing
+        Try
+            dr = oCmd.ExecuteReader()
+            If dr.HasRows = True Then
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                'no sales record
+                intSlcID = 0
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            oCmd.Dispose()
+            oConn.Close()
+            oConn.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -270,9 +278,9 @@ Public Class SoldadexSalesContact
         If intRows > 0 Then
             'Get the Sales Contact ID
             Try
-                ' The new key is taken as the highest slcID for this sale header, so this relies
-                ' on slcID growing with each insert.
-                strSQL = "SELECT TOP 1 slcID FROM tblSalesContact (NOLOCK)  WHERE slcSalesHeaderID = " & intSalesHeaderID.ToString & " ORDER BY slcID DESC"
+                ' The new key is read back as the identity value last generated on this
+                ' connection by the insert above.
+                strSQL = "SELECT CAST(@@IDENTITY AS int)"
                 oCmd = New System.Data.SqlClient.SqlCommand(strSQL, oConn)
                 Dim dr As SqlClient.SqlDataReader = oCmd.ExecuteReader()
                 If dr.Read Then
@@ -349,16 +357,18 @@ Public Class SoldadexSalesContact
         Dim strSQL As String = BuildUpdateSQL()
         Dim oCmd As New System.Data.SqlClient.SqlCommand(strSQL, oConn)
         oCmd.CommandType = CommandType.Text
-        ' Database exceptions here are not collected into Errors; they reach the caller of Save.
-        Dim intRows As Integer = oCmd.ExecuteNonQuery()
         Dim retVar As Boolean = False
+        Try
+            ' Database exceptions here are not collected into Errors; they reach the caller of Save.
+            Dim intRows As Integer = oCmd.ExecuteNonQuery()
 
-        ' True only when a row with this slcID was matched.
-        If intRows > 0 Then retVar = True
-
-        oCmd.Dispose()
-        oConn.Close()
-        SoldadexGen.Dispose()
+            ' True only when a row with this slcID was matched.
+            If intRows > 0 Then retVar = True
+        Finally
+            oCmd.Dispose()
+            oConn.Close()
+            SoldadexGen.Dispose()
+        End Try
         Return retVar
     End Function
 
@@ -386,8 +396,8 @@ Public Class SoldadexSalesContact
             If Trim(strSQL) <> "" Then strSQL += ","
             strSQL += "slcCreateID = " & intCreateID & " "
         End If
-        ' Unlike the insert, a timestamp left at DateTime.MinValue is still written here.
-        If IsNothing(dttCreateTS) = False Then
+        ' Like the insert, a create timestamp left at DateTime.MinValue is not written.
+        If IsNothing(dttCreateTS) = False And dttCreateTS <> Nothing Then
             If Trim(strSQL) <> "" Then strSQL += ","
             strSQL += "slcCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
         End If
@@ -395,7 +405,7 @@ Public Class SoldadexSalesContact
             If Trim(strSQL) <> "" Then strSQL += ","
             strSQL += "slcInactiveID = " & intInactiveID & " "
         End If
-        If IsNothing(dttInactiveTS) = False Then
+        If IsNothing(dttInactiveTS) = False And dttInactiveTS <> Nothing Then
             If Trim(strSQL) <> "" Then strSQL += ","
             strSQL += "slcInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
         End If
