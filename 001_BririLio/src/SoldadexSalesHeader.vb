@@ -141,6 +141,10 @@ Public Class SoldadexSalesHeader
         Get
             Dim strAllErrors As String = ""
 
+            If Errors Is Nothing Then
+                Return strAllErrors
+            End If
+
             For Each strError As String In Errors
                 strAllErrors += strError & Environment.NewLine
             Next
@@ -329,7 +333,7 @@ Public Class SoldadexSalesHeader
 
         Dim cmdSelect As SqlClient.SqlCommand
         Dim cnnConnection As SqlClient.SqlConnection
-        Dim drReader As SqlClient.SqlDataReader
+        Dim drReader As SqlClient.SqlDataReader = Nothing
         Dim strSQL As String
 
         cnnConnection = SoldadexGen.ConnectToDatabase()
@@ -342,22 +346,25 @@ Public Class SoldadexSalesHeader
                  " AND slhBusinessID = " & intBusinessID.ToString() & "; "
 
         cmdSelect = New SqlClient.SqlCommand(strSQL, cnnConnection)
-        drReader = cmdSelect.ExecuteReader()
+        Try
+            drReader = cmdSelect.ExecuteReader()
 
-        If drReader.HasRows Then
-            drReader.Read()
-            PopulateObjectFromRecord(drReader)
+            If drReader.HasRows Then
+                drReader.Read()
+                PopulateObjectFromRecord(drReader)
 
-        Else
-            ' No match sets slhID back to 0, which turns a later Save into an insert.
-            intSlhID = 0
-        End If
+            Else
+                ' No match sets slhID back to 0, which turns a later Save into an insert.
+                intSlhID = 0
+            End If
 
-        drReader.Close()
+        Finally
+            If drReader IsNot Nothing Then drReader.Close()
 
-        cmdSelect.Dispose()
-        cnnConnection.Close()
-        cnnConnection.Dispose()
+            cmdSelect.Dispose()
+            cnnConnection.Close()
+            cnnConnection.Dispose()
+        End Try
 
     End Sub
 
@@ -474,11 +481,19 @@ Public Class SoldadexSalesHeader
 
         intRowsAffected = 0
 
+        Dim intNewID As Integer = 0
+        Dim objNewID As Object
+
         'do the actual insert to the db
         Try
-            cmdInsert = New SqlClient.SqlCommand(strSQL, cnnConnection)
+            ' The same batch returns the identity value the insert generated.
+            cmdInsert = New SqlClient.SqlCommand(strSQL & Environment.NewLine & "SELECT CAST(SCOPE_IDENTITY() AS INT);", cnnConnection)
             cmdInsert.CommandType = CommandType.Text
-            intRowsAffected = cmdInsert.ExecuteNonQuery()
+            objNewID = cmdInsert.ExecuteScalar()
+            If objNewID IsNot Nothing AndAlso Not IsDBNull(objNewID) Then
+                intNewID = objNewID
+                intRowsAffected = 1
+            End If
 
         Catch ex As Exception
             AddToErrors(ex.Message)
@@ -489,11 +504,9 @@ Public Class SoldadexSalesHeader
             Dim drReader As SqlClient.SqlDataReader
 
             Try
-                ' Takes the newest slhID for the same account and business as the new row's ID.
-                ' This relies on slhID increasing and on no other insert for that pair happening
-                ' in between.
+                ' Reads back the row whose slhID the insert batch returned.
                 strSQL = "SELECT TOP 1 slhID FROM tblSalesHeader " & _
-                         "WHERE slhAccountID = " & intAccountID.ToString() & _
+                         "WHERE slhID = " & intNewID.ToString() & _
                          " AND slhBusinessID = " & intBusinessID.ToString() & _
                          " ORDER BY slhID DESC;"
 
@@ -646,7 +659,14 @@ Public Class SoldadexSalesHeader
         cmdUpdate = New SqlClient.SqlCommand(strSQL, cnnConnection)
         cmdUpdate.CommandType = CommandType.Text
 
-        intRowsAffected = cmdUpdate.ExecuteNonQuery()
+        Try
+            intRowsAffected = cmdUpdate.ExecuteNonQuery()
+        Catch ex As Exception
+            cmdUpdate.Dispose()
+            cnnConnection.Close()
+            SoldadexGen.Dispose()
+            Throw
+        End Try
 
         'set the success flag to false
         blnStatus = False
@@ -682,13 +702,17 @@ Public Class SoldadexSalesHeader
             strUpdFields += "slhAccountID = " & intAccountID.ToString() & " "
         End If
 
-        ' Unlike the insert, dates are written even when unset, so an unset date is sent as the
-        ' minimum date.
+        ' Unlike the insert, dates are written even when unset, so an unset date is sent as
+        ' NULL.
         If IsNothing(dttSaleDate) = False Then
             If Trim(strUpdFields) <> "" Then
                 strUpdFields += ","
             End If
-            strUpdFields += "slhSaleDate = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttSaleDate, True, False) & "' "
+            If dttSaleDate <> CDate("0:00:00") Then
+                strUpdFields += "slhSaleDate = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttSaleDate, True, False) & "' "
+            Else
+                strUpdFields += "slhSaleDate = NULL "
+            End If
         End If
 
         If IsNothing(strDescription) = False Then
@@ -730,7 +754,11 @@ Public Class SoldadexSalesHeader
             If Trim(strUpdFields) <> "" Then
                 strUpdFields += ","
             End If
-            strUpdFields += "slhCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If dttCreateTS <> CDate("0:00:00") Then
+                strUpdFields += "slhCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            Else
+                strUpdFields += "slhCreateTS = NULL "
+            End If
         End If
 
         If IsNothing(intInactiveID) = False Then
@@ -744,7 +772,11 @@ Public Class SoldadexSalesHeader
             If Trim(strUpdFields) <> "" Then
                 strUpdFields += ","
             End If
-            strUpdFields += "slhInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS <> CDate("0:00:00") Then
+                strUpdFields += "slhInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            Else
+                strUpdFields += "slhInactiveTS = NULL "
+            End If
         End If
 
         If IsNothing(blnActive) = False Then
