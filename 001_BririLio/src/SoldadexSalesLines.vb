@@ -197,20 +197,23 @@ Public Class SoldadexSalesLines
         Const SQL_SELECT = "SELECT * FROM tblSalesLines (NOLOCK) WHERE sllID = "
         Dim strSQL As String = SQL_SELECT & intSllID.ToString
 
-        Cmd = New SqlClient.SqlCommand(strSQL, Conn)
-        dr = Cmd.ExecuteReader
-        ' A missing row resets the key to 0, so that Save inserts instead of updating.
-        If dr.HasRows Then
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            ' No Data Found
-            intSllID = 0
-        End If
-        dr.Close()
-        Cmd.Dispose()
-        Conn.Close()
-        Conn.Dispose()
+        Try
+            Cmd = New SqlClient.SqlCommand(strSQL, Conn)
+            dr = Cmd.ExecuteReader
+            ' A missing row resets the key to 0, so that Save inserts instead of updating.
+            If dr.HasRows Then
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                ' No Data Found
+                intSllID = 0
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
+            Conn.Close()
+            Conn.Dispose()
+        End Try
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlClient.SqlDataReader)
         'Send All the Fields into their corresponding properties
@@ -293,10 +296,8 @@ Public Class SoldadexSalesLines
         If RowID > 0 Then
             ' get new key from table
             Try
-                ' The new key is taken as the highest sllID under this sales header. This relies
-                ' on the row just inserted being the latest one for that header.
-                strSQL = "SELECT TOP 1 sllID FROM tblSalesLines (NOLOCK) " & _
-                " WHERE sllSalesHeaderID = " & intSalesHeaderID.ToString & " ORDER BY sllID DESC"
+                ' The new key is read back as the identity made by the insert above on this connection.
+                strSQL = "SELECT CAST(@@IDENTITY AS int)"
                 Cmd = New SqlClient.SqlCommand(strSQL, Conn)
                 Dim dr As SqlClient.SqlDataReader = Cmd.ExecuteReader
                 If dr.Read Then
@@ -347,11 +348,11 @@ Public Class SoldadexSalesLines
         End If
         If Not IsNothing(dblPriceBase) Then
             strFields = strFields & ", sllPriceBase "
-            strValues = strValues & ", " & dblPriceBase.ToString & " "
+            strValues = strValues & ", " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(dblPriceTax) Then
             strFields = strFields & ", sllPriceTax "
-            strValues = strValues & ", " & dblPriceTax.ToString & " "
+            strValues = strValues & ", " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(blnStatus) Then
             strFields = strFields & ", sllStatus "
@@ -391,18 +392,21 @@ Public Class SoldadexSalesLines
         Dim Cmd As SqlClient.SqlCommand
 
         Dim strSQL As String = BuildUpdateSQL()
-        Cmd = New SqlClient.SqlCommand(strSQL, Conn)
-        Cmd.CommandType = CommandType.Text
-        ' Errors here are not caught, so they reach the caller rather than Errors. The result is
-        ' True only when a row with this sllID was changed.
-        Dim RowID As Integer = Cmd.ExecuteNonQuery
-        UpdateRecord = False
-        If RowID > 0 Then
-            UpdateRecord = True
-        End If
-        Cmd.Dispose()
-        Conn.Close()
-        SoldadexGen.Dispose()
+        Try
+            Cmd = New SqlClient.SqlCommand(strSQL, Conn)
+            Cmd.CommandType = CommandType.Text
+            ' Errors here are not caught, so they reach the caller rather than Errors. The result is
+            ' True only when a row with this sllID was changed.
+            Dim RowID As Integer = Cmd.ExecuteNonQuery
+            UpdateRecord = False
+            If RowID > 0 Then
+                UpdateRecord = True
+            End If
+        Finally
+            If Cmd IsNot Nothing Then Cmd.Dispose()
+            Conn.Close()
+            SoldadexGen.Dispose()
+        End Try
     End Function
     Private Function BuildUpdateSQL() As String
         Dim strSet As String
@@ -422,19 +426,19 @@ Public Class SoldadexSalesLines
             If Not Trim(strSet) = "" Then strSet = strSet & ","
             strSet = strSet & "sllItemID = " & intItemID.ToString & " "
         End If
-        ' Unlike the insert, dates are not screened for Nothing here. Every date column is always
-        ' set, including ones still at DateTime.MinValue.
+        ' Unlike the insert, every date column is always set here; dates still at
+        ' DateTime.MinValue are written as NULL.
         If Not IsNothing(dttStartDate) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
-            strSet = strSet & "sllStartDate = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttStartDate, True, False) & "' "
+            strSet = strSet & "sllStartDate = " & If(dttStartDate = Nothing, "NULL ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttStartDate, True, False) & "' ")
         End If
         If Not IsNothing(dblPriceBase) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
-            strSet = strSet & "sllPriceBase = " & dblPriceBase.ToString & " "
+            strSet = strSet & "sllPriceBase = " & dblPriceBase.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(dblPriceTax) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
-            strSet = strSet & "sllPriceTax = " & dblPriceTax.ToString & " "
+            strSet = strSet & "sllPriceTax = " & dblPriceTax.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(blnStatus) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
@@ -446,7 +450,7 @@ Public Class SoldadexSalesLines
         End If
         If Not IsNothing(dttCreateTS) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
-            strSet = strSet & "sllCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strSet = strSet & "sllCreateTS = " & If(dttCreateTS = Nothing, "NULL ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' ")
         End If
         If Not IsNothing(intInactiveID) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
@@ -454,7 +458,7 @@ Public Class SoldadexSalesLines
         End If
         If Not IsNothing(dttInactiveTS) Then
             If Not Trim(strSet) = "" Then strSet = strSet & ","
-            strSet = strSet & "sllInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strSet = strSet & "sllInactiveTS = " & If(dttInactiveTS = Nothing, "NULL ", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
         End If
         If Not Trim(strSet) = "" Then
             strUpdate = strUpdate & "SET " & strSet & " "
