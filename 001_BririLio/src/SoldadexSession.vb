@@ -143,21 +143,23 @@ Public Class SoldadexSession
             ' NOLOCK lets this read see rows that another transaction has not yet committed.
             strSQL = "SELECT * FROM tblSession (NOLOCK) WHERE sesID = " & SessionID
             comTemp = New SqlClient.SqlCommand(strSQL, conElrotra)
-            drRecord = comTemp.ExecuteReader()    ' Issue the SELECT query
-            ' Only the first returned row is read.
-            If drRecord.HasRows Then         ' Record(s) returned by query
-                drRecord.Read()
-                PopulateObjectFromRecord(drRecord)
-            Else                            ' No record returned
-                intSessionID = 0
-            End If
-
-            drRecord.Close()
-            comTemp.Dispose()
-            conElrotra.Close()
-            conElrotra.Dispose()
-            objElrotra.Dispose()
-            objElrotra = Nothing
+            Try
+                drRecord = comTemp.ExecuteReader()    ' Issue the SELECT query
+                ' Only the first returned row is read.
+                If drRecord.HasRows Then         ' Record(s) returned by query
+                    drRecord.Read()
+                    PopulateObjectFromRecord(drRecord)
+                Else                            ' No record returned
+                    intSessionID = 0
+                End If
+            Finally
+                If drRecord IsNot Nothing Then drRecord.Close()
+                comTemp.Dispose()
+                conElrotra.Close()
+                conElrotra.Dispose()
+                objElrotra.Dispose()
+                objElrotra = Nothing
+            End Try
         End If
     End Sub 'LoadBySessionID
 
@@ -223,28 +225,26 @@ Public Class SoldadexSession
         Dim objElrotra As New ElrotraGeneral()
         Dim conElrotra As SqlClient.SqlConnection = objElrotra.ConnectToDatabase()
         Dim comTemp As SqlClient.SqlCommand
-        Dim strSQL As String = BuildInsertSQL()
+        Dim strSQL As String = BuildInsertSQL() & " SELECT CAST(SCOPE_IDENTITY() AS int);"
         Dim intRowsAffected As Integer = 0
         Dim blnStatus As Boolean = False
         ' Execute Insert Statement. Catch any errors and add them to the errors array.
         Try
             comTemp = New SqlClient.SqlCommand(strSQL, conElrotra)
             comTemp.CommandType = System.Data.CommandType.Text
-            intRowsAffected = comTemp.ExecuteNonQuery()
+            Dim objInsertReader As SqlClient.SqlDataReader = comTemp.ExecuteReader()
+            If objInsertReader.Read AndAlso Not objInsertReader.IsDBNull(0) Then
+                intSessionID = objInsertReader.GetInt32(0)
+            End If
+            objInsertReader.Close()
+            intRowsAffected = objInsertReader.RecordsAffected
         Catch ex As Exception
             AddToErrors(ex.Message)
         End Try
         If intRowsAffected > 0 Then
             Try
-                ' The new sesID is read back as the highest sesID stored for this UserID, on the
-                ' same connection as the insert.
-                strSQL = "SELECT TOP 1 sesID FROM tblSession (NOLOCK)  WHERE sesUserID = " & UserID & " ORDER BY sesID " &
-                         "DESC"
-                comTemp = New SqlClient.SqlCommand(strSQL, conElrotra)
-                Dim objReader As SqlClient.SqlDataReader = comTemp.ExecuteReader()
-                If objReader.Read Then
-                    intSessionID = objReader(0)
-                End If
+                ' The new sesID is returned by the insert batch itself, so only the row this
+                ' insert created is used.
                 blnStatus = True
             Catch ex As Exception
                 AddToErrors(ex.Message)
@@ -329,8 +329,7 @@ Public Class SoldadexSession
 
     ''' <summary>
     ''' Returns True when at least one row changed, so a SessionID with no stored row gives False.
-    ''' ExecuteNonQuery is not inside a Try, so a database error reaches the caller rather than
-    ''' Errors.
+    ''' ExecuteNonQuery has no Catch, so a database error reaches the caller rather than Errors.
     ''' </summary>
     Private Function UpdateRecord() As Boolean
 
@@ -345,7 +344,15 @@ Public Class SoldadexSession
         Dim intRowsAffected As Integer
 
         comUpdate.CommandType = System.Data.CommandType.Text
-        intRowsAffected = comUpdate.ExecuteNonQuery()
+        Try
+            intRowsAffected = comUpdate.ExecuteNonQuery()
+        Finally
+            ' Tidy up our database connections etc
+            comUpdate.Dispose()
+            conElrotra.Close()
+            objElrotra.Dispose()
+            objElrotra = Nothing
+        End Try
         blnStatus = False
 
         ' One row affected? Should have affected one row
@@ -353,11 +360,6 @@ Public Class SoldadexSession
             blnStatus = True
         End If
 
-        ' Tidy up our database connections etc
-        comUpdate.Dispose()
-        conElrotra.Close()
-        objElrotra.Dispose()
-        objElrotra = Nothing
         UpdateRecord = blnStatus
     End Function 'UpdateRecord
 
@@ -371,9 +373,9 @@ Public Class SoldadexSession
 
         strFieldValues = ""
 
-        ' None of these fields can hold DBNull, so every test passes and each listed column is
-        ' written. sesBusinessID and sesVersion are not in this statement and keep their stored
-        ' values.
+        ' None of these fields can hold DBNull, so each listed column is written, except
+        ' sesLogoutTime while the logout time is unset. sesBusinessID and sesVersion are not in
+        ' this statement and keep their stored values.
         If Not IsDBNull(intUserID) Then
             If Trim(strFieldValues) <> "" Then
                 strFieldValues = strFieldValues & ","
@@ -386,7 +388,7 @@ Public Class SoldadexSession
             End If
             strFieldValues = strFieldValues & "sesLoginTime = '" & objElrotra.ConvertDateToSQLServerFormat(dttLoginTime, True, True) & "' "
         End If
-        If Not IsDBNull(dttLogoutTime) Then
+        If Not IsDBNull(dttLogoutTime) AndAlso dttLogoutTime <> Nothing Then
             If Trim(strFieldValues) <> "" Then
                 strFieldValues = strFieldValues & ","
             End If
