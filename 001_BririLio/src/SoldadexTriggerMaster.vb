@@ -161,7 +161,7 @@ Public Class SoldadexTriggerMaster
 
         Dim conElrotra As SqlClient.SqlConnection
         Dim comTemp As SqlClient.SqlCommand
-        Dim drRecord As SqlClient.SqlDataReader
+        Dim drRecord As SqlClient.SqlDataReader = Nothing
         Dim strSQL As String
 
 
@@ -174,6 +174,7 @@ Public Class SoldadexTriggerMaster
             strSQL = "SELECT * FROM tblTriggerMaster (NOLOCK) WHERE TrgID = " & TrgID
 
             comTemp = New SqlClient.SqlCommand(strSQL, conElrotra)
+            Try
             drRecord = comTemp.ExecuteReader()    ' Issue the SELECT query
             If drRecord.HasRows Then         ' Record(s) returned by query
                 drRecord.Read()
@@ -182,10 +183,12 @@ Public Class SoldadexTriggerMaster
                 intTrgID = 0
             End If
 
-            drRecord.Close()
-            comTemp.Dispose()
-            conElrotra.Close()
-            conElrotra.Dispose()
+            Finally
+                If drRecord IsNot Nothing Then drRecord.Close()
+                comTemp.Dispose()
+                conElrotra.Close()
+                conElrotra.Dispose()
+            End Try
 
 
         End If
@@ -276,10 +279,9 @@ Public Class SoldadexTriggerMaster
 
         If intRowsAffected > 0 Then
             Try
-                ' The new TrgID is read back as the highest TrgID with the same trgEffectTypeID,
-                ' on the insert's connection.
-                strSQL = "SELECT TOP 1 TrgID FROM tblTriggerMaster (NOLOCK)  WHERE trgEffectTypeID = " & EffectTypeID.ToString & " ORDER BY TrgID " &
-                         "DESC"
+                ' The new TrgID is read back as the last identity value generated in this
+                ' session, on the insert's connection.
+                strSQL = "SELECT CAST(@@IDENTITY AS int)"
                 comTemp = New SqlClient.SqlCommand(strSQL, conElrotra)
                 Dim objReader As SqlClient.SqlDataReader = comTemp.ExecuteReader()
                 If objReader.Read Then
@@ -378,18 +380,20 @@ Public Class SoldadexTriggerMaster
         Dim blnStatus As Boolean
 
         comUpdate.CommandType = System.Data.CommandType.Text
-        intRowsAffected = comUpdate.ExecuteNonQuery()
+        Try
+            intRowsAffected = comUpdate.ExecuteNonQuery()
+        Finally
+            ' Tidy up our database connections etc
+            comUpdate.Dispose()
+            conElrotra.Close()
+            SoldadexGen.Dispose()
+        End Try
         blnStatus = False
 
         ' One row affected? Should have affected one row
         If intRowsAffected > 0 Then
             blnStatus = True
         End If
-
-        ' Tidy up our database connections etc
-        comUpdate.Dispose()
-        conElrotra.Close()
-        SoldadexGen.Dispose()
 
         UpdateRecord = blnStatus
 
@@ -403,7 +407,8 @@ Public Class SoldadexTriggerMaster
         Dim strFieldValues As String = ""
 
         ' None of these fields can hold DBNull, so every test passes and all eight columns are
-        ' set. Unset dates are sent as Date's default value.
+        ' set. An unset creation time is sent as Date's default value; an unset deactivation
+        ' time is sent as NULL.
         if Not IsDBNull(intEffectTypeID)    Then
             if trim(strFieldValues) <> "" then
                 strFieldValues = strFieldValues & ","
@@ -450,7 +455,11 @@ Public Class SoldadexTriggerMaster
             if trim(strFieldValues) <> "" then
                 strFieldValues = strFieldValues & ","
             End If
-            strFieldValues = strFieldValues & "trgInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True,True) & "' "
+            If dttInactiveTS = Nothing Then
+                strFieldValues = strFieldValues & "trgInactiveTS = NULL "
+            Else
+                strFieldValues = strFieldValues & "trgInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True,True) & "' "
+            End If
         End If
 
         If Trim(strFieldValues) <> "" Then
