@@ -191,7 +191,7 @@ Public Class SoldadexTriggerSparks
         ' attempt to populate this object by reading an existing record from the table
 
         ' Declarations
-        Dim sdr As SqlClient.SqlDataReader
+        Dim sdr As SqlClient.SqlDataReader = Nothing
         Dim strSQL As String
         Dim cmdSelect As SqlClient.SqlCommand
         Dim cnn As SqlClient.SqlConnection
@@ -205,27 +205,30 @@ Public Class SoldadexTriggerSparks
 
             strSQL = "SELECT * FROM tblTriggerMaster (NOLOCK) WHERE TrsID = " & TrsID
             cmdSelect = New SqlClient.SqlCommand(strSQL, cnn)
-            sdr = cmdSelect.ExecuteReader
+            Try
+                sdr = cmdSelect.ExecuteReader
 
-            ' Populate object if rows exist, else initialise properties
-            ' ---------------------------------------------------------
-            If sdr.HasRows Then
-                ' PopulateObjectFromRecord does not advance the reader itself, so the row must be
-                ' read here first.
-                sdr.Read()
-                PopulateObjectFromRecord(sdr)
-            Else
-                ' Only the id is reset. The other fields already hold their defaults from the
-                ' constructor.
-                intTrsID = 0
-            End If
+                ' Populate object if rows exist, else initialise properties
+                ' ---------------------------------------------------------
+                If sdr.HasRows Then
+                    ' PopulateObjectFromRecord does not advance the reader itself, so the row must be
+                    ' read here first.
+                    sdr.Read()
+                    PopulateObjectFromRecord(sdr)
+                Else
+                    ' Only the id is reset. The other fields already hold their defaults from the
+                    ' constructor.
+                    intTrsID = 0
+                End If
 
-            ' Close all connections
-            ' ----------------
-            sdr.Close()
-            cmdSelect.Dispose()
-            cnn.Close()
-            cnn.Dispose()
+            Finally
+                ' Close all connections
+                ' ----------------
+                If sdr IsNot Nothing Then sdr.Close()
+                cmdSelect.Dispose()
+                cnn.Close()
+                cnn.Dispose()
+            End Try
 
         End If
 
@@ -496,15 +499,17 @@ Public Class SoldadexTriggerSparks
         cnn = SoldadexGen.ConnectToDatabase
         strSQL = BuildUpdateSQL()
         cmd = New SqlClient.SqlCommand(strSQL, cnn)
-        cmd.CommandType = CommandType.Text
-        intResult = cmd.ExecuteNonQuery
+        Try
+            cmd.CommandType = CommandType.Text
+            intResult = cmd.ExecuteNonQuery
 
-        UpdateRecord = False
-        If intResult > 0 Then UpdateRecord = True
-
-        cmd.Dispose()
-        cnn.Close()
-        SoldadexGen.Dispose()
+            UpdateRecord = False
+            If intResult > 0 Then UpdateRecord = True
+        Finally
+            cmd.Dispose()
+            cnn.Close()
+            SoldadexGen.Dispose()
+        End Try
 
     End Function
 
@@ -572,7 +577,11 @@ Public Class SoldadexTriggerSparks
         ' InactiveTS - Always update it
         If Not IsDBNull(dttInactiveTS) Then
             If Trim(strUpdate) <> "" Then strUpdate = strUpdate & ","
-            strUpdate = strUpdate & "trsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS = #12:00:00 AM# Then
+                strUpdate = strUpdate & "trsInactiveTS = NULL "
+            Else
+                strUpdate = strUpdate & "trsInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            End If
         End If
 
         ' Add them all together and include the where clause
