@@ -188,6 +188,8 @@ Public Class SoldadexUserContact
 
         ' Connect to to database and get a reader
         ' ---------------------------------------
+        cnn.Close()
+        cnn.Dispose()
         cnn = SoldadexGen.ConnectToDatabase
         strSQL = "SELECT * FROM tblUserMaster (NOLOCK) WHERE UsrID = " & UserID & " "
         cmd = New SqlClient.SqlCommand(strSQL, cnn)
@@ -227,6 +229,8 @@ Public Class SoldadexUserContact
 
         ' Connect to to database and get a reader
         ' ---------------------------------------
+        cnn.Close()
+        cnn.Dispose()
         cnn = SoldadexGen.ConnectToDatabase
         ' Only accounts with usrStatus = 1 match by user name. The id lookup does not filter on
         ' status.
