@@ -41,6 +41,7 @@ Public Class clsElrotraVer1
         ' This connection stays busy with the member reader for the whole loop. ImportMember and
         ' the two lookup functions therefore open their own connections.
         dbConnect = ConnectToV1Database()
+        If dbConnect Is Nothing Then Exit Sub
 
         sqlSQL = "SELECT mbr_MemberID From tbl_MemberMaster " & _
         "Order By mbr_MemberID "
@@ -49,6 +50,7 @@ Public Class clsElrotraVer1
 
         dbReadMaster = vdbcommand.ExecuteReader
 
+        Try
         'loop through the member records and import each one
         Do While dbReadMaster.Read
             MemID = dbReadMaster("mbr_MemberID")
@@ -64,8 +66,10 @@ Public Class clsElrotraVer1
             Application.DoEvents()
 
         Loop
-        dbReadMaster.Close()
-        dbConnect.Close()
+        Finally
+            dbReadMaster.Close()
+            dbConnect.Close()
+        End Try
 
         ' This is shown even when some members failed. ImportMember reports its own errors and
         ' returns without stopping the loop.
@@ -140,6 +144,8 @@ Public Class clsElrotraVer1
 
             ImportCommand = New SqlClient.SqlCommand(sqlSQLImport, dbElrotra)
             ImportCommand.ExecuteNonQuery()
+            ImportCommand.Dispose()
+            dbElrotra.Close()
         Else
             ' If the account fails, no contact and no mapping row are created for this member.
             MessageBox.Show(saveAcc.ErrorsAll, "Error!", _
@@ -165,7 +171,7 @@ Public Class clsElrotraVer1
 
             ' Only m, male, f and female match, in any letter case. Any other value leaves Gender
             ' unset.
-            Select Case v1Members.Sex.ToLower
+            Select Case If(v1Members.Sex, "").ToLower
                 Case "m", "male"
                     .Gender = "M"
                 Case "f", "female"
@@ -194,7 +200,7 @@ Public Class clsElrotraVer1
 
         'in elrotra v1, the member table has contactnumber 1 and 2, mobile and email, and next of kin details
         'we can set up the contact number into the contact details table
-        If v1Members.Phone01.Length > 0 Then
+        If Not IsNothing(v1Members.Phone01) AndAlso v1Members.Phone01.Length > 0 Then
             saveDetPhone = New SoldadexContactDetail
             With saveDetPhone
                 .CreateID = pusrCurrent.UserID
@@ -212,7 +218,7 @@ Public Class clsElrotraVer1
         End If
 
         'if Phone02 has a value then load into the details table also
-        If v1Members.Phone02.Length > 0 Then
+        If Not IsNothing(v1Members.Phone02) AndAlso v1Members.Phone02.Length > 0 Then
             saveDetMobile = New SoldadexContactDetail
             With saveDetMobile
                 .CreateID = pusrCurrent.UserID
@@ -247,7 +253,7 @@ Public Class clsElrotraVer1
         End If
 
         'if a contact name has been inserted in the members record then add it as a contact detail
-        If v1Members.ContactName.Length > 0 Then
+        If Not IsNothing(v1Members.ContactName) AndAlso v1Members.ContactName.Length > 0 Then
             saveDetContactName = New SoldadexContactDetail
             With saveDetContactName
                 .CreateID = pusrCurrent.UserID
@@ -265,7 +271,7 @@ Public Class clsElrotraVer1
         End If
 
         'if a contact phone has been inserted in the members record then add it as a contact detail
-        If v1Members.ContactPhone.Length > 0 Then
+        If Not IsNothing(v1Members.ContactPhone) AndAlso v1Members.ContactPhone.Length > 0 Then
             saveDetContactPhone = New SoldadexContactDetail
             With saveDetContactPhone
                 .CreateID = pusrCurrent.UserID
@@ -283,7 +289,7 @@ Public Class clsElrotraVer1
         End If
 
         'if there is an address in the household record then save it to the contact
-        If v1Household.Address01.Length > 0 Then
+        If Not IsNothing(v1Household.Address01) AndAlso v1Household.Address01.Length > 0 Then
             saveAddress = New SoldadexAddressMaster
             With saveAddress
                 .Street1 = v1Household.Address01
@@ -305,7 +311,7 @@ Public Class clsElrotraVer1
         End If
 
         'if the member has any medical notes in the record then enter them into the contact notes too
-        If v1Members.MedicalNotes.Length > 0 Then
+        If Not IsNothing(v1Members.MedicalNotes) AndAlso v1Members.MedicalNotes.Length > 0 Then
             ' The free-text medical field from the member row is saved first. Rows from
             ' tbl_MemberMedical follow in mbm_ID order, all with note type 1.
             saveNotMedical = New SoldadexContactNote
@@ -494,6 +500,7 @@ Public Class clsElrotraVer1
         End If
 
         dbReadMaster.Close()
+        vdbcommand.Connection.Close()
         Return ReturnV1Record
 
     End Function
