@@ -106,12 +106,16 @@ Public Class clsGeckoFunctions
 
         'Get the SLHID for this arrangement
         intSLHID = GetSLHID(ElrotraBusinessID, AccountID, ArrangementID)
+        If intSLHID = -1 AndAlso dt.Rows.Count > 0 Then
+            dg = Nothing
+            Return False
+        End If
 
         dsp = New ElrotraStoredProcedures
         For Each rowOrg In dt.Rows
             intPMID = 0
 
-            If dsp.PaymentInsert(intPMID, pintElrotraBusinessID, intSLHID, cPaymentMethodID, CDate(rowOrg("trnPaymentDate")), CDec(rowOrg("trnPaymentAmount")), CStr(rowOrg("trnID")), pusrCurrent.UserID, ArrangementID, CInt(rowOrg("trnID")), -1) Then
+            If dsp.PaymentInsert(intPMID, ElrotraBusinessID, intSLHID, cPaymentMethodID, CDate(rowOrg("trnPaymentDate")), CDec(rowOrg("trnPaymentAmount")), CStr(rowOrg("trnID")), pusrCurrent.UserID, ArrangementID, CInt(rowOrg("trnID")), -1) Then
                 ' The source row is marked with the new payment ID right after the insert. If this
                 ' update fails, the loop stops with the payment already inserted but the row still
                 ' unmarked.
@@ -162,6 +166,10 @@ Public Class clsGeckoFunctions
 
         'Get the SLHID for this arrangement
         intSLHID = GetSLHID(ElrotraBusinessID, AccountID, ArrangementID)
+        If intSLHID = -1 AndAlso dt.Rows.Count > 0 Then
+            dg = Nothing
+            Return False
+        End If
 
         'Instantiate the Elrotra Business object
         rneSLH = New SoldadexSalesHeader(ElrotraBusinessID, intSLHID)
