@@ -85,12 +85,14 @@ Public Class clsReports
         Dim cnn As New SqlClient.SqlConnection
         Dim objBusiness As New ElrotraGeneral
         cnn = objBusiness.ConnectToDatabase
-        Dim CmdComm As SqlClient.SqlCommand
-        Dim rdr As SqlClient.SqlDataReader
+        Dim CmdComm As SqlClient.SqlCommand = Nothing
+        Dim rdr As SqlClient.SqlDataReader = Nothing
         Dim HasLines As Boolean
+        Dim strmWriter As IO.StreamWriter = Nothing
 
+        Try
         ' open the file for writing
-        Dim strmWriter As New IO.StreamWriter(ToFileName, False)
+        strmWriter = New IO.StreamWriter(ToFileName, False)
 
         ' Write a main header - <...s> for each group of records
         strmWriter.WriteLine("<" & RecordsetName & "s>")
@@ -120,6 +122,10 @@ Public Class clsReports
                 strFieldName = rdr.GetName(C)
                 ' if there are spaces, xml cant handle it e.g <payee name> won't work in an XML file. Needs to loook like this <payee_name>
                 strFieldName = strFieldName.Replace(" ", "_")
+                ' an unnamed column still needs an element name
+                If strFieldName = "" Then strFieldName = "Column" & (C + 1)
+                ' other characters that are not allowed in an XML name are encoded, and ReadXml decodes them again
+                strFieldName = Xml.XmlConvert.EncodeLocalName(strFieldName)
 
                 ' initialise 
                 strValue = ""
@@ -152,8 +158,8 @@ Public Class clsReports
                     End Select
                 End If
 
-                ' Only spaces in column names are replaced. Any other character is written into
-                ' the element name as it is.
+                ' Spaces in column names are replaced and any other character not allowed in an
+                ' element name is encoded.
                 strmWriter.WriteLine("    <" & strFieldName & ">" & strValue & "</" & strFieldName & ">")
             Next
 
@@ -167,16 +173,19 @@ Public Class clsReports
 
         Loop
 
+        ' write end recordset to the file
+        strmWriter.WriteLine("</" & RecordsetName & "s>")
+
+        Finally
         ' The reader is closed before the command and connection are disposed.
-        rdr.Close()
-        CmdComm.Dispose()
+        If rdr IsNot Nothing Then rdr.Close()
+        If CmdComm IsNot Nothing Then CmdComm.Dispose()
 
         cnn.Dispose()
         objBusiness.Dispose()
 
-        ' write end recordset to the file
-        strmWriter.WriteLine("</" & RecordsetName & "s>")
-        strmWriter.Close()
+        If strmWriter IsNot Nothing Then strmWriter.Close()
+        End Try
 
     End Function
 
