@@ -82,12 +82,13 @@ Public Class clsRpt007_KidsSignIn
         Dim cnn As New SqlClient.SqlConnection
         Dim objBusiness As New ElrotraGeneral
         cnn = objBusiness.ConnectToDatabase
-        Dim CmdComm As SqlClient.SqlCommand
-        Dim rdr As SqlClient.SqlDataReader
+        Dim CmdComm As SqlClient.SqlCommand = Nothing
+        Dim rdr As SqlClient.SqlDataReader = Nothing
         Dim HasLines As Boolean
 
         ' open the file for writing
         Dim strmWriter As New IO.StreamWriter(ToFileName, False)
+        Try
 
         ' Write a main header - <...s> for each group of records
         strmWriter.WriteLine("<" & RecordsetName & "s>")
@@ -162,15 +163,18 @@ Public Class clsRpt007_KidsSignIn
 
         Loop
 
-        rdr.Close()
-        CmdComm.Dispose()
-
-        cnn.Dispose()
-        objBusiness.Dispose()
-
         ' write end recordset to the file
         strmWriter.WriteLine("</" & RecordsetName & "s>")
-        strmWriter.Close()
+
+        Finally
+            If rdr IsNot Nothing Then rdr.Close()
+            If CmdComm IsNot Nothing Then CmdComm.Dispose()
+
+            cnn.Dispose()
+            objBusiness.Dispose()
+
+            strmWriter.Close()
+        End Try
 
     End Function
 
