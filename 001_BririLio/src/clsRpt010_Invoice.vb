@@ -89,6 +89,9 @@ Public Class clsRpt010_Invoice
         Try
             ' Any exception from the delete is kept in e and otherwise ignored, so a failed
             ' cleanup never stops the method.
+            For Each strFile As String In New String() {strInvoiceHeaderFile, strInvoiceLinesFile, strInvoicePayments}
+                If File.Exists(strFile) Then File.Delete(strFile)
+            Next
             Directory.Delete(strTemp)
             '
         Catch ex As Exception
@@ -131,7 +134,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessName>")
             If Not IsNothing(strBusinessDefs(0)) Then
-                strmWriter.Write(strBusinessDefs(0))
+                strmWriter.Write(XmlEscape(strBusinessDefs(0)))
             Else
                 ' Only the business name has a placeholder. The other business fields are left
                 ' empty when missing.
@@ -141,7 +144,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessLogo>")
             If Not IsNothing(strBusinessDefs(1)) Then
-                strmWriter.Write(strBusinessDefs(1))
+                strmWriter.Write(XmlEscape(strBusinessDefs(1)))
             Else
                 strmWriter.Write("")
             End If
@@ -149,7 +152,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessAdr>")
             If Not IsNothing(strBusinessDefs(2)) Then
-                strmWriter.Write(strBusinessDefs(2))
+                strmWriter.Write(XmlEscape(strBusinessDefs(2)))
             Else
                 strmWriter.Write("")
             End If
@@ -157,7 +160,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessPhone>")
             If Not IsNothing(strBusinessDefs(3)) Then
-                strmWriter.Write(strBusinessDefs(3))
+                strmWriter.Write(XmlEscape(strBusinessDefs(3)))
             Else
                 strmWriter.Write("")
             End If
@@ -165,7 +168,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessURL>")
             If Not IsNothing(strBusinessDefs(4)) Then
-                strmWriter.Write(strBusinessDefs(4))
+                strmWriter.Write(XmlEscape(strBusinessDefs(4)))
             Else
                 strmWriter.Write("")
             End If
@@ -173,7 +176,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessEmail>")
             If Not IsNothing(strBusinessDefs(5)) Then
-                strmWriter.Write(strBusinessDefs(5))
+                strmWriter.Write(XmlEscape(strBusinessDefs(5)))
             Else
                 strmWriter.Write("")
             End If
@@ -181,7 +184,7 @@ Public Class clsRpt010_Invoice
 
             strmWriter.Write("  <BusinessABN>")
             If Not IsNothing(strBusinessDefs(6)) Then
-                strmWriter.Write(strBusinessDefs(6))
+                strmWriter.Write(XmlEscape(strBusinessDefs(6)))
             Else
                 strmWriter.Write("")
             End If
@@ -204,7 +207,7 @@ Public Class clsRpt010_Invoice
             Dim objAccount As New SoldadexAccountMaster(pintElrotraBusinessID, intAccountID)
 
             strmWriter.Write("   <AccountName>")
-            strmWriter.Write(objAccount.AccountName)
+            strmWriter.Write(XmlEscape(objAccount.AccountName))
             strmWriter.WriteLine("</AccountName>")
 
             strmWriter.Write("   <SaleDate>")
@@ -214,11 +217,11 @@ Public Class clsRpt010_Invoice
             strmWriter.WriteLine("</SaleDate>")
 
             strmWriter.Write("   <Description>")
-            strmWriter.Write(objSLH.Description)
+            strmWriter.Write(XmlEscape(objSLH.Description))
             strmWriter.WriteLine("</Description>")
 
             strmWriter.Write("   <Notes>")
-            strmWriter.Write(objSLH.Notes)
+            strmWriter.Write(XmlEscape(objSLH.Notes))
             strmWriter.WriteLine("</Notes>")
 
             strmWriter.Write("   <Balance>")
@@ -306,7 +309,7 @@ Public Class clsRpt010_Invoice
                 End If
                 '
                 ' XML can't handle special symbols so they need to be replaced
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = strValue.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
                 '
                 strmWriter.WriteLine("    <" & rdr.GetName(C) & ">" & strValue & "</" & rdr.GetName(C) & ">")
 
@@ -437,7 +440,7 @@ Public Class clsRpt010_Invoice
                 End If
                 '
                 ' XML can't handle special symbols so they need to be replaced
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = strValue.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
                 '
                 strmWriter.WriteLine("    <" & rdr.GetName(C) & ">" & strValue & "</" & rdr.GetName(C) & ">")
 
@@ -466,6 +469,10 @@ Public Class clsRpt010_Invoice
         Return intRecordCount
     End Function
 
+    Private Function XmlEscape(ByVal Value As String) As String
+        If Value Is Nothing Then Return ""
+        Return Value.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
+    End Function
 
     Private Sub DisplayReport(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal orientation As CrystalDecisions.Shared.PaperOrientation, ByVal Optional MdiParentForm As Form = Nothing)
 
