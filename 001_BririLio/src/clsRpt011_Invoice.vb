@@ -73,7 +73,10 @@ Public Class clsRpt011_Invoice
     Try
       ' Directory.Delete without the recursive flag removes only an empty folder. Any failure,
       ' including the XML files still being present, is ignored by the empty Catch. The files have
-      ' already been read into in-memory datasets at this point.
+      ' already been read into in-memory datasets at this point, so they are removed first.
+      System.IO.File.Delete(tempPath & "InvoiceHeader.xml")
+      System.IO.File.Delete(tempPath & "InvoiceSalesLines.xml")
+      System.IO.File.Delete(tempPath & "InvoicePayments.xml")
       System.IO.Directory.Delete(tempPath)
     Catch ex As Exception
     End Try
@@ -108,7 +111,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessName>")
       If Not IsNothing(strBusinessDefs(0)) Then
-        outFile.Write(strBusinessDefs(0))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(0)))
       Else
         ' Only the business name gets fallback text; every other missing business value is written
         ' as an empty element.
@@ -118,7 +121,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessLogo>")
       If Not IsNothing(strBusinessDefs(1)) Then
-        outFile.Write(strBusinessDefs(1))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(1)))
       Else
         outFile.Write("")
       End If
@@ -126,7 +129,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessAdr>")
       If Not IsNothing(strBusinessDefs(2)) Then
-        outFile.Write(strBusinessDefs(2))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(2)))
       Else
         outFile.Write("")
       End If
@@ -134,7 +137,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessPhone>")
       If Not IsNothing(strBusinessDefs(3)) Then
-        outFile.Write(strBusinessDefs(3))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(3)))
       Else
         outFile.Write("")
       End If
@@ -142,7 +145,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessURL>")
       If Not IsNothing(strBusinessDefs(4)) Then
-        outFile.Write(strBusinessDefs(4))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(4)))
       Else
         outFile.Write("")
       End If
@@ -150,7 +153,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessEmail>")
       If Not IsNothing(strBusinessDefs(5)) Then
-        outFile.Write(strBusinessDefs(5))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(5)))
       Else
         outFile.Write("")
       End If
@@ -158,7 +161,7 @@ Public Class clsRpt011_Invoice
 
       outFile.Write("  <BusinessABN>")
       If Not IsNothing(strBusinessDefs(6)) Then
-        outFile.Write(strBusinessDefs(6))
+        outFile.Write(objGeneral.CharacterCheckForXML(strBusinessDefs(6)))
       Else
         outFile.Write("")
       End If
@@ -175,7 +178,7 @@ Public Class clsRpt011_Invoice
       'Get Account name
       Dim objAccount As New SoldadexAccountMaster(pintElrotraBusinessID, intAccountID)
       outFile.Write("   <AccountName>")
-      outFile.Write(objAccount.AccountName)
+      outFile.Write(objGeneral.CharacterCheckForXML(objAccount.AccountName))
       outFile.WriteLine("</AccountName>")
 
       outFile.Write("   <SaleDate>")
@@ -253,8 +256,8 @@ Public Class clsRpt011_Invoice
           strValue = rdrData.Item(n)
         End If
 
-        'Strip for & as crystal does not like them
-        strValue = strValue.Replace("&", "&amp;")
+        'Escape &, < and > as crystal does not like them
+        strValue = objGeneral.CharacterCheckForXML(strValue)
 
         'Write the field tag and value to xml file
         outFile.WriteLine("    <" & rdrData.GetName(n) & ">" & strValue & "</" & rdrData.GetName(n) & ">")
@@ -365,8 +368,8 @@ Public Class clsRpt011_Invoice
             strValue = rdrData.Item(n)
           End If
 
-          'Strip for & as crystal does not like them
-          strValue = strValue.Replace("&", "&amp;")
+          'Escape &, < and > as crystal does not like them
+          strValue = objGeneral.CharacterCheckForXML(strValue)
 
           'Write the field tag and value to xml file
           outFile.WriteLine("    <" & rdrData.GetName(n) & ">" & strValue & "</" & rdrData.GetName(n) & ">")
