@@ -81,7 +81,14 @@ Public Class clsRpt014_MemberSummary
 
         ' CreateHeader returns 1 only when the heading procedure returned a row. That decides
         ' whether any report is shown at all.
-        If CreateHeader(strFileName) > 0 Then
+        Dim intHeader As Integer = 0
+        Try
+            intHeader = CreateHeader(strFileName)
+        Catch ex As Exception
+            AddToErrors(ex.Message)
+            bReturn = False
+        End Try
+        If intHeader > 0 Then
             Try
 
                 Dim rpt As ReportDocument = New crp014_MemberSummary
@@ -157,7 +164,7 @@ Public Class clsRpt014_MemberSummary
                 AddToErrors(ex.Message)
                 bReturn = False
             End Try
-        Else
+        ElseIf bReturn Then
             MessageBox.Show("No records were found with these parameters.", "No Records Found", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -188,6 +195,7 @@ Public Class clsRpt014_MemberSummary
         Dim objGen As New ElrotraGeneral
         Dim dtData As DataTable = Nothing
         Dim sw As New System.IO.StreamWriter(XMLFile, False)
+        Try
 
         sw.WriteLine("<ContactSummaryHeader>")
 
@@ -235,7 +243,9 @@ Public Class clsRpt014_MemberSummary
 
         sw.WriteLine("</ContactSummaryHeader>")
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
 
         Return intReturn
 
@@ -250,6 +260,7 @@ Public Class clsRpt014_MemberSummary
         Dim objGen As New ElrotraGeneral
         Dim dtData As DataTable = Nothing
         Dim sw As New System.IO.StreamWriter(XMLFile, False)
+        Try
 
         sw.WriteLine("<ContactSummaryClasses>")
 
@@ -287,7 +298,9 @@ Public Class clsRpt014_MemberSummary
 
         sw.WriteLine("</ContactSummaryClasses>")
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
 
         Return intReturn
 
@@ -432,6 +445,7 @@ Public Class clsRpt014_MemberSummary
         Dim objGen As New ElrotraGeneral
         Dim dtData As DataTable = Nothing
         Dim sw As New System.IO.StreamWriter(XMLFile, False)
+        Try
 
         sw.WriteLine("<ContactSummaryComps>")
 
@@ -487,7 +501,9 @@ Public Class clsRpt014_MemberSummary
 
         sw.WriteLine("</ContactSummaryComps>")
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
 
         Return intReturn
 
@@ -498,6 +514,7 @@ Public Class clsRpt014_MemberSummary
         Dim objGen As New ElrotraGeneral
         Dim dtData As DataTable = Nothing
         Dim sw As New System.IO.StreamWriter(XMLFile, False)
+        Try
 
         sw.WriteLine("<ContactSummaryNotes>")
 
@@ -547,7 +564,9 @@ Public Class clsRpt014_MemberSummary
 
         sw.WriteLine("</ContactSummaryNotes>")
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
 
         Return intReturn
 
