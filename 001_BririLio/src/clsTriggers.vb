@@ -48,6 +48,7 @@ Public Class clsTriggers
 
         dg = New ElrotraGeneral
         cn = dg.ConnectToDatabase
+        Try
 
         'Finds the effect of the Type on the Spark
         strg = "Select trgEffectTypeID, trgEffectToID From tblTriggerMaster " & _
@@ -106,6 +107,11 @@ Public Class clsTriggers
                     End If
             End Select
         End If
+
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
 
         Return blnRet
     End Function
