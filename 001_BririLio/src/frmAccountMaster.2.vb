@@ -172,8 +172,10 @@ Partial Public Class frmAccountMaster
                     .RelationshipID = intRelationshipID
 
                     'set audit fieldsd
-                    .CreateID = pusrCurrent.UserID
-                    .CreateTS = Now
+                    If Me.intSelectedContactID <= 0 Then
+                        .CreateID = pusrCurrent.UserID
+                        .CreateTS = Now
+                    End If
 
                     'Rating
                     Try
@@ -295,6 +297,9 @@ Partial Public Class frmAccountMaster
         Me.txtContactDOB.Text = ""
         Me.txtMemberCode.Text = ""
         Me.cboOccupation.SelectedItem = Nothing
+        Me.cboContactRelationship.SelectedItem = Nothing
+        Me.cboContactRating.SelectedItem = Nothing
+        Me.chkBusinessOwner.Checked = False
 
         Me.radContactMale.Checked = False
         Me.radContactFemale.Checked = False
