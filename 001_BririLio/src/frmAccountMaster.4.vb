@@ -50,9 +50,8 @@ Partial Public Class frmAccountMaster
                         strValue = sdrReader(iIndex)
                     End If
                 End If
-                ' Ampersands are escaped before the value is written; this is the only escaping
-                ' applied here.
-                strValue = strValue.Replace("&", "&amp;")
+                ' Ampersands and angle brackets are escaped before the value is written.
+                strValue = objElrotra.CharacterCheckForXML(strValue)
                 ' Column names from the procedure become element names as they stand. Renaming a
                 ' column in the procedure renames the XML element the report reads.
                 fileXML.WriteLine("    <" & sdrReader.GetName(iIndex) & ">" & strValue & "</" & sdrReader.GetName(iIndex) & ">")
@@ -124,7 +123,7 @@ Partial Public Class frmAccountMaster
                         strValue = sdrReader(iIndex)
                     End If
                 End If
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = objElrotra.CharacterCheckForXML(strValue)
                 fileXML.WriteLine("    <" & sdrReader.GetName(iIndex) & ">" & strValue & "</" & sdrReader.GetName(iIndex) & ">")
 
             Next
@@ -190,7 +189,7 @@ Partial Public Class frmAccountMaster
                         strValue = sdrReader(iIndex)
                     End If
                 End If
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = objElrotra.CharacterCheckForXML(strValue)
                 fileXML.WriteLine("    <" & sdrReader.GetName(iIndex) & ">" & strValue & "</" & sdrReader.GetName(iIndex) & ">")
 
             Next
@@ -226,6 +225,8 @@ Partial Public Class frmAccountMaster
         Dim strValue As String
         Dim fileXML As New System.IO.StreamWriter(XMLFile, False)
 
+        Try
+
         fileXML.WriteLine("<Notes>")
 
         objElrotra = New ElrotraGeneral
@@ -249,6 +250,7 @@ Partial Public Class frmAccountMaster
                     strValue = sdrReader(iIndex)
                 End If
                 strValue = strValue.Replace("&", "&amp;")
+                strValue = strValue.Replace("<", "&lt;").Replace(">", "&gt;")
                 fileXML.WriteLine("    <" & sdrReader.GetName(iIndex) & ">" & strValue & "</" & sdrReader.GetName(iIndex) & ">")
 
             Next
@@ -270,6 +272,15 @@ Partial Public Class frmAccountMaster
         sqlConn.Dispose()
         objElrotra.Dispose()
 
+        Catch
+            If sdrReader IsNot Nothing Then sdrReader.Close()
+            If sqlCmd IsNot Nothing Then sqlCmd.Dispose()
+            fileXML.Close()
+            If sqlConn IsNot Nothing Then sqlConn.Dispose()
+            If objElrotra IsNot Nothing Then objElrotra.Dispose()
+            Throw
+        End Try
+
         Return iRowCount
 
     End Function
@@ -290,7 +301,7 @@ Partial Public Class frmAccountMaster
         strData = objElrotra.GeneralLookupItemGet(pintElrotraBusinessID, "Disclaimer", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
         For Each strLine In strData
             fileXML.WriteLine("  <TextRecord>")
-            strLine = strLine.Replace("&", "&amp;")
+            strLine = objElrotra.CharacterCheckForXML(strLine)
             fileXML.WriteLine("    <TextField>" & strLine & "</TextField>")
             fileXML.WriteLine("  </TextRecord>")
             iRowCount += 1
@@ -493,7 +504,12 @@ Partial Public Class frmAccountMaster
 
     Private Sub btnRpt0006_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRpt0006.Click
 
-        RunRpt006WithXML()
+        btnRpt0006.Enabled = False
+        Try
+            RunRpt006WithXML()
+        Finally
+            btnRpt0006.Enabled = True
+        End Try
 
     End Sub
 
@@ -568,7 +584,7 @@ Partial Public Class frmAccountMaster
                             strValue = sdrReader(iIndex)
                         End If
                 End Select
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = objElrotra.CharacterCheckForXML(strValue)
                 fileXML.WriteLine("    <" & sdrReader.GetName(iIndex) & ">" & strValue & "</" & sdrReader.GetName(iIndex) & ">")
 
             Next
