@@ -130,6 +130,7 @@ Partial Public Class frmAccountMaster
             ' touching the grid, so the previous rows stay on screen.
             lngContactID = CInt(lstCompetitionContacts.SelectedValue)
         Catch ex As Exception
+            agComp.Dispose()
             Exit Sub
         End Try
 
@@ -196,6 +197,7 @@ Partial Public Class frmAccountMaster
     Private Sub btnRpt014_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRpt014.Click
         Dim frmOpen As New frmRpt014_ContactSummary(intThisAccountID, intSelectedContactID, DateTime.MinValue)
         frmOpen.ShowDialog()
+        frmOpen.Dispose()
     End Sub
 
 #End Region
