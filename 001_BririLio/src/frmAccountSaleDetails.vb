@@ -227,6 +227,7 @@ Public Class frmAccountSaleDetails
         grdSales.Columns(intColIndex).DefaultCellStyle.Format = "$0.00"
 
         grdSales.DataSource = ag.GetData(strSQL).Tables(0)
+        cn.Dispose()
         ' Clearing the current cell leaves no row selected after a reload. The item buttons then
         ' report that nothing is selected until a row is clicked.
         grdSales.CurrentCell = Nothing
@@ -414,7 +415,7 @@ Public Class frmAccountSaleDetails
         ' Offers an arrangement when any added item has a GeckoArngTypeID above 0.
         If blnGReq Then
             Dim strPlural As String
-            If bytFrameSet = 1 Then
+            If frm.lstItems.SelectedItems.Count <= 1 Then
                 strPlural = "The Sales Item that you entered requires an Arrangement to be made in the Pritaza Gecko System." & Environment.NewLine & Environment.NewLine
             Else
                 strPlural = "At least one of the Sales Item that you entered requires an Arrangement to be made in the Pritaza Gecko System." & Environment.NewLine & Environment.NewLine
@@ -644,7 +645,9 @@ Public Class frmAccountSaleDetails
             soldadexSH.SaleDate = dtpSaleDate.Value
             soldadexSH.Description = txtSaleDesc.Text
             soldadexSH.Notes = txtSaleNotes.Text
-            soldadexSH.Save()
+            If Not soldadexSH.Save() Then
+                MessageBox.Show(soldadexSH.ErrorsAll, "Error(s) Saving", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
     End Sub
 
@@ -653,6 +656,7 @@ Public Class frmAccountSaleDetails
     ''' the prices.
     ''' </summary>
     Private Sub grdSales_CellMouseDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdSales.CellMouseDoubleClick
+        If grdSales.CurrentCell Is Nothing Then Exit Sub
         Select Case grdSales.CurrentCell.ColumnIndex
             Case 2
                 'Start Date
@@ -981,7 +985,7 @@ Public Class frmAccountSaleDetails
             Dim strBusiness() As String = ag.GeneralLookupItemGet(pintElrotraBusinessID, "BusinessName", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
             sw.WriteLine("  <BusinessName>")
             If Not IsNothing(strBusiness(0)) Then
-                sw.Write(strBusiness(0))
+                sw.Write(ag.CharacterCheckForXML(strBusiness(0)))
             Else
                 ' Falls back to this name when the lookup's first entry is Nothing.
                 sw.Write("My Business Name")
@@ -991,13 +995,12 @@ Public Class frmAccountSaleDetails
             strBusiness = ag.GeneralLookupItemGet(pintElrotraBusinessID, "BusinessLogo", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
             sw.WriteLine("  <BusinessLogo>")
             If Not IsNothing(strBusiness(0)) Then
-                sw.Write(strBusiness(0))
+                sw.Write(ag.CharacterCheckForXML(strBusiness(0)))
             Else
                 sw.Write("")
             End If
             sw.WriteLine("  </BusinessLogo>")
 
-            ag.Dispose() : ag = Nothing
 
 
             sw.Write("   <SlhID>")
@@ -1010,7 +1013,7 @@ Public Class frmAccountSaleDetails
 
             soldadexAM = New SoldadexAccountMaster(pintElrotraBusinessID, intThisAccountID)
             sw.Write("   <AccountName>")
-            sw.Write(soldadexAM.AccountName)
+            sw.Write(ag.CharacterCheckForXML(soldadexAM.AccountName))
             sw.WriteLine("</AccountName>")
 
             sw.Write("   <SaleDate>")
@@ -1018,12 +1021,13 @@ Public Class frmAccountSaleDetails
             sw.WriteLine("</SaleDate>")
 
             sw.Write("   <Description>")
-            sw.Write(soldadexSH.Description)
+            sw.Write(ag.CharacterCheckForXML(soldadexSH.Description))
             sw.WriteLine("</Description>")
 
             sw.Write("   <Notes>")
-            sw.Write(soldadexSH.Notes)
+            sw.Write(ag.CharacterCheckForXML(soldadexSH.Notes))
             sw.WriteLine("</Notes>")
+            ag.Dispose() : ag = Nothing
             sw.Write("   <Balance>")
             ' Balance is the formatted text from the screen, so it reflects the last
             ' CalcSaleTotals and not the database.
@@ -1086,7 +1090,7 @@ Public Class frmAccountSaleDetails
                     End If
                 End If
 
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = ag.CharacterCheckForXML(strValue)
 
                 sw.WriteLine("    <" & dr.GetName(x) & ">" & strValue & "</" & dr.GetName(x) & ">")
             Next
@@ -1187,7 +1191,7 @@ Public Class frmAccountSaleDetails
                     End If
                 End If
 
-                strValue = strValue.Replace("&", "&amp;")
+                strValue = ag.CharacterCheckForXML(strValue)
 
                 sw.WriteLine("    <" & dr.GetName(x) & ">" & strValue & "</" & dr.GetName(x) & ">")
             Next
@@ -1347,7 +1351,9 @@ Public Class frmAccountSaleDetails
                         .Status = True
                     End With
 
-                    soldadexSC.Save()
+                    If Not soldadexSC.Save() Then
+                        MessageBox.Show("The contact could not be linked to this Sale.", "Error(s) Saving Contact", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End If
                 Next
 
             Else
@@ -1371,7 +1377,9 @@ Public Class frmAccountSaleDetails
                             .Status = True
                         End With
 
-                        soldadexSC.Save()
+                        If Not soldadexSC.Save() Then
+                            MessageBox.Show("The contact could not be linked to this Sale.", "Error(s) Saving Contact", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
                     End If
 
                 Next x
@@ -1624,7 +1632,7 @@ Public Class frmAccountSaleDetails
             strSQL = "Update tblTransactionMaster Set trnForeignID = 0 Where trnArrangementID = " & lblArrangementActive.Tag & " And trnStatus = 1 And trnTypeID In (1,2) "
             blnSyncOK = ggs.ExecCommand(strSQL, 0)
             If Not blnSyncOK Then
-                MessageBox.Show(ag.ErrorsAll, "Error(s) In Gecko - Reset", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(ggs.ErrorsAll, "Error(s) In Gecko - Reset", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
 
@@ -1634,12 +1642,12 @@ Public Class frmAccountSaleDetails
             ' SyncGeckoPayments is given the account, not this sale, so its matching spans every
             ' sale of the account.
             blnSyncOK = gf.SyncGeckoPayments(pintElrotraBusinessID, pintGeckoBusinessID, intThisAccountID)
-            If Not blnSyncOK Then MessageBox.Show(ag.ErrorsAll, "Error(s) In Gecko - Sync Payments", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not blnSyncOK Then MessageBox.Show(gf.ErrorsAll, "Error(s) In Gecko - Sync Payments", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             ' blnSyncOK is overwritten here, so costs are synced even when the payment sync
             ' reported an error.
             blnSyncOK = gf.SyncGeckoCosts(pintElrotraBusinessID, pintGeckoBusinessID, intThisAccountID, CInt(lblArrangementActive.Tag))
-            If Not blnSyncOK Then MessageBox.Show(ag.ErrorsAll, "Error(s) In Gecko - Sync Costs", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not blnSyncOK Then MessageBox.Show(gf.ErrorsAll, "Error(s) In Gecko - Sync Costs", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
         ' Runs whatever the outcome, so the grid shows what the database now holds. The caller
