@@ -208,6 +208,9 @@ Public Class frmAutoProcessing
         Dim strSQL As String
         Dim tmpTime As DateTime
 
+        ' The timer is stopped while the tasks run, and started again however they end.
+        Timer1.Enabled = False
+        Try
         Me.Cursor = Cursors.WaitCursor
 
         ' Due tasks are picked by the server clock (SYSDATETIME), while log times come from this
@@ -262,7 +265,13 @@ Public Class frmAutoProcessing
             lblStatus.BackColor = Color.Red
         End If
 
+        ag.Dispose()
+        ag = Nothing
+
         Me.Cursor = Cursors.Default
+        Finally
+            Timer1.Enabled = chkTimerOn.Checked
+        End Try
 
     End Sub
 
@@ -331,6 +340,7 @@ Public Class frmAutoProcessing
             MsgBox(ag.ErrorsAll)
             blnOK = False
         End If
+        ag.Dispose()
         ag = Nothing
 
         Return blnOK
