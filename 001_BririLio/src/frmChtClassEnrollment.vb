@@ -38,17 +38,25 @@ Public Class frmChtClassEnrollment
         ' DateName(dw) returns weekday names in the server's language. LoadClassTimes sends these
         ' same strings back as @Day values, so they compare against the same DateName output.
         Dim pstrQuery As String = "Select Distinct DateName(dw,clsStart) From tblclassMaster Where clsStatus = 1 And clsTypeID = " & intClassTypeID.ToString
-        Dim pcmd As New SqlClient.SqlCommand(pstrQuery, pobjElrotraGeneral.ConnectToDatabase)
-        Dim pdtr As SqlClient.SqlDataReader = pcmd.ExecuteReader
-        Do While pdtr.Read
-            lstClassDays.Items.Add(pdtr(0))
-            ' Every day starts checked, so the first time list covers all days.
-            lstClassDays.SetItemCheckState(intIndex, CheckState.Checked)
-            intIndex = intIndex + 1
-        Loop
-        pdtr.Close()
-        pcmd.Dispose()
-        pobjElrotraGeneral.Dispose()
+        Dim pcmd As SqlClient.SqlCommand = Nothing
+        Dim pdtr As SqlClient.SqlDataReader = Nothing
+        Try
+            pcmd = New SqlClient.SqlCommand(pstrQuery, pobjElrotraGeneral.ConnectToDatabase)
+            pdtr = pcmd.ExecuteReader
+            Do While pdtr.Read
+                lstClassDays.Items.Add(pdtr(0))
+                ' Every day starts checked, so the first time list covers all days.
+                lstClassDays.SetItemCheckState(intIndex, CheckState.Checked)
+                intIndex = intIndex + 1
+            Loop
+        Finally
+            If pdtr IsNot Nothing Then pdtr.Close()
+            If pcmd IsNot Nothing Then
+                pcmd.Connection.Dispose()
+                pcmd.Dispose()
+            End If
+            pobjElrotraGeneral.Dispose()
+        End Try
         LoadClassTimes()
     End Sub
     Private Sub LoadClassTimes()
@@ -83,20 +91,28 @@ Public Class frmChtClassEnrollment
             intParam += 1
         Next
         pstrQuery = pstrQuery.Substring(0, pstrQuery.Length - 1) & ")"
-        Dim pcmd As New SqlClient.SqlCommand(pstrQuery, pobjElrotraGeneral.ConnectToDatabase)
-        ' Parameter names must match the placeholders built above, index for index.
-        For intParam = 0 To pstrClassDays.Length - 1
-            pcmd.Parameters.AddWithValue("@Day" & intParam.ToString, pstrClassDays(intParam))
-        Next
-        Dim pdtr As SqlClient.SqlDataReader = pcmd.ExecuteReader
-        Do While pdtr.Read
-            lstClassTimes.Items.Add(Format(pdtr(0), "Short Time"))
-            lstClassTimes.SetItemCheckState(intIndex, CheckState.Checked)
-            intIndex = intIndex + 1
-        Loop
-        pdtr.Close()
-        pcmd.Dispose()
-        pobjElrotraGeneral.Dispose()
+        Dim pcmd As SqlClient.SqlCommand = Nothing
+        Dim pdtr As SqlClient.SqlDataReader = Nothing
+        Try
+            pcmd = New SqlClient.SqlCommand(pstrQuery, pobjElrotraGeneral.ConnectToDatabase)
+            ' Parameter names must match the placeholders built above, index for index.
+            For intParam = 0 To pstrClassDays.Length - 1
+                pcmd.Parameters.AddWithValue("@Day" & intParam.ToString, pstrClassDays(intParam))
+            Next
+            pdtr = pcmd.ExecuteReader
+            Do While pdtr.Read
+                lstClassTimes.Items.Add(Format(pdtr(0), "Short Time"))
+                lstClassTimes.SetItemCheckState(intIndex, CheckState.Checked)
+                intIndex = intIndex + 1
+            Loop
+        Finally
+            If pdtr IsNot Nothing Then pdtr.Close()
+            If pcmd IsNot Nothing Then
+                pcmd.Connection.Dispose()
+                pcmd.Dispose()
+            End If
+            pobjElrotraGeneral.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
