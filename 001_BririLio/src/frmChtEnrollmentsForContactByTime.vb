@@ -31,7 +31,7 @@ Public Class frmChtEnrollmentsForContactByTime
          + objAG.ConvertDateToSQLServerFormat(dtpTo.Value, True, False) + "' "
         If objAG.GetDataTable(Sql, Rst) = True Then
 
-            ' With zero rows, the DataSource is left as it was, so an earlier chart stays on
+            ' With zero rows the empty result is bound, so an earlier chart does not stay on
             ' screen.
             If Rst.Rows.Count > 0 Then
                 Me.chtEnrollments.DataSource = Rst
@@ -44,6 +44,7 @@ Public Class frmChtEnrollmentsForContactByTime
                 ' row per week.
                 chtEnrollments.Series(Series.Name).YValueMembers = "Enrollments"
             Else
+                Me.chtEnrollments.DataSource = Rst
                 MessageBox.Show("no class enrollments have been found for this contact in the period specified.", "No Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
 
