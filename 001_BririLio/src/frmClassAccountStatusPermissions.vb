@@ -59,6 +59,7 @@ Public Class frmClassAccountStatusPermissions
             For Each dtr As DataRow In dtALLOWED.Rows
                 lstClassesAllowed.Items.Add(New ListItem(CStr(dtr.Item("ClassDesc")), CStr(dtr.Item("ClassTypeID"))))
             Next
+            ogen.Dispose()
         End If
 
     End Sub
@@ -109,6 +110,7 @@ Public Class frmClassAccountStatusPermissions
             ' On failure the lists are left as they were.
             MessageBox.Show(ogen.ErrorsAll, "Error(s)")
         End If
+        ogen.Dispose()
 
     End Sub
 
@@ -148,6 +150,7 @@ Public Class frmClassAccountStatusPermissions
         Else
             MessageBox.Show(ogen.ErrorsAll, "Error(s)")
         End If
+        ogen.Dispose()
 
     End Sub
 
