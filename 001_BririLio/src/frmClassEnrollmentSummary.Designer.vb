@@ -142,8 +142,8 @@ Partial Class frmClassEnrollmentSummary
     Me.Controls.Add(Me.Label4)
     Me.Controls.Add(Me.Label3)
     Me.Controls.Add(Me.Label2)
-    Me.Controls.Add(Me.grdResults)
     Me.Controls.Add(Me.btnCancel)
+    Me.Controls.Add(Me.grdResults)
     Me.Name = "frmClassEnrollmentSummary"
     Me.Text = "Class Enrollment Summary"
     CType(Me.grdResults, System.ComponentModel.ISupportInitialize).EndInit()
