@@ -63,6 +63,8 @@ Public Class frmClassEnrollmentSummary
     ' Only the first table is shown, and with AutoGenerateColumns its columns come from whatever
     ' the stored procedure returns.
     grdResults.DataSource = pbjGeneral.GetData(pdtrResults).Tables(0)
+    pdtrResults.Close()
+    pconElrotraDB.Close()
     Me.Cursor = Cursors.Default
   End Sub
 
