@@ -196,6 +196,8 @@ Public Class frmClassMaintenance
             grdClassTimes.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             grdClassTimes.Columns(intColumn).DefaultCellStyle.Format = "h:mm tttt"
             grdClassTimes.DataSource = objGen.GetData(strStoredProc).Tables(0)
+            sqlConn.Close()
+            objGen.Dispose()
 
         End If
 
