@@ -17,12 +17,16 @@ Public Class frmClassNew
         soldadexGen.Dispose()
     End Sub
 
-    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        Me.ValidateChildren()
+    ''' <summary>
+    ''' Save sets OK, which starts the close at once under Mono, so the check that keeps the form
+    ''' open is made here.
+    ''' </summary>
+    Private Sub frmClassNew_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult = DialogResult.OK AndAlso Not Me.ValidateChildren() Then e.Cancel = True
     End Sub
 
     ''' <summary>
-    ''' With no class type selected, this beeps and cancels validation, so ValidateChildren in Save
+    ''' With no class type selected, this beeps and cancels validation, so ValidateChildren on Save
     ''' fails.
     ''' </summary>
     Private Sub lstClasses_Validating(sender As Object, e As CancelEventArgs) Handles lstClasses.Validating
