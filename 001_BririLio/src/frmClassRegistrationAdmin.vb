@@ -113,6 +113,7 @@ Public Class frmClassRegistrationAdmin
         grdClasses.Columns.Item(i).DefaultCellStyle.Format = "h:mm tttt"
 
         grdClasses.DataSource = ag.GetData(strSQL).Tables(0)
+        sqlcon.Dispose() : ag.Dispose()
 
     End Sub
 
@@ -160,7 +161,7 @@ Public Class frmClassRegistrationAdmin
                 arncls.InstructorID = 0
                 arncls.Notes = ""
                 arncls.Status = True
-                arncls.CreateID = pusrCurrent.CreateID
+                arncls.CreateID = pusrCurrent.UserID
                 arncls.CreateTS = Now()
                 If arncls.Save() = False Then
                     MessageBox.Show(arncls.ErrorsAll, "Unexpected Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -168,6 +169,7 @@ Public Class frmClassRegistrationAdmin
             End If
         Loop
         sdr.Close()
+        sqlCmd.Dispose() : sqlcon.Dispose() : ag.Dispose()
 
     End Sub
 
@@ -496,7 +498,7 @@ Public Class frmClassRegistrationAdmin
                     .ClassID = intClassID
                     .SalesHeaderID = intHdrID
                     .SalesLineID = intLineID
-                    .CreateID = pusrCurrent.CreateID
+                    .CreateID = pusrCurrent.UserID
                     .CreateTS = Now()
                     .Status = True
                     .AttendanceID = 3
@@ -684,6 +686,7 @@ Public Class frmClassRegistrationAdmin
         sda.Fill(dtMembers)
         sda.Dispose()
         sqlCmd.Dispose()
+        sqlcon.Dispose() : ag.Dispose()
         grdMembers.DataSource = dtMembers
         ' Scanner mode enrolls at once only when the search returns exactly one row.
         ' AllowUserToAddRows is False, so Rows.Count holds only data rows. With zero or several
@@ -792,7 +795,7 @@ Public Class frmClassRegistrationAdmin
                 soldadex.InstructorID = 0
                 soldadex.Notes = ""
                 soldadex.Status = True
-                soldadex.CreateID = pusrCurrent.CreateID
+                soldadex.CreateID = pusrCurrent.UserID
                 soldadex.CreateTS = Now()
                 If soldadex.Save = False Then
                     MessageBox.Show(soldadex.ErrorsAll, "Unexpected Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -819,7 +822,7 @@ Public Class frmClassRegistrationAdmin
             ' the row stays in the table.
             Dim ac As New SoldadexEnrollment(intEnrolID)
             ac.Status = False
-            ac.InactiveID = pusrCurrent.CreateID
+            ac.InactiveID = pusrCurrent.UserID
             ac.InactiveTS = Now()
             If ac.Save Then
                 StatusBar1.Panels(0).Text = "Member Enrolment Removed."
@@ -861,15 +864,19 @@ Public Class frmClassRegistrationAdmin
                 StatusBar1.Panels(0).Text = "Class has been deleted."
             Else
                 MessageBox.Show(ac.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End If
             ' Each enrollment of the class is set inactive in its own Save, after the class save
-            ' has run.
+            ' has succeeded.
             If Not IsNothing(ac.Enrollments) Then
                 For Each soldadexEnrol As SoldadexEnrollment In ac.Enrollments
                     soldadexEnrol.Status = False
                     soldadexEnrol.InactiveID = pusrCurrent.UserID
                     soldadexEnrol.InactiveTS = Now()
-                    soldadexEnrol.Save()
+                    If Not soldadexEnrol.Save() Then
+                        StatusBar1.Panels(0).Text = "Class has been deleted, but not all enrolments were removed."
+                        MessageBox.Show(soldadexEnrol.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End If
                 Next
             End If
 
@@ -957,6 +964,9 @@ Public Class frmClassRegistrationAdmin
     End Sub
 
     Private Sub chkCancel_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles chkCancel.KeyPress
+        If e.KeyChar <> " "c Then Exit Sub
+        e.Handled = True
+        chkCancel.Checked = Not chkCancel.Checked
         Me.Cursor = Cursors.WaitCursor
         ClassCancelToggle()
         RefreshForm()
@@ -1028,6 +1038,7 @@ Public Class frmClassRegistrationAdmin
             MessageBox.Show(ag.ErrorsAll, "Error(s) Producing Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
         'finished
+        sqlcon.Dispose() : ag.Dispose()
         sqlcon = Nothing : ag = Nothing
         Me.Cursor = Cursors.Default
     End Sub
