@@ -106,6 +106,9 @@ Public Class frmClassRegistrationMember
 
         Me.grdClasses.DataSource = soldadexG.GetData(strSQL).Tables(0)
 
+        conn.Dispose()
+        soldadexG.Dispose()
+
     End Sub
 
 
@@ -228,6 +231,9 @@ Public Class frmClassRegistrationMember
         Else
             MessageBox.Show(strError, "Error(s) Searching For Member", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
+
+        conn.Dispose()
+        soldadexG.Dispose()
 
 
     End Sub
@@ -362,9 +368,9 @@ Public Class frmClassRegistrationMember
         Me.Label1.Text = Me.pgbRefresh.Value.ToString & " - " & Me.intCountDown
         Dim modnumber As Object
 
-        ' This keeps Value below Maximum, because setting it above Maximum throws. With a Maximum
-        ' of 240 the bar stops at 239.
-        If pgbRefresh.Value + 1 < pgbRefresh.Maximum Then
+        ' This keeps Value at or below Maximum, because setting it above Maximum throws. With a
+        ' Maximum of 240 the bar stops at 240.
+        If pgbRefresh.Value + 1 <= pgbRefresh.Maximum Then
             pgbRefresh.Value += 1
         End If
         If intCountDown = 0 Then
