@@ -607,7 +607,7 @@ Public Class frmCompetitionMaster
 
         ' here we monitor for clicks on a competitor record, but we only process those in the delete button column (index 4)
 
-        If e.ColumnIndex = 4 Then
+        If e.ColumnIndex = 4 AndAlso e.RowIndex >= 0 Then
 
             Dim CompID As Integer = 0
             Dim strName As String = ""
