@@ -26,9 +26,9 @@ Public Class frmContactSelect
                     " Where (conFirstName LIKE @FirstName) And " & _
                             "(conLastName LIKE @LastName) And " & _
                             "conBusinessID = " & pintElrotraBusinessID.ToString & " "
-        ' The test sits in the Where clause of a Left Join, so accounts with no status row are
-        ' dropped too when this box is checked.
-        If chkExcludeClosed.Checked = True Then strSQL &= " And acsAccountClosed = 0 "
+        ' The test sits in the Where clause of a Left Join, so ISNULL keeps accounts with no
+        ' status row when this box is checked.
+        If chkExcludeClosed.Checked = True Then strSQL &= " And ISNULL(acsAccountClosed, 0) = 0 "
         ' ORDER BY must come after the optional filter.
         strSQL &= "ORDER BY conFirstName, conLastName"
 
@@ -48,6 +48,7 @@ Public Class frmContactSelect
         grdContacts.Columns(lintCol).DataPropertyName = "conLastName"
 
         Dim dtContacts As New System.Data.DataTable
+        Using cn
         Using cmd As New SqlClient.SqlCommand(strSQL, cn)
             ' The trailing % makes each box a prefix match, so "Jo" finds John and Joan, and an
             ' empty box matches every name.
@@ -56,6 +57,7 @@ Public Class frmContactSelect
             Using da As New SqlClient.SqlDataAdapter(cmd)
                 da.Fill(dtContacts)
             End Using
+        End Using
         End Using
         grdContacts.DataSource = dtContacts
 
