@@ -73,6 +73,7 @@ Public Class frmGradingMaster
                         New SqlClient.SqlParameter With {.ParameterName = "@gluIndex", .Value = intStyleID}) Then
                         .LoadDropdown_GeneralLookup(lstStyles, pintElrotraBusinessID, "GradingStyle", SortOrder.Ascending)
                     Else
+                        MessageBox.Show(strError, "Error(s) Renaming Style", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         .LoadDropdown_GeneralLookup(lstStyles, pintElrotraBusinessID, "GradingStyle", SortOrder.Ascending)
                     End If
 
@@ -281,8 +282,11 @@ Public Class frmGradingMaster
         End Try
 
         Dim strSQL As String = ""
-        ' A new grade is placed after the current ones. With 4 rows shown it gets grdSort 5.
-        Dim intRowCount As Integer = grdGradings.RowCount + 1
+        ' A new grade is placed after the current ones. It gets one more than the highest grdSort shown.
+        Dim intRowCount As Integer = 1
+        For Each dgvRow As DataGridViewRow In grdGradings.Rows
+            If Not IsDBNull(dgvRow.Cells("grdSort").Value) AndAlso CInt(dgvRow.Cells("grdSort").Value) >= intRowCount Then intRowCount = CInt(dgvRow.Cells("grdSort").Value) + 1
+        Next
 
         With New ElrotraGeneral
             ' A blank or non-numeric class count is saved as 0 rather than rejected. "1.5" passes
