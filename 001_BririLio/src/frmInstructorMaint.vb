@@ -164,7 +164,7 @@ Public Class frmInstructorMaint
             ' The ID is read again from the highlighted row, so that row is the one retired.
             intSelectedID = CInt(grdInstructors.CurrentRow.Cells("insID").Value)
         Catch ex As Exception
-            intSelectedID = -1
+            intSelectedID = 0
             Exit Sub
         End Try
 
