@@ -101,6 +101,8 @@ Public Class frmItemMaster
         Me.grdItems.DataSource = clsGeneral.GetData(strSQL).Tables(0)
 
         'clean up
+        If cnnADODB IsNot Nothing Then cnnADODB.Dispose()
+        Call clsGeneral.Dispose()
         Me.grdItems.CurrentCell = Nothing
     End Sub
 #End Region
@@ -153,11 +155,11 @@ Public Class frmItemMaster
 
         If intID > 0 Then
             clsItem = New SoldadexItemMaster(intID)
+        Else
+            clsItem = New SoldadexItemMaster
 
             clsItem.CreateID = pusrCurrent.UserID
             clsItem.CreateTS = Now()
-        Else
-            clsItem = New SoldadexItemMaster
         End If
 
         With clsItem
@@ -279,7 +281,7 @@ Public Class frmItemMaster
     End Sub
 
     Private Sub ClearForm()
-        Me.cboType.SelectedItem = -1
+        Me.cboType.SelectedIndex = -1
         Me.txtName.Text = ""
         Me.nudDays.Value = 0
         Me.nudYears.Value = 0
