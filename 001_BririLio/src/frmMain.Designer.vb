@@ -244,7 +244,8 @@ Partial Class frmMain
         'DefineSalesItemsToolStripMenuItem
         '
         Me.DefineSalesItemsToolStripMenuItem.Name = "DefineSalesItemsToolStripMenuItem"
-        Me.DefineSalesItemsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.DefineSalesItemsToolStripMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
         Me.DefineSalesItemsToolStripMenuItem.Size = New System.Drawing.Size(226, 22)
         Me.DefineSalesItemsToolStripMenuItem.Text = "Define &Sales Items"
         '
