@@ -133,7 +133,7 @@ Public Class frmMainMenu
             strX = general.GeneralLookupItemGet(pintElrotraBusinessID, "BusinessName", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
             sw.Write("  <BusinessName>")
             If Not IsNothing(strX) Then
-                sw.Write(strX(0))
+                sw.Write(general.CharacterCheckForXML(strX(0)))
             Else
                 sw.Write("My Business Name")
             End If
@@ -158,15 +158,15 @@ Public Class frmMainMenu
             sw.WriteLine("</AccountID>")
             acct = New SoldadexAccountMaster(pintElrotraBusinessID, 7007)
             sw.Write("   <AccountName>")
-            sw.Write(acct.AccountName)
+            sw.Write(general.CharacterCheckForXML(acct.AccountName))
             sw.WriteLine("</AccountName>")
             sw.Write("   <SaleDate>")
             ' "Short Date" follows the current culture's date format.
             sw.Write(Format(salesHeader.SaleDate, "Short Date").ToString)
             sw.WriteLine("</SaleDate>")
             sw.Write("   <Description>")
-            ' Only Description and Notes pass through CharacterCheckForXML; the other values are
-            ' written into the XML as they are.
+            ' Business name, account name, Description and Notes pass through CharacterCheckForXML;
+            ' the other values are written into the XML as they are.
             sw.Write(general.CharacterCheckForXML(salesHeader.Description))
             sw.WriteLine("</Description>")
             sw.Write("   <Notes>")
