@@ -123,6 +123,9 @@ Public Class frmMemberClassAttendances
         ' Only the first result set is shown.
         grdResults.DataSource = QG.GetData(strQuery).Tables(0)
 
+        'Dispose of the General Class Level Functions
+        QG.Dispose()
+
         Me.Cursor = Cursors.Default
 
     End Sub
