@@ -164,6 +164,7 @@ Public Class frmMemberMenu
             grdMembers.Columns(intColNbr).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             grdMembers.DataSource = .GetData(strSQL).Tables(0)
+            sqlconn.Dispose()
 
             If grdMembers.Rows.Count = 1 Then
                 Me.lblStatusBar.Text = CType(grdMembers.Rows.Count, String) & " Account Found"
@@ -266,9 +267,10 @@ Public Class frmMemberMenu
             End If
 
             ' The file must exist at strWebPage, since FileMode.Open does not create it.
-            Dim StrFile As New System.IO.FileStream(Me.strWebPage, System.IO.FileMode.Open)
+            Dim StrFile As New System.IO.FileStream(Me.strWebPage, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
             Dim sr As New System.IO.StreamReader(StrFile)
             Dim strBuffer As String, intRecords As Integer = 1
+            Try
             Do While sr.Peek <> -1
                 strBuffer = sr.ReadLine()
                 Dim tempBuff() As String = Split(strBuffer, "|")
@@ -288,10 +290,11 @@ Public Class frmMemberMenu
 
                     strArbName = ""
                     strArbValue = ""
-                    ' Every field must hold "=": the name is the text before the first "=", and
-                    ' the value is everything after it, so a value may itself contain "=".
+                    ' A field with no "=" gets an empty name and is skipped; otherwise the name is the
+                    ' text before the first "=" and the value everything after it, so a value may
+                    ' itself contain "=".
                     intDelimInx = InStr(tempBuff(intField), "=")
-                    strArbName = Microsoft.VisualBasic.Left(tempBuff(intField), intDelimInx - 1)
+                    strArbName = Microsoft.VisualBasic.Left(tempBuff(intField), Math.Max(intDelimInx - 1, 0))
                     strArbValue = Mid(tempBuff(intField), intDelimInx + 1)
                     Select Case strArbName
                         ' The value is read by position: characters 1-4, 5-6 and 7-8 give year,
@@ -306,7 +309,7 @@ Public Class frmMemberMenu
                             strHour = Mid(strArbValue, 10, 2)
                             strMinute = Mid(strArbValue, 13, 2)
                             strSecond = Mid(strArbValue, 16, 2)
-                            strSDate = strDay & "-" & .MonthAsWord(CInt(strMonth)) & "-" _
+                            strSDate = strDay & "-" & .MonthAsWord(Val(strMonth)) & "-" _
                                 & strYear & " " & strHour & ":" & strMinute & ":" & strSecond
                             ' If the rebuilt text is not a date, dtDataDateTime keeps its default,
                             ' and the record then fails the newer-than check below.
@@ -517,6 +520,12 @@ Public Class frmMemberMenu
                 Application.DoEvents()
 
             Loop
+            Catch ex As Exception
+                Me.lblStatusBar.Text = ex.Message
+                Exit Sub
+            Finally
+                sr.Dispose()
+            End Try
             FileClose(1)
             sr.Dispose()
 
@@ -559,8 +568,8 @@ Public Class frmMemberMenu
                     strData = dtr(intfld)
                 End If
 
-                ' The ampersand is escaped so it is not read as the start of an entity.
-                strData = strData.Replace("&", "&amp;")
+                ' Ampersands and angle brackets are escaped so they are not read as markup.
+                strData = sgal.CharacterCheckForXML(strData)
                 fwXML.WriteLine("    <" & dtr.GetName(intfld) & ">" & strData & "</" & dtr.GetName(intfld) & ">")
 
             Next
