@@ -125,7 +125,7 @@ Public Class frmMemberQuery
         ' ExecuteScalar gets the QryID from the Select.
         Dim strSQL As String = "Insert Into tblQueryMaster (qryCreateID,qryCreateTS) " & Environment.NewLine & _
                                 "Values ( " & pusrCurrent.UserID.ToString & ", GetDate() ) " & Environment.NewLine & _
-                                "Select Top 1 QryID From tblQueryMaster Order By QryID Desc "
+                                "Select Cast(SCOPE_IDENTITY() As Int) "
         Dim blnReturn As Boolean = False
         Try
             Dim sqlComm As New Data.SqlClient.SqlCommand(strSQL, sqlConn)
@@ -586,7 +586,7 @@ Public Class frmMemberQuery
                             strState = IIf(IsDBNull(drwAddress("adrState")) = True, "", drwAddress("adrState"))
                             strPostcode = IIf(IsDBNull(drwAddress("adrPostcode")) = True, "", drwAddress("adrPostcode"))
                         End If
-                        objSoldadex = Nothing
+                        objSoldadex.Dispose()
 
                         Dim strExtractLine As String = "|" & objCon.FirstName & "|" & objCon.LastName & "|" & strEmail & "|" & strMobile & "|" & strStreet & "|" & strState & "|" & strPostcode
 
