@@ -206,17 +206,18 @@ Public Class frmPaymentBatch
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Dim novarPayB As SoldadexPaymentBatch
+        Dim intDeleteID As Integer
 
         Try
             ' The ID is read again from the grid, because the fields may be in new-batch mode with
             ' intSelectedID at 0.
-            intSelectedID = CInt(Me.grdBatches.CurrentRow.Cells("pmbID").Value)
+            intDeleteID = CInt(Me.grdBatches.CurrentRow.Cells("pmbID").Value)
         Catch ex As Exception
-            intSelectedID = -1
+            intDeleteID = -1
             Exit Sub
         End Try
 
-        novarPayB = New SoldadexPaymentBatch(intSelectedID)
+        novarPayB = New SoldadexPaymentBatch(intDeleteID)
 
         ' No is the default button, so pressing Enter does not delete.
         If MessageBox.Show("Are you sure you wish to Delete " & novarPayB.Name & " ?", "Confirm Delete", _
