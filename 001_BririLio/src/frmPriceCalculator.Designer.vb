@@ -234,7 +234,7 @@ Partial Class frmPriceCalculator
         '
         'btnCalc
         '
-        Me.btnCalc.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCalc.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnCalc.Image = CType(resources.GetObject("btnCalc.Image"), System.Drawing.Image)
         Me.btnCalc.Location = New System.Drawing.Point(236, 24)
         Me.btnCalc.Name = "btnCalc"
