@@ -16,8 +16,11 @@ Public Class frmPriceCalculator
     Private Sub nudNewPrice_ValueChanged(sender As Object, e As System.EventArgs) Handles nudNewPrice.ValueChanged, nudNewTax.ValueChanged
         If mblnCalculatingPrice = False Then
             mblnCalculatingPrice = True
-            nudNewTotal.Value = nudNewPrice.Value + nudNewTax.Value
-            mblnCalculatingPrice = False
+            Try
+                nudNewTotal.Value = nudNewPrice.Value + nudNewTax.Value
+            Finally
+                mblnCalculatingPrice = False
+            End Try
         End If
     End Sub
 
