@@ -50,6 +50,7 @@ Public Class frmReportsMenu
       Else
         MessageBox.Show(.ErrorsAll, "Getting Report Types", MessageBoxButtons.OK, MessageBoxIcon.Error)
       End If
+      .Dispose()
     End With
 
   End Sub
