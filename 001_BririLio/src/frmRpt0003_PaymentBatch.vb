@@ -51,6 +51,8 @@ Public Class frmRpt0003_PaymentBatch
         strXMLfileName = IO.Path.GetTempPath() & "ccrpt003.xml"
         Me.Cursor = Cursors.WaitCursor
         Me.lblStatusBar.Text = "Running Report ... Please Wait"
+        btnRun.Enabled = False
+        Try
         ' A count of zero means the procedure returned no payment rows, so no report is built.
         If Rpt003CreateXML(strXMLfileName) > 0 Then
 
@@ -77,10 +79,13 @@ Public Class frmRpt0003_PaymentBatch
         Else
             MessageBox.Show("No records were found with these parameters.", "No Records Found", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        Finally
         ' This runs on both branches, so the status text and cursor are reset even when no records
         ' were found.
         lblStatusBar.Text = ""
         Me.Cursor = Cursors.Default
+        btnRun.Enabled = True
+        End Try
 
     End Sub
 
@@ -121,6 +126,7 @@ Public Class frmRpt0003_PaymentBatch
         strBatches = strBatches.Substring(0, strBatches.Length() - 1)
 
         objFile = New IO.StreamWriter(XMLFile, False)
+        Try
 
         objFile.WriteLine("<DataSet>")
 
@@ -150,8 +156,8 @@ Public Class frmRpt0003_PaymentBatch
                         strItem = rdr(intCurrField)
                     End If
                 End If
-                ' Ampersands are escaped so the file can be read back by ReadXml.
-                strItem = strItem.Replace("&", "&amp;")
+                ' Ampersands and angle brackets are escaped so the file can be read back by ReadXml.
+                strItem = strItem.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
                 objFile.WriteLine("    <" & rdr.GetName(intCurrField) & ">" & strItem & "</" & rdr.GetName(intCurrField) & ">")
             Next
             objFile.WriteLine("  </Payment>")
@@ -165,7 +171,15 @@ Public Class frmRpt0003_PaymentBatch
         objFile.WriteLine("</DataSet>")
         objFile.Close()
 
-        oGeneral.Dispose()
+        Finally
+            If rdr IsNot Nothing Then rdr.Close()
+            If cmd IsNot Nothing Then
+                If cmd.Connection IsNot Nothing Then cmd.Connection.Close()
+                cmd.Dispose()
+            End If
+            objFile.Close()
+            If oGeneral IsNot Nothing Then oGeneral.Dispose()
+        End Try
 
         Return intCount
 
