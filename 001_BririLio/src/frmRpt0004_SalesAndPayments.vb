@@ -85,6 +85,7 @@ Public Class frmRpt0004_SalesAndPayments
         grdSales.Columns(intColIdx).DefaultCellStyle.Format = "$0.00"
 
         grdSales.DataSource = objGeneral.GetData(strSQL).Tables(0)
+        objSQLConn.Dispose()
 
         grdSales.CurrentCell = Nothing
 
