@@ -35,6 +35,7 @@ Public Class frmRpt0007_SignIn
         db.LoadDropdown_ClassTypes(Me.lstParm007ClassTypes, pintElrotraBusinessID, True, SortOrder.Ascending)
         db.LoadDropdown_GeneralLookup(Me.lstParm007Styles, pintElrotraBusinessID, "GradingStyle", SortOrder.Ascending)
 
+        db.Dispose()
         db = Nothing
 
     End Sub
@@ -89,6 +90,7 @@ Public Class frmRpt0007_SignIn
             MessageBox.Show(db.ErrorsAll, "Getting Report Parameters", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
+        db.Dispose()
         db = Nothing
 
     End Sub
@@ -111,6 +113,9 @@ Public Class frmRpt0007_SignIn
 
             For i = 0 To Me.lstParm007ClassTypes.Items.Count - 1
                 Me.lstParm007ClassTypes.SetItemCheckState(i, CheckState.Unchecked)
+            Next
+            For i = 0 To Me.lstParm007Styles.Items.Count - 1
+                Me.lstParm007Styles.SetItemCheckState(i, CheckState.Unchecked)
             Next
         End If
 
@@ -217,17 +222,12 @@ Public Class frmRpt0007_SignIn
         If ParamGroupID = 0 Then
             strSql = "INSERT INTO tblReportParameterGroup " & _
                 "    ( rpgReportID ,rpgBusinessID, rpgName ,rpgStatus ,rpgCreateTS) VALUES ( 1 , " & _
-                pintElrotraBusinessID.ToString & ", '" & db.DelimiterCheck(Me.txtDescription.Text) & "' , 1 , SysDatetime() ); "
-            If db.ExecCommand(strSql) Then
-                strSql = "SELECT Top 1 rpgID FROM tblReportParameterGroup WHERE rpgBusinessID = " & pintElrotraBusinessID.ToString & _
-                     "  AND rpgReportID = 1 ORDER BY rpgID DESC; "
-                If db.GetDataTable(strSql, dt) Then
-                    If dt.Rows.Count = 1 Then
-                        dr = dt.Rows(0)
-                        ParamGroupID = dr.Item("rpgID")
-                    End If
-                Else
-                    MessageBox.Show(db.ErrorsAll, "Error(s) Saving", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                pintElrotraBusinessID.ToString & ", '" & db.DelimiterCheck(Me.txtDescription.Text) & "' , 1 , SysDatetime() ); " & _
+                "SELECT CAST(SCOPE_IDENTITY() AS INT) AS rpgID; "
+            If db.GetDataTable(strSql, dt) Then
+                If dt.Rows.Count = 1 Then
+                    dr = dt.Rows(0)
+                    ParamGroupID = dr.Item("rpgID")
                 End If
             Else
                 MessageBox.Show(db.ErrorsAll, "Error(s) Saving", MessageBoxButtons.OK, MessageBoxIcon.Error)
