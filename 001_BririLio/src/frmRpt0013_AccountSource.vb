@@ -98,8 +98,8 @@ Public Class frmRpt0013_AccountSource
         ' Gathers each distinct "yyyy-MMM" key once, in date order. A range touching three
         ' calendar months gives three entries, whatever the day count. dtpTo must not be before
         ' dtpFrom, or the loop never runs and the list stays empty.
-        For i As Integer = 0 To DateDiff(DateInterval.Day, dtpFrom.Value, dtpTo.Value)
-            ActualDate = DateAdd(DateInterval.Day, 1, ActualDate)
+        For i As Integer = 0 To DateDiff(DateInterval.Day, dtpFrom.Value.Date, dtpTo.Value.Date)
+            ActualDate = DateAdd(DateInterval.Day, i, dtpFrom.Value)
             Dim CurrentMonth As String = Format(ActualDate, "yyyy-MMM")
             If ObjElrotra.ArrayHasValue(ListOfMonths, CurrentMonth) = False Then
                 ReDim Preserve ListOfMonths(TotalMonths)
@@ -119,6 +119,8 @@ Public Class frmRpt0013_AccountSource
         dtDestiny.Columns.Add("Leads", GetType(Integer))
         dtDestiny.Columns.Add("MonthName", GetType(String))
         dtDestiny.Columns.Add("LeadDesc", GetType(String))
+
+        If ListOfMonths Is Nothing Then ListOfMonths = New String() {}
 
         For Each ActualMonth In ListOfMonths
             ' Bounds are built as "yyyy-MMM-dd" text, so CDate must parse the month abbreviation
