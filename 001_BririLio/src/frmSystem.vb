@@ -182,8 +182,9 @@ SkipBasicSettings:
                                                          "0 ); "
                 Dim ag As New ElrotraGeneral
                 If ag.ExecCommand(strAccTypePermSql) = False Then
-                    MessageBox.Show(acs.ErrorsAll, "Error(s) During Save, Adding Permissions ", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ag.ErrorsAll, "Error(s) During Save, Adding Permissions ", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
+                ag.Dispose()
                 ' The grid is reloaded so the new row appears with its ID.
                 LoadAccountStatuses()
             Else
@@ -202,6 +203,7 @@ SkipBasicSettings:
         Catch ex As Exception
             intID = -1
         End Try
+        If intID = -1 Then Exit Sub
 
         ' get a new description, and if it is valid and diff then run this
         Dim strValue As String = InputBox("Enter the name for the new Account Status", "Enter New", strDesc, Location.X, Location.Y)
@@ -229,7 +231,8 @@ SkipBasicSettings:
         Catch ex As Exception
             intID = -1
         End Try
-        ' If the row could not be read, blnClosed stays False and the toggle sets it to True.
+        ' If the row could not be read, intID is -1 and nothing is saved.
+        If intID = -1 Then Exit Sub
         If blnClosed = True Then blnClosed = False Else blnClosed = True
         Dim acs As New SoldadexAccountStatus(intID)
 
@@ -251,6 +254,7 @@ SkipBasicSettings:
         Catch ex As Exception
             intID = -1
         End Try
+        If intID = -1 Then Exit Sub
 
         ' Button2 makes No the default, so pressing Enter does not delete.
         If MessageBox.Show("Are you sure you wish to delete " & strDesc & "?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
@@ -300,6 +304,7 @@ SkipBasicSettings:
 
     Private Sub btnGluNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGluNew.Click
         Dim strValue As String
+        If lstGeneral.SelectedItem Is Nothing Then Exit Sub
         Dim strGluCode As String = lstGeneral.SelectedItem.ToString
 
         If strGluCode.Length > 0 Then
@@ -319,7 +324,6 @@ SkipBasicSettings:
                 End With
                 If glu.Save Then
                     LoadGeneralGrid()
-                    intMaxIndex = intMaxIndex + 1
                 Else
                     MessageBox.Show(glu.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -339,6 +343,7 @@ SkipBasicSettings:
         Catch ex As Exception
             intID = -1
         End Try
+        If intID = -1 Then Exit Sub
 
         ' get a new description, and if it is valid and diff then run this
         strValue = InputBox("Enter the new value", "Rename", strDesc, Location.X, Location.Y)
@@ -362,6 +367,7 @@ SkipBasicSettings:
         Catch ex As Exception
             intID = -1
         End Try
+        If intID = -1 Then Exit Sub
 
         If MessageBox.Show("Are you sure you wish to delete " & strDesc & "?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             Dim glu As New SoldadexGeneralLookup(intID)
@@ -409,14 +415,18 @@ SkipBasicSettings:
     Private Sub btnEmailSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEmailSave.Click
         Dim ag As New ElrotraGeneral
         ' Indexes 0 to 3 are the positions LoadGeneral reads back, so keep both places in step.
-        ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 0, txtEmailSMTP.Text)
-        If chkEmailValidation.Checked = True Then ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 1, "True") _
-                                             Else ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 1, "False")
-        ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 2, txtEmailUsername.Text)
-        ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 3, txtEmailPassword.Text)
-        ag.Dispose()
+        Dim blnSaved As Boolean = ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 0, txtEmailSMTP.Text)
+        If chkEmailValidation.Checked = True Then blnSaved = ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 1, "True") And blnSaved _
+                                             Else blnSaved = ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 1, "False") And blnSaved
+        blnSaved = ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 2, txtEmailUsername.Text) And blnSaved
+        blnSaved = ag.GeneralLookupItemSet(pintElrotraBusinessID, "EmailSettings", 3, txtEmailPassword.Text) And blnSaved
 
-        MessageBox.Show("Settings Saved Successfully", "Success!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If blnSaved Then
+            MessageBox.Show("Settings Saved Successfully", "Success!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show(ag.ErrorsAll, "Error(s) Saving Email Settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        ag.Dispose()
     End Sub
 
     Private Sub btnBusinessDefSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBusinessDefSave.Click
@@ -498,6 +508,7 @@ SkipBasicSettings:
             ' The default is stored as a lookup item rather than on the status row. The reload
             ' shows the change in the Default column.
             ag.GeneralLookupItemSet(pintElrotraBusinessID, "DefaultAccountStatus", 0, intStatusID.ToString)
+            ag.Dispose()
 
             LoadAccountStatuses()
             Me.Cursor = Cursors.Default
