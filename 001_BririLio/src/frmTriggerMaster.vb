@@ -64,12 +64,15 @@ Public Class frmTriggerMaster
 
         ' Only the first result set of the procedure is used.
         dt = objGeneral.GetData(strSQL).Tables(0)
+        SQLConn.Dispose()
 
         grdTriggers.DataSource = dt
 
         ' No trigger starts out current, so the sparks grid stays empty until the user picks a
         ' row.
         grdTriggers.CurrentCell = Nothing
+        ' Binding made a row current for a moment, so the next Save adds a new trigger.
+        intSelectedTrigger = -1
 
         btnCancel.Focus()
 
@@ -84,6 +87,7 @@ Public Class frmTriggerMaster
             ' When no row is current, reading the cell throws and the sub exits. The sparks grid
             ' then keeps whatever it showed before.
             lngSparkID = grdTriggers.CurrentRow.Cells("trgID").Value
+            intSelectedTrigger = lngSparkID
         Catch ex As Exception
             lngSparkID = -1
             Exit Sub
@@ -91,6 +95,10 @@ Public Class frmTriggerMaster
 
         ' An ID of zero or less skips the reload, so earlier sparks stay visible.
         If lngSparkID > 0 Then
+            ' Save edits the selected trigger, so its values are shown in the fields.
+            txtTriggerName.Text = grdTriggers.CurrentRow.Cells("trgName").Value.ToString
+            cboTriggerEffect.Text = grdTriggers.CurrentRow.Cells("EffectType").Value.ToString
+            cboTriggerResult.Text = grdTriggers.CurrentRow.Cells("NewVale").Value.ToString
 
             grdSparks.DataSource = Nothing
             grdSparks.Columns.Clear()
@@ -121,6 +129,7 @@ Public Class frmTriggerMaster
             grdSparks.Columns(intColumnCount).Width = 150
 
             dt = objGeneral.GetData(strSQL).Tables(0)
+            SQLConn.Dispose()
 
             grdSparks.DataSource = dt
 
