@@ -372,7 +372,7 @@ Partial Class frmsw020DefineBusiness
         'txtABN
         '
         Me.txtABN.Location = New System.Drawing.Point(22, 158)
-        Me.txtABN.MaxLength = 10
+        Me.txtABN.MaxLength = 11
         Me.txtABN.Name = "txtABN"
         Me.txtABN.Size = New System.Drawing.Size(192, 20)
         Me.txtABN.TabIndex = 7
