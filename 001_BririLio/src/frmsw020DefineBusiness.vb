@@ -197,10 +197,10 @@ Public Class frmsw020DefineBusiness
                 If rtnU.UserID > 0 Then
                     pusrCurrent = rtnU
                 End If
-            End If
 
-            'Finally, close the window
-            Me.Close()
+                'Finally, close the window
+                Me.Close()
+            End If
         End If
         Me.Cursor = Cursors.Default
     End Sub
