@@ -114,12 +114,13 @@ Public Class zSoldadexLoadMaster
         Dim objSQLConn As SqlClient.SqlConnection = SoldadexGen.ConnectToDatabase()
         ' When the connection is not open nothing is read and LoadID keeps the requested value, so
         ' Save will try to update that ID.
+        Using objSQLConn
         If objSQLConn.State <> ConnectionState.Open Then
             Return
         Else
             Dim strSQL As String = "SELECT * FROM tblLoadMaster (NOLOCK) WHERE ldmLoadID = " & LoadID
-            Dim objCmd As New SqlClient.SqlCommand(strSQL, objSQLConn)
-            Dim drData As SqlClient.SqlDataReader = objCmd.ExecuteReader()
+            Using objCmd As New SqlClient.SqlCommand(strSQL, objSQLConn)
+            Using drData As SqlClient.SqlDataReader = objCmd.ExecuteReader()
             If drData.HasRows = True Then
                 '  True Recordfound
                 drData.Read()
@@ -133,8 +134,11 @@ Public Class zSoldadexLoadMaster
             objCmd.Dispose()
             objSQLConn.Close()
             objSQLConn.Dispose()
+            End Using
+            End Using
 
         End If
+        End Using
     End Sub
 
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlClient.SqlDataReader)
@@ -185,7 +189,7 @@ Public Class zSoldadexLoadMaster
             ' We can assume that the insert worked
             Try
                 ' Get Back Identity
-                strSQL = "SELECT TOP 1 ldmLoadID FROM tblLoadMaster (NOLOCK)  ORDER BY ldmLoadID DESC"
+                strSQL = "SELECT @@IDENTITY"
                 ' Reading the new ID back lets a later Save update this row instead of inserting a
                 ' second one.
                 objGenCmd = New SqlClient.SqlCommand(strSQL, objSQLConn)
@@ -244,8 +248,8 @@ Public Class zSoldadexLoadMaster
         Dim objGenCmd As New SqlClient.SqlCommand(strSQL, objSQLConn)
         objGenCmd.Parameters.AddRange(lstParams.ToArray())
         objGenCmd.CommandType = CommandType.Text
-        ' This call is not inside a Try, so a failed update reaches the caller and is not added to
-        ' Errors.
+        ' There is no Catch, so a failed update reaches the caller and is not added to Errors.
+        Try
         Dim intRecCount As Integer = objGenCmd.ExecuteNonQuery()
         blnReturn = False
         ' True only when at least one row matched LoadID.
@@ -254,9 +258,11 @@ Public Class zSoldadexLoadMaster
             blnReturn = True
 
         End If
+        Finally
         objGenCmd.Dispose()
         objSQLConn.Close()
         SoldadexGen.Dispose()
+        End Try
         Return blnReturn
     End Function
 
@@ -266,7 +272,7 @@ Public Class zSoldadexLoadMaster
         strSQL = "UPDATE tblLoadMaster "
         strSet = ""
         lstParams.Clear()
-        If Not IsDBNull(Me.dttLoadDate) Then
+        If Me.dttLoadDate <> Nothing Then
             ' A comma goes in front of every item except the first.
             If Trim(strSet) <> "" Then
                 strSet &= ","
