@@ -240,20 +240,24 @@ Public Class zSoldadexLoadPayment
         Else
             Dim strSQL As String = "SELECT * FROM tblLoadPayment (NOLOCK) WHERE ldpID = " & LdpID
             Dim objCmd As New SqlClient.SqlCommand(strSQL, objSQLConn)
-            Dim drData As SqlClient.SqlDataReader = objCmd.ExecuteReader()
-            If drData.HasRows = True Then
-                '  True Recordfound
-                drData.Read()
-                ' load record into object
-                PopulateObjectFromRecord(drData)
-            Else
-                ' Invalid record
-                intLdpID = 0
-            End If
-            drData.Close()
-            objCmd.Dispose()
-            objSQLConn.Close()
-            objSQLConn.Dispose()
+            Dim drData As SqlClient.SqlDataReader = Nothing
+            Try
+                drData = objCmd.ExecuteReader()
+                If drData.HasRows = True Then
+                    '  True Recordfound
+                    drData.Read()
+                    ' load record into object
+                    PopulateObjectFromRecord(drData)
+                Else
+                    ' Invalid record
+                    intLdpID = 0
+                End If
+            Finally
+                If drData IsNot Nothing Then drData.Close()
+                objCmd.Dispose()
+                objSQLConn.Close()
+                objSQLConn.Dispose()
+            End Try
 
         End If
     End Sub
@@ -304,12 +308,16 @@ Public Class zSoldadexLoadPayment
         AddNew = False
         Dim intRecCount As Integer = 0
         Try
-            objGenCmd = New SqlClient.SqlCommand(strSQL, objSQLConn)
+            objGenCmd = New SqlClient.SqlCommand(strSQL & "; SELECT CAST(SCOPE_IDENTITY() AS INT)", objSQLConn)
             objGenCmd.Parameters.AddRange(lstParams.ToArray())
             objGenCmd.CommandType = CommandType.Text
             ' A failed insert is recorded in Errors rather than thrown. It leaves the count at
             ' zero, so no ID is read back.
-            intRecCount = objGenCmd.ExecuteNonQuery()
+            Dim objNewID As Object = objGenCmd.ExecuteScalar()
+            If objNewID IsNot Nothing AndAlso Not IsDBNull(objNewID) Then
+                intLdpID = CInt(objNewID)
+                intRecCount = 1
+            End If
         Catch ex As Exception
             ' Error Occurred
             AddToErrors(ex.Message)
@@ -317,16 +325,8 @@ Public Class zSoldadexLoadPayment
         If intRecCount > 0 Then
             ' We can assume that the insert worked
             Try
-                ' Get Back Identity
-                strSQL = "SELECT TOP 1 ldpID FROM tblLoadPayment (NOLOCK)  WHERE ldpLoadID = " & LoadID & " ORDER BY ldpID DESC"
-                ' The new ID is taken as the highest ldpID for this LoadID. Having it lets a later
-                ' Save update this row instead of inserting again, so LoadID must still hold the
-                ' value that was just inserted.
-                objGenCmd = New SqlClient.SqlCommand(strSQL, objSQLConn)
-                Dim dr As SqlClient.SqlDataReader = objGenCmd.ExecuteReader()
-                If dr.Read Then
-                    intLdpID = CInt(dr(0))
-                End If
+                ' The new ID is returned by the insert batch itself. Having it lets a later
+                ' Save update this row instead of inserting again.
                 AddNew = True
             Catch ex As Exception
                 AddToErrors(ex.Message)
@@ -375,7 +375,7 @@ Public Class zSoldadexLoadPayment
         End If
         If Not IsNothing(dblPaymentAmount) Then
             strFields &= ", ldpPaymentAmount "
-            strValues &= ", " & dblPaymentAmount & " "
+            strValues &= ", " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(strReference) Then
             strFields &= ", ldpReference "
@@ -427,9 +427,15 @@ Public Class zSoldadexLoadPayment
         Dim objGenCmd As New SqlClient.SqlCommand(strSQL, objSQLConn)
         objGenCmd.Parameters.AddRange(lstParams.ToArray())
         objGenCmd.CommandType = CommandType.Text
-        ' This call is not inside a Try, so a failed update reaches the caller and is not added to
+        ' A failed update still reaches the caller and is not added to
         ' Errors.
-        Dim intRecCount As Integer = objGenCmd.ExecuteNonQuery()
+        Dim intRecCount As Integer = 0
+        Try
+            intRecCount = objGenCmd.ExecuteNonQuery()
+        Finally
+            objGenCmd.Dispose()
+            objSQLConn.Close()
+        End Try
         blnReturn = False
         ' True only when at least one row matched LdpID.
         If intRecCount > 0 Then
@@ -437,8 +443,6 @@ Public Class zSoldadexLoadPayment
             blnReturn = True
 
         End If
-        objGenCmd.Dispose()
-        objSQLConn.Close()
         SoldadexGen.Dispose()
         Return blnReturn
     End Function
@@ -489,7 +493,7 @@ Public Class zSoldadexLoadPayment
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
-            strSet &= "ldpPaymentAmount = " & dblPaymentAmount & " "
+            strSet &= "ldpPaymentAmount = " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
 
         If Not IsDBNull(Me.strReference) Then
@@ -531,7 +535,7 @@ Public Class zSoldadexLoadPayment
             strSet &= "ldpCreateID = " & intCreateID & " "
         End If
 
-        If Not IsDBNull(Me.dttCreateTS) Then
+        If Me.dttCreateTS <> Nothing Then
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
@@ -545,7 +549,7 @@ Public Class zSoldadexLoadPayment
             strSet &= "ldpInactiveID = " & intInactiveID & " "
         End If
 
-        If Not IsDBNull(Me.dttInactiveTS) Then
+        If Me.dttInactiveTS <> Nothing Then
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
