@@ -207,7 +207,7 @@ Public Class GGtblAccountMaster
             Dim strCombinedErrors As String
             strCombinedErrors = ""
 
-            For Each errorstring As String In Me.Errors
+            For Each errorstring As String In If(Me.Errors, New String() {})
                 strCombinedErrors += errorstring & Environment.NewLine
             Next
 
@@ -496,6 +496,8 @@ Public Class GGtblAccountMaster
             End Try
 
 
+        Else
+            Me.intAccountIDGecko = 0
         End If
 
 
@@ -666,7 +668,7 @@ Public Class GGtblAccountMaster
 
         ' accAccountName()
 
-        If Not IsDBNull(strAccountName) Then
+        If Not IsNothing(strAccountName) Then
             ' A comma is added only once a clause already exists, so the first SET item has no
             ' leading comma.
             If Not Trim(strSET) = "" Then
@@ -741,7 +743,7 @@ Public Class GGtblAccountMaster
 
         ' accCreateTS()
 
-        If Not IsDBNull(dttCreateTS) Then
+        If Not dttCreateTS = Nothing Then
             If Not Trim(strSET) = "" Then
                 strSET = strSET & ","
             End If
@@ -750,7 +752,7 @@ Public Class GGtblAccountMaster
 
         'strAccountIDExt
 
-        If Not IsDBNull(strAccountIDExt) Then
+        If Not IsNothing(strAccountIDExt) Then
             If Not Trim(strSET) = "" Then
                 strSET = strSET & ","
             End If
