@@ -144,6 +144,7 @@ Public Class GGtblAddressMaster
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strTmp As String = ""
+            If IsNothing(strErrors) Then Return strTmp
             For Each strErr As String In Errors
                 strTmp = strTmp & strErr & Environment.NewLine
             Next
@@ -384,27 +385,27 @@ Public Class GGtblAddressMaster
         Dim strSET As String
         strSET = ""
 
-        If Not IsDBNull(strStreet1) Then
+        If Not IsNothing(strStreet1) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrStreet1 = '" & GGen.DelimiterCheck(strStreet1) & "' "
         End If
-        If Not IsDBNull(strStreet2) Then
+        If Not IsNothing(strStreet2) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrStreet2 = '" & GGen.DelimiterCheck(strStreet2) & "' "
         End If
-        If Not IsDBNull(strSuburb) Then
+        If Not IsNothing(strSuburb) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrSuburb = '" & GGen.DelimiterCheck(strSuburb) & "' "
         End If
-        If Not IsDBNull(strState) Then
+        If Not IsNothing(strState) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrState = '" & GGen.DelimiterCheck(strState) & "' "
         End If
-        If Not IsDBNull(strPostcode) Then
+        If Not IsNothing(strPostcode) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrPostcode = '" & GGen.DelimiterCheck(strPostcode) & "' "
         End If
-        If Not IsDBNull(strCountry) Then
+        If Not IsNothing(strCountry) Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrCountry = '" & GGen.DelimiterCheck(strCountry) & "' "
         End If
@@ -424,7 +425,7 @@ Public Class GGtblAddressMaster
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrInactiveID = " & intInactiveID & " "
         End If
-        If Not IsDBNull(dttInactiveTS) Then
+        If dttInactiveTS <> Nothing Then
             If Trim(strSET) <> "" Then strSET = strSET & ","
             strSET = strSET & "adrInactiveTS = '" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
         End If
