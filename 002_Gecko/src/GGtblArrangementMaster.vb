@@ -30,6 +30,7 @@ Public Class GGtblArrangementMaster
     Private strEmailAddress As String
     Private blnNotifications As Boolean
     Private intMaxNoOfPayments As Integer
+    Private blnNotLoaded As Boolean
 
     ''' <summary>
     ''' Read-only. It is set only by loading a row or by AddNew picking up the new ID.
@@ -259,6 +260,8 @@ Public Class GGtblArrangementMaster
         If intBusinessID <= 0 Then
             AddToErrors("No Business Value has been passed to the Arrangement Class")
             Return False
+        ElseIf blnNotLoaded Then
+            Return False
         ElseIf intRngID <= 0 Then
             Return AddNew(AllowMultipleArrangements)
         Else
@@ -294,7 +297,7 @@ Public Class GGtblArrangementMaster
         Dim cmd As SqlClient.SqlCommand 'command used to run queries against the db
         Dim cn As New SqlClient.SqlConnection 'connection object used to connect to the db
         Dim strComm As String
-        Dim rsDataReader As SqlClient.SqlDataReader
+        Dim rsDataReader As SqlClient.SqlDataReader = Nothing
 
         GG.ConnectToDatabase(cn, "")
 
@@ -304,21 +307,30 @@ Public Class GGtblArrangementMaster
             ' be returned.
             strComm = "SELECT * FROM tblArrangementMaster (NOLOCK) WHERE rngID = " & intRngID.ToString
             cmd = New SqlClient.SqlCommand(strComm, cn)
-            rsDataReader = cmd.ExecuteReader
+            Try
+                rsDataReader = cmd.ExecuteReader
 
-            ' Only the first row is used.
-            If rsDataReader.HasRows Then
-                rsDataReader.Read()
+                ' Only the first row is used.
+                If rsDataReader.HasRows Then
+                    rsDataReader.Read()
 
-                PopulateObjectFromRecord(rsDataReader)
-            Else
-                intRngID = 0
-            End If
-
-            rsDataReader.Close()
-            cmd.Dispose()
-            cn.Close()
-            cn.Dispose()
+                    PopulateObjectFromRecord(rsDataReader)
+                Else
+                    intRngID = 0
+                End If
+            Finally
+                If Not IsNothing(rsDataReader) Then
+                    rsDataReader.Close()
+                End If
+                cmd.Dispose()
+                cn.Close()
+                cn.Dispose()
+            End Try
+        Else
+            ' The ID is kept and Save refuses, so an arrangement that was not loaded is neither
+            ' overwritten with defaults nor added again.
+            AddToErrors("Could not connect to the database to load the arrangement")
+            blnNotLoaded = True
         End If
     End Sub
 
@@ -457,16 +469,14 @@ Public Class GGtblArrangementMaster
             AddToErrors(ex.Message)
         End Try
 
-        'Select top arrangementID for the details entered
+        'Select the new arrangementID for the details entered
         Dim GetID As SqlClient.SqlDataReader
 
         If intResult > 0 Then
             Try
-                ' The new ID is taken as the highest rngID with the same TypeID. This runs only
+                ' The new ID is the last identity value created on this connection. This runs only
                 ' when the insert reported at least one affected row.
-                strComms = "SELECT TOP 1 rngID FROM tblArrangementMaster (NOLOCK)  " & _
-                                            "WHERE rngTypeID = " & TypeID & _
-                                            " ORDER BY rngID DESC"
+                strComms = "SELECT @@IDENTITY"
 
                 cmdSave = New SqlClient.SqlCommand(strComms, cnSave)
                 GetID = cmdSave.ExecuteReader()
@@ -542,7 +552,7 @@ Public Class GGtblArrangementMaster
         End If
         If Not IsNothing(dblPaymentAmount) Then
             strCols += ", rngPaymentAmount "
-            strVals = strVals & ", " & dblPaymentAmount & " "
+            strVals = strVals & ", " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsNothing(blnStatus) Then
             strCols += ", rngStatus "
@@ -607,9 +617,15 @@ Public Class GGtblArrangementMaster
         strComm = BuildUpdateSQL()
         cmd = New SqlClient.SqlCommand(strComm, cn)
         cmd.CommandType = CommandType.Text
-        ' There is no Try here, so a database error propagates to the caller instead of being
+        ' There is no Catch here, so a database error propagates to the caller instead of being
         ' added to Errors.
-        intNoOfReturn = cmd.ExecuteNonQuery()
+        Try
+            intNoOfReturn = cmd.ExecuteNonQuery()
+        Finally
+            'close out open connections
+            cmd.Dispose()
+            cn.Close()
+        End Try
 
         ' True only when at least one row with this rngID was updated. An ID with no row gives
         ' False and adds no message.
@@ -619,9 +635,6 @@ Public Class GGtblArrangementMaster
 
         End If
 
-        'close out open connections
-        cmd.Dispose()
-        cn.Close()
         GG.Dispose()
     End Function
 
@@ -713,7 +726,7 @@ Public Class GGtblArrangementMaster
             If Trim(strSQLSet) <> "" Then
                 strSQLSet = strSQLSet & ","
             End If
-            strSQLSet = strSQLSet & "rngPaymentAmount = " & dblPaymentAmount & " "
+            strSQLSet = strSQLSet & "rngPaymentAmount = " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
         End If
         If Not IsDBNull(blnStatus) Then
             If Trim(strSQLSet) <> "" Then
@@ -743,7 +756,11 @@ Public Class GGtblArrangementMaster
             If Trim(strSQLSet) <> "" Then
                 strSQLSet = strSQLSet & ","
             End If
-            strSQLSet = strSQLSet & "rngInactiveTS = '" & GG.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If dttInactiveTS = Nothing Then
+                strSQLSet = strSQLSet & "rngInactiveTS = Null "
+            Else
+                strSQLSet = strSQLSet & "rngInactiveTS = '" & GG.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            End If
         End If
         If Not IsDBNull(strEmailTo) Then
             If Trim(strSQLSet) <> "" Then
