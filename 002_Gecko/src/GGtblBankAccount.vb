@@ -292,18 +292,20 @@ Public Class GGtblBankAccount
         Dim strSQL As String = "SELECT * FROM tblBankAccountMaster (NOLOCK)" & _
             " WHERE bacID = " & Me.BacID
         Dim MyCmd As New SqlClient.SqlCommand(strSQL, cnnDb)
-        Dim dbReader As SqlClient.SqlDataReader = MyCmd.ExecuteReader
-        If dbReader.HasRows Then
-            dbReader.Read()
-            PopulateObjectFromRecord(dbReader)
-        Else
-            Me.intBacID = 0
-        End If
-        dbReader.Close()
-        MyCmd.Dispose()
-
-        cnnDb.Close()
-        cnnDb.Dispose()
+        Try
+            Dim dbReader As SqlClient.SqlDataReader = MyCmd.ExecuteReader
+            If dbReader.HasRows Then
+                dbReader.Read()
+                PopulateObjectFromRecord(dbReader)
+            Else
+                Me.intBacID = 0
+            End If
+            dbReader.Close()
+            MyCmd.Dispose()
+        Finally
+            cnnDb.Close()
+            cnnDb.Dispose()
+        End Try
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlClient.SqlDataReader)
         If Not IsDBNull(dr("bacID")) Then Me.intBacID = dr("bacID")
@@ -355,10 +357,7 @@ Public Class GGtblBankAccount
         If intNumRows > 0 Then
             Try
                 ' Get the Identity Value from the RECENTLY INSERTED RECORD in the database
-                strSQL = "SELECT TOP 1 bacID" & _
-                         " FROM tblBankAccountMaster (NOLOCK) " & _
-                         " WHERE bacTypeID = " & TypeID & _
-                         " ORDER BY bacID DESC"
+                strSQL = "SELECT CAST(@@IDENTITY AS INT)"
 
                 newCmd = New SqlClient.SqlCommand(strSQL, cnnDB)
                 Dim dbReader As SqlClient.SqlDataReader = newCmd.ExecuteReader
@@ -450,16 +449,19 @@ Public Class GGtblBankAccount
         ' Build and execute Update SQL
         Dim strSQL As String = Me.BuildUpdateSQL
         Dim newCmd As New SqlClient.SqlCommand(strSQL, cnnDB)
-        newCmd.CommandType = CommandType.Text
-        Dim intNumRows As Integer = newCmd.ExecuteNonQuery
-        UpdateRecord = False
-        If intNumRows > 0 Then
-            UpdateRecord = True
-        End If
-        newCmd.Dispose()
-        ' Close the Database Connection
-        cnnDB.Close()
-        GG.Dispose()
+        Try
+            newCmd.CommandType = CommandType.Text
+            Dim intNumRows As Integer = newCmd.ExecuteNonQuery
+            UpdateRecord = False
+            If intNumRows > 0 Then
+                UpdateRecord = True
+            End If
+            newCmd.Dispose()
+        Finally
+            ' Close the Database Connection
+            cnnDB.Close()
+            GG.Dispose()
+        End Try
     End Function
     Private Function BuildUpdateSQL() As String
         Dim strSQL As String = "UPDATE tblBankAccountMaster "
@@ -481,15 +483,15 @@ Public Class GGtblBankAccount
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacAccountName = '" & GG.DelimiterCheck(strAccountName) & "' "
         End If
-        If Not IsDBNull(strNumber1) Then
+        If Not IsNothing(strNumber1) Then
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacNumber1 = '" & BankAccountNumber_Encrypt(strNumber1) & "' "
         End If
-        If Not IsDBNull(strNumber2) Then
+        If Not IsNothing(strNumber2) Then
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacNumber2 = '" & BankAccountNumber_Encrypt(strNumber2) & "' "
         End If
-        If Not IsDBNull(strNumber3) Then
+        If Not IsNothing(strNumber3) Then
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacNumber3 = '" & BankAccountNumber_Encrypt(strNumber3) & "' "
         End If
@@ -509,7 +511,7 @@ Public Class GGtblBankAccount
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacInactiveID = " & intInactiveID & " "
         End If
-        If Not IsDBNull(dttInactiveTS) Then
+        If Not IsDBNull(dttInactiveTS) And dttInactiveTS <> #12:00:00 AM# Then
             If Trim(strSQLSet) <> "" Then strSQLSet &= ","
             strSQLSet &= "bacInactiveTS = '" & GG.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
         End If
