@@ -190,32 +190,34 @@ Public Class Session
       Try
         Dim status = 0
         Dim nm = name.Split("."c).Last.Trim("["c, "]"c)
+        Dim names = args.Select(Function(a) a.Name).ToList
         If nm.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
           Dim f As New Frame With {.InProc = True}
           For Each a In args.Skip(2)
             f.Vars(a.Name.ToLowerInvariant) = New Var(a.Type, Conv(a.Value, a.Type))
           Next
           D.RunBatch(CStr(args(0).Value), f, out)
+          ' OUTPUT parameters of parameterised text return the values the batch left in them.
+          For Each a In args.Skip(2)
+            a.Value = f.Vars(a.Name.ToLowerInvariant).V
+          Next
         Else
-          Dim names = args.Select(Function(a) a.Name).ToList
           For Each a In args
             If a.Name IsNot Nothing Then a.Name = a.Name.ToLowerInvariant
           Next
           Dim fr = D.CallProc(nm, args, out)
           status = CInt(Conv(If(fr.Ret, 0), "int"))
-          Results(o, out, True) : out.Clear()
-          o.B(&H79) : o.I32(status)
-          For ix = 0 To args.Count - 1
-            If Not args(ix).Out Then Continue For
-            Dim k = Kind(args(ix).Type)
-            If k = Nothing Then k = "S"c
-            o.B(&HAC) : o.U16(ix) : o.BStr(If(names(ix), "")) : o.B(1) : o.I32(0) : o.U16(1)
-            Dim v = Db.ToClr(args(ix).Value, k), lp = TypeOf v Is String AndAlso CStr(v).Length > 4000
-            Meta(o, k, lp) : Value(o, k, lp, v)
-          Next
         End If
-        Results(o, out, True)
-        If nm.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then o.B(&H79) : o.I32(0)
+        Results(o, out, True) : out.Clear()
+        o.B(&H79) : o.I32(status)
+        For ix = 0 To args.Count - 1
+          If Not args(ix).Out Then Continue For
+          Dim k = Kind(args(ix).Type)
+          If k = Nothing Then k = "S"c
+          o.B(&HAC) : o.U16(ix) : o.BStr(If(names(ix), "")) : o.B(1) : o.I32(0) : o.U16(1)
+          Dim v = Db.ToClr(args(ix).Value, k), lp = TypeOf v Is String AndAlso CStr(v).Length > 4000
+          Meta(o, k, lp) : Value(o, k, lp, v)
+        Next
         Done(o, &HFE, If(Pos < P.Length, 1, 0), 0, 0)
       Catch ex As Exception
         Console.Error.WriteLine("rpc " & name & " failed: " & ex.Message)
