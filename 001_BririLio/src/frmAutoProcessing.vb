@@ -413,7 +413,7 @@ Public Class frmAutoProcessing
                                 dr = dt.Rows(0)
                                 If dr(0) = 0 Then
                                     'No records so create a new one
-                                    cnn = New SoldadexContactNote(intContactID)
+                                    cnn = New SoldadexContactNote()
                                     cnn.CreateID = 1
                                     cnn.CreateTS = Now()
                                     cnn.ContactID = intContactID
