@@ -97,7 +97,7 @@ Public Class GGtblContactDetail
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strReturn As String = ""
-            For Each Item As String In Errors()
+            For Each Item As String In If(Errors(), New String() {})
                 strReturn &= Item & System.Environment.NewLine
             Next
             Return strReturn
@@ -315,7 +315,7 @@ Public Class GGtblContactDetail
             strTemp &= "cdtTypeID = " & _
             GGen.DelimiterCheck(intTypeID) & " "
         End If
-        If Not IsDBNull(strValue) Then
+        If Not IsNothing(strValue) Then
             If Trim(strTemp) <> "" Then strTemp &= ","
 
             strTemp &= "cdtValue = '" & _
@@ -348,8 +348,8 @@ Public Class GGtblContactDetail
         If Not IsDBNull(dttInactiveTS) Then
             If Trim(strTemp) <> "" Then strTemp &= ","
 
-            strTemp &= "cdtInactiveTS = '" & _
-            GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strTemp &= "cdtInactiveTS = " & _
+            If(dttInactiveTS = Nothing, "NULL ", "'" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
         End If
         If Trim(strTemp) <> "" Then
             strSQL &= "SET " & strTemp & " "

@@ -178,7 +178,7 @@ Public Class GGtblContactMaster
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim str As String = ""
-            For Each s As String In Errors
+            For Each s As String In If(Errors, New String() {})
                 str = str & s & System.Environment.NewLine
             Next
             Return str
@@ -235,8 +235,8 @@ Public Class GGtblContactMaster
     'Initialisation
     '------------------------------------------------------------------------------------
     Private Sub InitialiseObject()
-        ' Dates assigned Nothing hold Date.MinValue. The insert skips those, but the update writes
-        ' them.
+        ' Dates assigned Nothing hold Date.MinValue. The insert skips those, and the update writes
+        ' them as NULL.
         intConID = 0             '0-Unchecked
         intAccountIDGecko = 0
         intRelationshipID = 0
@@ -509,39 +509,39 @@ Public Class GGtblContactMaster
         Dim strSet As String = ""
 
         ' IsDBNull is only true for DBNull.Value, which none of these typed fields can hold, so
-        ' every column below is always written to SET and the SET clause is never empty. Unset
-        ' strings and dates are sent as well, and a Date left at Nothing is sent as 01/01/0001.
+        ' every non-string column below is always written to SET and the SET clause is never empty.
+        ' A Nothing string is skipped, and an unset date is sent as NULL.
         If Not IsDBNull(intRelationshipID) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conRelationshipID = " & intRelationshipID.ToString & " "
         End If
 
-        If Not IsDBNull(strTitle) Then
+        If Not IsNothing(strTitle) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conTitle = '" & GGen.DelimiterCheck(strTitle) & "' "
         End If
 
-        If Not IsDBNull(strFirstName) Then
+        If Not IsNothing(strFirstName) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conFirstName = '" & GGen.DelimiterCheck(strFirstName) & "' "
         End If
 
-        If Not IsDBNull(strLastName) Then
+        If Not IsNothing(strLastName) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conLastName = '" & GGen.DelimiterCheck(strLastName) & "' "
         End If
 
-        If Not IsDBNull(strPreferredName) Then
+        If Not IsNothing(strPreferredName) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conPreferredName = '" & GGen.DelimiterCheck(strPreferredName) & "' "
         End If
 
         If Not IsDBNull(datDOB) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
-            strSet = strSet & "conDOB = '" & GGen.ConvertDateToSQLServerFormat(datDOB, True, False) & "' "
+            strSet = strSet & "conDOB = " & If(datDOB = Nothing, "NULL ", "'" & GGen.ConvertDateToSQLServerFormat(datDOB, True, False) & "' ")
         End If
 
-        If Not IsDBNull(strGender) Then
+        If Not IsNothing(strGender) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
             strSet = strSet & "conGender = '" & GGen.DelimiterCheck(strGender) & "' "
         End If
@@ -558,7 +558,7 @@ Public Class GGtblContactMaster
 
         If Not IsDBNull(dttCreateTS) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
-            strSet = strSet & "conCreateTS = '" & GGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            strSet = strSet & "conCreateTS = " & If(dttCreateTS = Nothing, "NULL ", "'" & GGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' ")
         End If
 
         If Not IsDBNull(intInactiveID) Then
@@ -568,7 +568,7 @@ Public Class GGtblContactMaster
 
         If Not IsDBNull(dttInactiveTS) Then
             If Trim(strSet) <> "" Then strSet = strSet & ","
-            strSet = strSet & "conInactiveTS = '" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strSet = strSet & "conInactiveTS = " & If(dttInactiveTS = Nothing, "NULL ", "'" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
         End If
 
         If Trim(strSet) <> "" Then strSQL = strSQL & "SET " & strSet & " "

@@ -122,7 +122,7 @@ Public Class GGtblContactNote
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strRet As String = ""
-            For Each strMessage In Errors
+            For Each strMessage In If(Errors, New String() {})
                 strRet = strRet & strMessage & Environment.NewLine
             Next
             Return strRet
@@ -397,8 +397,8 @@ Public Class GGtblContactNote
     End Function
 
     ''' <summary>
-    ''' Every field is written. A comma goes in front of an assignment only once one already exists,
-    ''' so the SET list has no leading comma.
+    ''' Every field but a Nothing text is written. A comma goes in front of an assignment only once
+    ''' one already exists, so the SET list has no leading comma.
     ''' </summary>
     Private Function BuildUpdateSQL() As String
         Dim strSQL As String
@@ -420,7 +420,7 @@ Public Class GGtblContactNote
             strUpdate = strUpdate & "cnnTypeID = " & GGen.DelimiterCheck(intTypeID) & " "
         End If
 
-        If Not IsDBNull(strText) Then
+        If Not IsNothing(strText) Then
             If Trim(strUpdate) <> "" Then
                 strUpdate = strUpdate & ","
             End If
@@ -459,7 +459,7 @@ Public Class GGtblContactNote
             If Trim(strUpdate) <> "" Then
                 strUpdate = strUpdate & ","
             End If
-            strUpdate = strUpdate & "cnnInactiveTS = '" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            strUpdate = strUpdate & "cnnInactiveTS = " & If(dttInactiveTS = Nothing, "NULL ", "'" & GGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
         End If
 
         If Not IsDBNull(blnFlag) Then

@@ -45,7 +45,7 @@ Public Class GGtblLoadMaster
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strRet As String = ""
-            For Each strMessage In Errors
+            For Each strMessage In If(Errors, New String() {})
                 strRet = strRet & strMessage & Environment.NewLine
             Next
             Return strRet
@@ -138,8 +138,8 @@ Public Class GGtblLoadMaster
     End Sub
 
     ''' <summary>
-    ''' Inserts, then takes the highest ldmLoadID in the whole table as the new key, using the same
-    ''' connection. The result depends only on LoadID ending above 0.
+    ''' Inserts, then takes the last identity value made on the same connection as the new key.
+    ''' The result depends only on LoadID ending above 0.
     ''' </summary>
     Private Function AddNew() As Boolean
         Dim connStr As String = ""
@@ -171,7 +171,7 @@ Public Class GGtblLoadMaster
 
         If rows > 0 Then
             Try
-                StrSQL = "SELECT TOP 1 ldmLoadID FROM tblLoadMaster (NOLOCK)  ORDER BY ldmLoadID DESC"
+                StrSQL = "SELECT CAST(@@IDENTITY AS int)"
                 dbComm = New SqlCommand(StrSQL, dbConn)
                 Dim dataRead = dbComm.ExecuteReader
                 If dataRead.Read Then
@@ -241,7 +241,7 @@ Public Class GGtblLoadMaster
     End Function
 
     ''' <summary>
-    ''' Both fields are always set, and the statement is limited to this row by ldmLoadID.
+    ''' Description is always set, LoadDate unless unset, and the statement is limited to this row by ldmLoadID.
     ''' </summary>
     Private Function BuildUpdateSQL() As String
         Dim strSQL As String
@@ -249,7 +249,7 @@ Public Class GGtblLoadMaster
         strSQL = "UPDATE tblLoadMaster "
         strUpdate = ""
 
-        If Not IsDBNull(dttLoadDate) Then
+        If dttLoadDate <> Nothing Then
             If Trim(strUpdate) <> "" Then
                 strUpdate = strUpdate & ","
             End If

@@ -54,7 +54,7 @@ Public Class GGtblPostcode
     ReadOnly Property ErrorsAll() As String
         Get
             Dim strTemp As String = ""
-            For Each strError As String In Errors
+            For Each strError As String In If(Errors, New String() {})
                 strTemp = strTemp & strError & Environment.NewLine
             Next
             Return strTemp

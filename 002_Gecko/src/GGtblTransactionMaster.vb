@@ -189,7 +189,7 @@ Public Class GGtblTransactionMaster
 	Public ReadOnly Property ErrorsAll() As String
 		Get
 			Dim s As String = ""
-			For Each err As String In Errors
+			For Each err As String In If(Errors, New String() {})
 				s &= err & Environment.NewLine
 			Next
 			Return s
@@ -389,13 +389,10 @@ Public Class GGtblTransactionMaster
 			AddToErrors(ex.Message)
 		End Try
 
-		' The new row's number is read back as the highest trnID that has this LoadID. The LoadID
-		' must therefore be set before saving for the lookup to find the new row.
+		' The new row's number is read back as the last identity value made on this connection.
 		If reccount > 0 Then
 			Try
-				strSQLInsert = "SELECT TOP 1 trnID FROM tblTransactionMaster (NOLOCK) " & _
-								" WHERE trnLoadID = " & LoadID & _
-								" ORDER BY trnID DESC"
+				strSQLInsert = "SELECT CAST(@@IDENTITY AS int)"
 
 				DBCmd = New SqlClient.SqlCommand(strSQLInsert, DBConn)
 
@@ -472,7 +469,7 @@ Public Class GGtblTransactionMaster
 
         If IsNothing(dblPaymentAmount) = False Then
 			SQL1 &= ", trnPaymentAmount "
-			SQL2 &= ", " & dblPaymentAmount & " "
+			SQL2 &= ", " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
 		End If
 
 		If IsNothing(strReference) = False Then
@@ -604,7 +601,7 @@ Public Class GGtblTransactionMaster
 
         If IsDBNull(dblPaymentAmount) = False Then
 			If Trim(strFields) <> "" Then strFields &= ","
-			strFields &= "trnPaymentAmount = " & dblPaymentAmount & " "
+			strFields &= "trnPaymentAmount = " & dblPaymentAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
 		End If
 
 		If IsDBNull(strReference) = False Then
@@ -644,7 +641,7 @@ Public Class GGtblTransactionMaster
 
 		If IsDBNull(dttInactiveTS) = False Then
 			If Trim(strFields) <> "" Then strFields &= ","
-			strFields &= "trnInactiveTS = '" & GG.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+			strFields &= "trnInactiveTS = " & If(dttInactiveTS = Nothing, "NULL ", "'" & GG.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' ")
 		End If
 
 		If IsDBNull(intReversedReasonID) = False Then

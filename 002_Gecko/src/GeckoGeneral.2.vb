@@ -441,6 +441,7 @@ Partial Public Class GeckoGeneral
       ds = New DataSet
       ds.Locale = System.Globalization.CultureInfo.InvariantCulture
       ada.Fill(ds)
+      con.Close()
 
       Return ds
 

@@ -140,7 +140,7 @@ Public Class frmPaymentsDue
     End Sub
 
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPayments.CellClick
-        If Me.grdPayments.Columns(e.ColumnIndex).Name = "btnTakePayment" Then
+        If Me.grdPayments.Columns(e.ColumnIndex).Name = "btnTakePayment" AndAlso e.RowIndex >= 0 Then
 
             '-Local Variables
             Dim busID As Integer = 0
