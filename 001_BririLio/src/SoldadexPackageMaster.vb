@@ -100,7 +100,7 @@ Public Class SoldadexPackageMaster
     Public ReadOnly Property ErrorsAll() As String
         Get
             Dim strMessage As String = "" 'If there is an error, you can return the details as a string (plus line break) or if you prefer, as an array of errors
-            For Each stritem As String In Errors
+            For Each stritem As String In If(Errors, New String() {})
                 strMessage += stritem & Environment.NewLine
             Next
             Return strMessage
@@ -298,14 +298,10 @@ Public Class SoldadexPackageMaster
         If intRowsAffected > 0 Then
             'The record was submitted successfully, now it needs to be retrieved and populated back into the object to confirm all details.
             Try
-                ' The new ID is read back as the highest pkgID with the same name and business ID.
-                strSQl = "SELECT TOP 1 pkgID FROM tblPackageMaster (NOLOCK) " &
-                " WHERE pkgName = @pkgName AND pkgBusinessID = " & intBusinessID.ToString & " ORDER BY pkgID DESC"
+                ' The new ID is read back as the identity made by the insert above on this connection.
+                strSQl = "SELECT CAST(@@IDENTITY AS int)"
 
                 sqlCommand = New SqlCommand(strSQl, sqlConnection)
-                ' This query always references @pkgName, so a Nothing name is sent as an empty
-                ' string.
-                sqlCommand.Parameters.AddWithValue("@pkgName", If(strName, ""))
                 Dim sqlDataReader As SqlDataReader = sqlCommand.ExecuteReader()
 
                 If sqlDataReader.Read Then
@@ -448,11 +444,10 @@ Public Class SoldadexPackageMaster
             strFields &= "pkgCreateID = " & CType(intCreateID, Int32) & " " 'Number field 
         End If
 
-        ' Unlike the insert, this does not compare the date to its default, so the date is always
-        ' written here.
+        ' Unlike the insert, the date is always written here; the default Date is written as NULL.
         If Not IsNothing(dttCreateTS) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkgCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' " 'Date field 
+            strFields &= "pkgCreateTS = " & If(dttCreateTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "'") & " " 'Date field 
         End If
 
         If Not IsNothing(intInactiveID) Then
@@ -462,7 +457,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(dttInactiveTS) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkgInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' " 'Date field 
+            strFields &= "pkgInactiveTS = " & If(dttInactiveTS = Nothing, "NULL", "'" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "'") & " " 'Date field 
         End If
 
         If Not IsNothing(intBusinessID) Then

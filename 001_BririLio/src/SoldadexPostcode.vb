@@ -85,7 +85,7 @@ Public Class SoldadexPostcode
         Get
             Dim strReturnString As String = ""
             Dim strError As String
-            For Each strError In Errors
+            For Each strError In If(Errors, New String() {})
                 strReturnString = strReturnString & strError & Environment.NewLine
             Next
             Return strReturnString
@@ -200,13 +200,9 @@ Public Class SoldadexPostcode
         ' rowSql stays 0 when the insert threw, so the ID lookup is skipped.
         If rowSql > 0 Then
             Try
-                ' The new row's ID is read back as the highest pcdID with the same suburb.
-                SQL = "SELECT TOP 1 pcdID FROM tblPostcodes (NOLOCK) " & _
-                       " WHERE pcdSuburb = @pcdSuburb" & _
-                       " ORDER BY pcdID DESC"
+                ' The new row's ID is read back as the identity made by the insert above on this connection.
+                SQL = "SELECT CAST(@@IDENTITY AS int)"
                 cmd = New SqlCommand(SQL, constr)
-                ' A suburb of Nothing is searched as an empty string.
-                cmd.Parameters.AddWithValue("@pcdSuburb", If(strSuburb, ""))
                 Dim drGetID As SqlDataReader = cmd.ExecuteReader
                 If drGetID.Read Then
                     intPcdID = drGetID(0)

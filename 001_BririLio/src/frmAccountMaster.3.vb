@@ -718,7 +718,12 @@ Partial Public Class frmAccountMaster
 
 #Region "Reports"
     Private Sub btnRpt0001_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRpt0001.Click
-        RunRpt001WithXML()
+        btnRpt0001.Enabled = False
+        Try
+            RunRpt001WithXML()
+        Finally
+            btnRpt0001.Enabled = True
+        End Try
     End Sub
 
     Private Sub RunRpt001WithXML()

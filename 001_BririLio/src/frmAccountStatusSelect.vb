@@ -56,6 +56,7 @@ Public Class frmAccountStatusSelect
         ' acsDescription and acsAccountClosed.
         grdAccountStatuses.DataSource = objElrotra.GetData(strSQL).Tables(0)
 
+        objCon.Dispose()
         objElrotra.Dispose()
     End Sub
 #End Region

@@ -106,6 +106,7 @@ Public Class frmClassBookings
             Me.grdClasses.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             Me.grdClasses.DataSource = objGeneral.GetData(strSQL).Tables(0)
+            connLCD.Dispose()
             objGeneral.Dispose()
             objGeneral = Nothing
         End If
@@ -183,7 +184,7 @@ Public Class frmClassBookings
                         objClass.Notes = ""
                         objClass.Status = True
 
-                        objClass.CreateID = pusrCurrent.CreateID
+                        objClass.CreateID = pusrCurrent.UserID
                         objClass.CreateTS = Now
                         ' A failed save is reported, and generation continues with the next time
                         ' slot.
@@ -196,6 +197,7 @@ Public Class frmClassBookings
                 dbRead.Close()
                 dtCurrentDate = DateAdd(DateInterval.Day, 1, dtCurrentDate)
             Loop
+            connLCD.Dispose()
         End If
     End Sub
     Private Sub LoadClassesForDate(ByVal ForDate As DateTime)
@@ -237,6 +239,7 @@ Public Class frmClassBookings
         Me.grdClasses.Columns(i).DefaultCellStyle.Format = "h:mm tttt"
 
         Me.grdClasses.DataSource = objGeneral.GetData(strSQL).Tables(0)
+        connLCD.Dispose()
     End Sub
 
     'load the summary screen showing details of all classes for a particular type
@@ -433,6 +436,7 @@ Public Class frmClassBookings
         Me.grdMembers.Columns(i).Width = Me.grdMembers.Width / 10 * 2
 
         Me.grdMembers.DataSource = objGeneral.GetData(strSQL).Tables(0)
+        connLCD.Dispose()
     End Sub
 
     Private Sub btnRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
@@ -588,7 +592,7 @@ Public Class frmClassBookings
                     .ClassID = intClsID
                     .SalesHeaderID = lngValidSalesHeaderID
                     .SalesLineID = lngValidSalesLineID
-                    .CreateID = pusrCurrent.CreateID
+                    .CreateID = pusrCurrent.UserID
                     .CreateTS = Now
                     .Status = True
                     .AttendanceID = 1
@@ -714,7 +718,7 @@ Public Class frmClassBookings
             Dim objEnrol As SoldadexEnrollment = New SoldadexEnrollment(intEnlID)
             ' The enrolment row is kept and marked inactive, with who removed it and when.
             objEnrol.Status = False
-            objEnrol.InactiveID = pusrCurrent.CreateID
+            objEnrol.InactiveID = pusrCurrent.UserID
             objEnrol.InactiveTS = Now
             If objEnrol.Save = True Then
                 LoadEnrollmentsForClass()
@@ -778,7 +782,7 @@ Public Class frmClassBookings
         Else
             MessageBox.Show(objElrotra.ErrorsAll, "Error(s) Producing Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
-        objConn = Nothing
+        objConn.Dispose()
         objElrotra = Nothing
         Me.Cursor = Cursors.Default
     End Sub
@@ -806,7 +810,7 @@ Public Class frmClassBookings
                 objClass.Notes = ""
                 objClass.Status = True
 
-                objClass.CreateID = pusrCurrent.CreateID
+                objClass.CreateID = pusrCurrent.UserID
                 objClass.CreateTS = Now
                 If objClass.Save = False Then
                     MessageBox.Show(objClass.ErrorsAll, "Unexpected Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -147,7 +147,7 @@ IF @BatchID IS NULL
  WHERE pmbBusinessID = @BusinessID AND pmbStatus = 1
 INSERT INTO tblPaymentMaster (pmtSalesHeaderID, pmtMethodID, pmtDate, pmtAmount, pmtIdentifier, pmtBatchID, pmtStatus, pmtCreateID, pmtCreateTS, pmtGeckoArrangementID, pmtGeckoPaymentID)
 VALUES (@SalesHeaderID, @MethodID, @Date, @Amount, @Identifier, @BatchID, 1, @CreateID, GETDATE(), @GeckoArrangementID, @GeckoPaymentID)
-SELECT TOP 1 @PaymentID = pmtID FROM tblPaymentMaster WHERE pmtSalesHeaderID = @SalesHeaderID ORDER BY pmtID DESC
+SET @PaymentID = SCOPE_IDENTITY()
 END
 GO
 CREATE PROCEDURE UserBusinessGetAccess @UserID int AS
