@@ -198,6 +198,12 @@ Public Class BririLioClassTests
             Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM tblEnrollment WHERE enlClassID = @p0 AND enlStatus = 1", cls)))
             Assert.Equal(con, CInt(Sql("SELECT enlContactID FROM tblEnrollment WHERE enlClassID = @p0", cls)))
             Assert.Empty(Dialogs.Shown)
+            ' A class added later is listed after a full count down of the timer.
+            Dim late = NewClass(t, Now)
+            For i = 0 To 241
+                BririLioStartTests.Run(f, "Timer1_Tick", Nothing, EventArgs.Empty)
+            Next
+            Assert.Contains(Grid(f, "grdClasses").Rows.Cast(Of DataGridViewRow), Function(r) CInt(r.Cells("clsID").Value) = late)
         End Using
     End Sub
 

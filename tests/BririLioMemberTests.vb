@@ -495,6 +495,14 @@ Public Class BririLioMemberTests
         Next
         Assert.Contains("Lapse" & Tag & "|Account Status Change|Suspended", Rows(f, "grdTriggers"))
         Assert.Contains("Renew" & Tag & "|Add Automatic Payment|", Rows(f, "grdTriggers"))
+        ' A trigger picked in the list shows its values, and Save changes it in place.
+        Dim g = Ctl(Of DataGridView)(f, "grdTriggers"), n = g.Rows.Count
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("trgName").Value) = "Lapse" & Tag).Cells("trgName")
+        Assert.Equal("Account Status Change", Start.Control(f, "cboTriggerEffect").Text)
+        Start.Control(f, "txtTriggerName").Text = "Lapsed" & Tag
+        Start.Click(f, "btnContactSave")
+        Assert.Equal(n, g.Rows.Count)
+        Assert.Contains("Lapsed" & Tag & "|Account Status Change|Suspended", Rows(f, "grdTriggers"))
     End Sub
 
     <Fact>

@@ -197,6 +197,10 @@ Public Class BririLioQueryTests
         Download(Enquiry("Lou", "email=|"), "first_name=Max|last_name=" & Tag & "|")
         Assert.Null(New SoldadexContactMaster(Imported("Lou")("conID")).EmailAddressGet(3, False))
         Assert.Null(Imported("Max"))
+        ' A line whose month is no number is skipped too, and the next line, with an empty field, is read.
+        Assert.Equal("Generating Report", Download("yyyymmdd=" & Now.AddMinutes(1).ToString("yyyy") & "xx01 10:00:00|first_name=Bad|last_name=" & Tag & "|", Enquiry("Nat", "|mobile_phone=0412|")))
+        Assert.Null(Imported("Bad"))
+        Assert.NotNull(Imported("Nat"))
     End Sub
 
     <Fact>

@@ -190,6 +190,11 @@ Public Class BririLioReportTests
         Assert.Equal({"$30.00", "$10.00"}, Col(r("crp011_Payments: Payment"), "pmtAmount"))
         Call New clsRpt011_Invoice(d("acc"), d("unpaid")).PrintInvoice()
         Assert.Equal({"0"}, Col(Viewer()("crp011_Payments: Payment"), "pmtID"))
+        ' An account name with &, < and > is printed as it was typed.
+        Dim a As New SoldadexAccountMaster With {.BusinessID = pintElrotraBusinessID, .AccountName = "Lee&Co <Dojo> " & Tag, .CreateID = pusrCurrent.UserID, .CreateTS = Now}
+        Assert.True(a.Save)
+        Call New clsRpt011_Invoice(a.AccountID, d("unpaid")).PrintInvoice()
+        Assert.Equal({"Lee&Co <Dojo> " & Tag}, Col(Viewer()("InvoiceHeader"), "AccountName"))
     End Sub
 
     <Fact>
@@ -286,6 +291,17 @@ Public Class BririLioReportTests
             ' Month by month: this month's key holds the account of the test's source.
             Dim m = CType(Ctl(Of DataGridView)(f, "grdColSource1").DataSource, DataTable)
             Assert.Single(m.Select("LeadDesc = 'Src" & Tag & "' AND MonthName = '" & Format(Now, "yyyy-MMM") & "' AND Leads = 1"))
+            ' From the last day of last month, that month is counted; with To before From, no month is.
+            Dim last = DateSerial(Today.Year, Today.Month, 0)
+            Dim old = Add("INSERT INTO tblSource (srcParentID, srcBusinessID, srcDescription, srcStatus, srcActive) VALUES (0," & pintElrotraBusinessID & ",'Old" & Tag & "',1,1)", "tblSource", "srcID")
+            Assert.True(New SoldadexAccountMaster With {.BusinessID = pintElrotraBusinessID, .AccountName = "Old" & Tag, .SourceTypeID = old, .CreateID = pusrCurrent.UserID, .CreateTS = last}.Save)
+            Ctl(Of DateTimePicker)(f, "dtpFrom").Value = last
+            Start.Click(f, "btnChartSimple")
+            m = CType(Ctl(Of DataGridView)(f, "grdColSource1").DataSource, DataTable)
+            Assert.Single(m.Select("LeadDesc = 'Old" & Tag & "' AND MonthName = '" & Format(last, "yyyy-MMM") & "' AND Leads = 1"))
+            Ctl(Of DateTimePicker)(f, "dtpTo").Value = last.AddDays(-1)
+            Start.Click(f, "btnChartSimple")
+            Assert.Empty(CType(Ctl(Of DataGridView)(f, "grdColSource1").DataSource, DataTable).Rows)
         End Using
     End Sub
 

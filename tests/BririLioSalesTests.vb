@@ -224,6 +224,16 @@ Public Class BririLioSalesTests
         Using d As New frmPaymentMaster(1, 0)
             Assert.Equal("Batch " & Tag, Ctl(Of ComboBox)(d, "cboBatch").Text)
         End Using
+        ' A new batch typed after a Delete that was not confirmed is added beside the selected one.
+        g.CurrentCell = r.Cells(1)
+        Start.Click(f, "btnNew")
+        Ctl(Of TextBox)(f, "txtName").Text = "Added " & Tag
+        Start.Click(f, "btnDelete")
+        Start.Click(f, "btnSave")
+        Dim names = g.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("pmbName").Value)).ToList
+        Assert.Contains("Batch " & Tag, names)
+        Assert.Contains("Added " & Tag, names)
+        r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("pmbName").Value = "Batch " & Tag)
         ' Closed, it is no longer offered for new payments.
         g.CurrentCell = r.Cells(1)
         Ctl(Of CheckBox)(f, "chkClose").Checked = True
@@ -383,6 +393,15 @@ Public Class BririLioSalesTests
         Dim lines = New ElrotraGeneral().GetDataTable("SELECT sllStartDate, sllPriceBase + sllPriceTax AS T FROM tblSalesLines WHERE sllStatus = 1 AND sllSalesHeaderID = " & SaleID(f) & " ORDER BY sllLineNumber DESC")
         Assert.Equal(#1/15/2030#, CDate(lines.Rows(0)("sllStartDate")).Date)
         Assert.Equal(33D, CDec(lines.Rows(0)("T")))
+        ' A new price for the other line leaves it without an inactive stamp.
+        g.CurrentCell = g.Rows(1).Cells(3)
+        Modal.On("frmPriceCalculator", Sub(d)
+                                            Ctl(Of NumericUpDown)(d, "nudNewTotal").Value = 44
+                                            Start.Click(d, "btnSave")
+                                        End Sub)
+        Start.Click(f, "btnAlterSalePrice")
+        Modal.Done()
+        Assert.Equal(1, CInt(New ElrotraGeneral().GetDataRow("SELECT COUNT(*) FROM tblSalesLines WHERE sllStatus = 1 AND sllInactiveTS IS NULL AND sllPriceBase + sllPriceTax = 44 AND sllSalesHeaderID = " & SaleID(f))(0)))
         ' One contact and one class type chosen; Close saves them.
         Ctl(Of CheckedListBox)(f, "lstContacts").SetItemChecked(1, False)
         Start.Click(f, "btnCancel")

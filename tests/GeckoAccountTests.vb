@@ -371,6 +371,18 @@ Public Class GeckoAccountTests
     Public Sub ArrangementIsPickedForACaller()
         Begin()
         Dim id = Arrangement(910050, Today.AddDays(1))
+        ' Saved again where the decimal mark is a comma, it keeps its amount with cents and stays open.
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim a As New GGtblArrangementMaster(1, id) With {.PaymentAmount = 40.5}
+            Assert.True(a.Save(True), a.ErrorsAll)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Dim d = New GeckoGeneral().GetDataRow("SELECT rngPaymentAmount, rngInactiveTS FROM tblArrangementMaster WHERE rngID = " & id)
+        Assert.Equal(40.5D, CDec(d(0)))
+        Assert.True(IsDBNull(d(1)))
         Arrangement(910050, Today.AddDays(2))
         Using s As New frmArrangementSelect(1, 910050)
             Dim res As DialogResult
