@@ -184,12 +184,8 @@ Public Class SoldadexUserContact
         Dim SoldadexGen As New ElrotraGeneral
         Dim cnn As SqlClient.SqlConnection
 
-        cnn = SoldadexGen.ConnectToDatabase
-
         ' Connect to to database and get a reader
         ' ---------------------------------------
-        cnn.Close()
-        cnn.Dispose()
         cnn = SoldadexGen.ConnectToDatabase
         strSQL = "SELECT * FROM tblUserMaster (NOLOCK) WHERE UsrID = " & UserID & " "
         cmd = New SqlClient.SqlCommand(strSQL, cnn)
@@ -225,12 +221,8 @@ Public Class SoldadexUserContact
         Dim SoldadexGen As New ElrotraGeneral
         Dim cnn As SqlClient.SqlConnection
 
-        cnn = SoldadexGen.ConnectToDatabase
-
         ' Connect to to database and get a reader
         ' ---------------------------------------
-        cnn.Close()
-        cnn.Dispose()
         cnn = SoldadexGen.ConnectToDatabase
         ' Only accounts with usrStatus = 1 match by user name. The id lookup does not filter on
         ' status.
