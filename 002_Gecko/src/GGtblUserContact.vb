@@ -145,7 +145,7 @@ Public Class GGtblUserContact
 
             Dim larrSQL As String = "SELECT ubpBusinessID " & _
                                     "From tblUserBusinessPermissions " & _
-                                   "WHERE ubpUserID = " & modGecko.pusrCurrent.UserID.ToString
+                                   "WHERE ubpUserID = " & intUserID.ToString
 
             lobjDT = lobjGG.GetDataTable(larrSQL)
 
@@ -268,21 +268,24 @@ Public Class GGtblUserContact
                       "WHERE UsrID = " & CStr(UserID) & " "
 
             lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
-            lrdoReader = lcmdSoap.ExecuteReader()
+            Try
+                lrdoReader = lcmdSoap.ExecuteReader()
 
-            If lrdoReader.HasRows Then
-                PopulateMe(lrdoReader)
-            Else
-                ' With no matching row every field is reset, so UserID reads 0 even though the
-                ' constructor had set it.
-                InitialiseMe()
-            End If
+                If lrdoReader.HasRows Then
+                    PopulateMe(lrdoReader)
+                Else
+                    ' With no matching row every field is reset, so UserID reads 0 even though the
+                    ' constructor had set it.
+                    InitialiseMe()
+                End If
 
-            lrdoReader.Close()
-            lcmdSoap.Dispose()
-            lconSoap.Close()
-            lconSoap.Dispose()
-            lobjGG.Dispose()
+            Finally
+                If lrdoReader IsNot Nothing Then lrdoReader.Close()
+                lcmdSoap.Dispose()
+                lconSoap.Close()
+                lconSoap.Dispose()
+                lobjGG.Dispose()
+            End Try
 
         End With
 
@@ -312,22 +315,25 @@ Public Class GGtblUserContact
                         "AND usrStatus = 1"
 
             lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
-            ' A parameter whose value is Nothing counts as not supplied, so Nothing is sent as
-            ' DBNull. That comparison then matches no row.
-            lcmdSoap.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
-            lrdoReader = lcmdSoap.ExecuteReader()
+            Try
+                ' A parameter whose value is Nothing counts as not supplied, so Nothing is sent as
+                ' DBNull. That comparison then matches no row.
+                lcmdSoap.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
+                lrdoReader = lcmdSoap.ExecuteReader()
 
-            If lrdoReader.HasRows Then
-                PopulateMe(lrdoReader)
-            Else
-                InitialiseMe()
-            End If
+                If lrdoReader.HasRows Then
+                    PopulateMe(lrdoReader)
+                Else
+                    InitialiseMe()
+                End If
 
-            lrdoReader.Close()
-            lcmdSoap.Dispose()
-            lconSoap.Close()
-            lconSoap.Dispose()
-            lobjGG.Dispose()
+            Finally
+                If lrdoReader IsNot Nothing Then lrdoReader.Close()
+                lcmdSoap.Dispose()
+                lconSoap.Close()
+                lconSoap.Dispose()
+                lobjGG.Dispose()
+            End Try
 
         End With
 
