@@ -71,6 +71,7 @@ Public Class clsGeckoStoredProcedures
         'tidy up
         comm = Nothing
 
+        If connMaster.State = ConnectionState.Open Then connMaster.Close()
         connMaster = Nothing
         objGeneral = Nothing
         ArrangementCancel = bReturnValue
@@ -188,6 +189,7 @@ Public Class clsGeckoStoredProcedures
 
         'tidy up
         comm = Nothing
+        If connMaster.State = ConnectionState.Open Then connMaster.Close()
         connMaster = Nothing
         objGeneral = Nothing
 
@@ -426,6 +428,7 @@ Public Class clsGeckoStoredProcedures
 
         'tidy up
         comm = Nothing
+        If connMaster.State = ConnectionState.Open Then connMaster.Close()
         connMaster = Nothing
         objGeneral = Nothing
 
@@ -570,6 +573,7 @@ Public Class clsGeckoStoredProcedures
 
         'tidy up
         comm = Nothing
+        If connMaster.State = ConnectionState.Open Then connMaster.Close()
         connMaster = Nothing
         objGeneral = Nothing
 
@@ -739,6 +743,7 @@ Public Class clsGeckoStoredProcedures
 
         'tidy up
         comm = Nothing
+        If connMaster.State = ConnectionState.Open Then connMaster.Close()
         connMaster = Nothing
         objGeneral = Nothing
 
