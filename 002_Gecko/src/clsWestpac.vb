@@ -39,7 +39,7 @@ Public Class clsWestpac
 
         ' FilePathAndName is replaced with the export folder plus a name built from the load ID,
         ' so the caller gets back the path of the file written.
-        InitialiseValues(FilePathAndName)
+        blnOK = InitialiseValues(FilePathAndName)
 
         If blnOK Then
             blnOK = DerpsCreateHeaderRecord(FilePathAndName)
@@ -60,7 +60,7 @@ Public Class clsWestpac
         intLoadID = LoadID
         intCheckCount = CheckCount
 
-        InitialiseValues(FilePathAndName)
+        blnOK = InitialiseValues(FilePathAndName)
 
         If blnOK Then
             blnOK = PaywayCreateHeaderRecord(FilePathAndName)
@@ -174,6 +174,7 @@ Public Class clsWestpac
                 Writer.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error(s) during CreateHeaderRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                blnOK = False
             End Try
         End If
 
@@ -226,7 +227,7 @@ Public Class clsWestpac
             MessageBox.Show(objStoredProcedures.ErrorsAll, "Error Getting Payments & Bank Accounts", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             Try
-                Dim Writer As New System.IO.StreamWriter(FileName, True)
+                Using Writer As New System.IO.StreamWriter(FileName, True)
                 ' Every field below is fixed width. With each padded field at its given width, a
                 ' detail line is 120 characters.
                 For Each _row As DataRow In tblPayments.Rows
@@ -285,6 +286,7 @@ Public Class clsWestpac
                 Next
 
                 Writer.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error(s) during CreateDetailRecords", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 blnOK = False
@@ -296,7 +298,9 @@ Public Class clsWestpac
 
         ' A negative CheckCount, the default -1, skips the comparison with the number of rows
         ' written.
-        If intCheckCount < 0 Or intCheckCount = intPaymentCount Then
+        If Not blnOK Then
+            ' An earlier failure is kept and has already been reported.
+        ElseIf intCheckCount < 0 Or intCheckCount = intPaymentCount Then
             blnOK = True
         Else
             MessageBox.Show("The number of Records found in the file creation Function - " & intPaymentCount.ToString & Environment.NewLine & _
@@ -340,6 +344,7 @@ Public Class clsWestpac
             Writer.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error(s) during CreateFooterRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            blnOK = False
         End Try
 
         objGeneral.Dispose()
@@ -401,6 +406,7 @@ Public Class clsWestpac
                 Writer.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error(s) during CreateHeaderRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                blnOK = False
             End Try
         End If
 
@@ -424,7 +430,7 @@ Public Class clsWestpac
             MessageBox.Show(objStoredProcedures.ErrorsAll, "Error Getting Payments & Bank Accounts", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             Try
-                Dim Writer As New System.IO.StreamWriter(FileName, True)
+                Using Writer As New System.IO.StreamWriter(FileName, True)
                 ' The fields below total 74 characters when each padded field is exactly its given
                 ' width.
                 For Each _row As DataRow In tblPayments.Rows
@@ -475,6 +481,7 @@ Public Class clsWestpac
                     dblPaymentDebitSum += _row("trnPaymentAmount")
                 Next
                 Writer.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error(s) during CreateDetailRecords", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 blnOK = False
@@ -484,7 +491,9 @@ Public Class clsWestpac
         objGGtblBankAccount = Nothing
         objStoredProcedures = Nothing
 
-        If intCheckCount < 0 Or intCheckCount = intPaymentCount Then
+        If Not blnOK Then
+            ' An earlier failure is kept and has already been reported.
+        ElseIf intCheckCount < 0 Or intCheckCount = intPaymentCount Then
             blnOK = True
         Else
             MessageBox.Show("The number of Records found in the file creation Function - " & intPaymentCount.ToString & Environment.NewLine & _
@@ -518,6 +527,7 @@ Public Class clsWestpac
             Writer.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error(s) during CreateFooterRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            blnOK = False
         End Try
 
         objGeneral.Dispose()
