@@ -185,8 +185,10 @@ Public Class frmAccountMaster
                 End Try
                 .RelationshipID = rID
 
-                .CreateID = pusrCurrent.UserID
-                .CreateTS = Now
+                If intSelectedContactID <= 0 Then
+                    .CreateID = pusrCurrent.UserID
+                    .CreateTS = Now
+                End If
             End With
             If Not b.Save Then
                 MessageBox.Show(b.ErrorsAll, "Error Creating Account/Contact", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -289,6 +291,7 @@ Public Class frmAccountMaster
         txtContactDOB.Text = ""
         radContactMale.Checked = False
         radContactFemale.Checked = False
+        cboContactRelationship.SelectedIndex = -1
 
     End Sub
 
@@ -436,14 +439,18 @@ Public Class frmAccountMaster
             Dim a As New GGtblAccountMaster(intThisAccountID)
 
             ' The new address is attached to the primary contact only. If there is none, the
-            ' entered address is not attached and no message is shown.
+            ' entered address is not attached and a message is shown.
             intPrimaryContactID = a.GetPrimaryContactID
             If intPrimaryContactID > 0 Then
                 'Add new Address to Primary Contact
                 Dim addr As GGtblAddressMaster = f.Address
                 If addr.AddToContact(intPrimaryContactID) Then
                     lblStatusBar.Text = "Address Saved Sucessfully"
+                Else
+                    MessageBox.Show("The address could not be saved.", "Error Saving Address", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
+            Else
+                MessageBox.Show("This account has no primary contact, so the address could not be saved.", "Error Saving Address", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
 
@@ -500,6 +507,9 @@ Public Class frmAccountMaster
                     grdAddresses.DataSource = ds.Tables(0)
                 Else
                     MessageBox.Show(.ErrorsAll, "Error Loading Addresses", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+                If cn IsNot Nothing Then
+                    cn.Dispose()
                 End If
             End If
 
@@ -560,7 +570,9 @@ Public Class frmAccountMaster
                 .Status = False
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
-                .Save()
+                If Not .Save() Then
+                    MessageBox.Show("The address could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End With
         End If
 
@@ -700,7 +712,9 @@ Public Class frmAccountMaster
                 .Status = False
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
-                .Save()
+                If Not .Save() Then
+                    MessageBox.Show("The contact detail could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End With
         End If
 
@@ -760,7 +774,9 @@ Public Class frmAccountMaster
                 .Status = False
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
-                .Save()
+                If Not .Save() Then
+                    MessageBox.Show("The contact note could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End With
         End If
 
