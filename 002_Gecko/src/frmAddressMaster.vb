@@ -81,7 +81,6 @@ Public Class frmAddressMaster
     End Sub
 
     Private Sub btnSuburbLoad_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles btnSuburbLoad.KeyPress
-        MsgBox("hello world")
     End Sub
 
     Private Sub btnSuburbLoad_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btnSuburbLoad.KeyUp
