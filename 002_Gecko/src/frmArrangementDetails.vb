@@ -177,7 +177,9 @@ Public Class frmArrangementDetails
                 btnChangePaymentDateFirst.Enabled = False
             End If
 
-            lblPaymentDateNext.Text = Format(Rng.PaymentDateNext, cDateFormatTextBox)
+            If Rng.PaymentDateNext <> "#12:00:00 AM#" Then
+                lblPaymentDateNext.Text = Format(Rng.PaymentDateNext, cDateFormatTextBox)
+            End If
 
             If IsNothing(Rng.PaymentDateRebill) Then
                 lblPaymentDateRebill.Text = cDateNotSet
@@ -527,7 +529,7 @@ Public Class frmArrangementDetails
 
         If Not Rng.Save(True) Then
             MessageBox.Show(Rng.ErrorsAll, "Error(s) Saving Arrangement", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            intArrangementID = -1
+            If intArrangementID <= 0 Then intArrangementID = -1
             Return False
         End If
 
@@ -813,6 +815,7 @@ Public Class frmArrangementDetails
 
         Dim FrmPay As New frmPayment(intBusinessID, intAccountID, intArrangementID, PayVal)
         FrmPay.ShowDialog()
+        FrmPay.Dispose()
 
         '  ------ Refresh the dates, transactions and summary the payment changed -----
         LoadArrangement()
