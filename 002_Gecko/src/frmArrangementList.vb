@@ -264,11 +264,14 @@ Public Class frmArrangementList
                 ' substitutions never carry over into the next.
                 Dim EmailMessage As String = EmailText
                 Dim MailMessage As New System.Net.Mail.MailMessage
+                Dim Dialog As DialogResult = DialogResult.None
+RetrySend:
                 Try
                     MailWasSentSuccesfully = False
                     MailMessage.From = New System.Net.Mail.MailAddress("DoNotReply@payments.example", "The Sample Gecko Payment System")
+                    MailMessage.To.Clear()
                     MailMessage.To.Add(dr.Item("BusinessEmail"))
-                    MailMessage.Subject = "Upcoming Payment Notification"
+                    MailMessage.Subject = "Arrangement Completed Notification"
                     EmailMessage = EmailMessage.Replace("<busFullName>", dr.Item("BusinessFullName"))
                     EmailMessage = EmailMessage.Replace("<AccountID>", dr.Item("AccountID"))
                     ' The "<crlf>" markers become paragraph tags because the body is sent as HTML.
@@ -281,9 +284,9 @@ Public Class frmArrangementList
                     MailWasSentSuccesfully = True
                     RecordsUpdated = RecordsUpdated + 1
                 Catch ex As Exception
-                    ' The recipient and the error are shown for the failed row. When the box
-                    ' closes, the loop moves on to the next row.
-                    Dim Dialog As DialogResult = MessageBox.Show("Unable to send email due to error (see details below). " _
+                    ' The recipient and the error are shown for the failed row. Retry sends the row
+                    ' again, Abort stops the loop and Ignore moves on to the next row.
+                    Dialog = MessageBox.Show("Unable to send email due to error (see details below). " _
                         & Environment.NewLine _
                         & "To Contact = " & dr.Item("BusinessFullName") & " and Email Address = " & dr.Item("BusinessEmail") _
                         & " " & Environment.NewLine _
@@ -291,16 +294,19 @@ Public Class frmArrangementList
                         & "Error Details: " & ex.Message _
                         & Environment.NewLine, _
                         "Unable To Send", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button2)
+                    If Dialog = DialogResult.Retry Then GoTo RetrySend
                 End Try
                 ' The message is disposed on every pass, whether or not it was sent.
                 MailMessage.Dispose()
+                smtpClient.Dispose()
+                If Dialog = DialogResult.Abort Then Exit For
                 ' This keeps the form responsive between sends while the loop runs on the UI
                 ' thread.
                 Application.DoEvents()
                 If MailWasSentSuccesfully Then
                     ' Only a row whose Send returned is logged, and the logged body is the text
                     ' after placeholder substitution, so the log holds what was actually sent.
-                    If Not cGeckoProcs.CorrespondenceLogInsert(GeckoGeneral.EmailType.UpcomingPayment, dr.Item("rngID"), EmailMessage, dr.Item("rngEmailAddress"), cEmailTemplateID) Then
+                    If Not cGeckoProcs.CorrespondenceLogInsert(GeckoGeneral.EmailType.ArrangementCompleted, dr.Item("rngID"), EmailMessage, dr.Item("rngEmailAddress"), cEmailTemplateID) Then
                         MessageBox.Show(cGeckoProcs.ErrorsAll, "Error(s) - CorrespondenceLogInsert", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 End If
