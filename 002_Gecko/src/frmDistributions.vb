@@ -275,10 +275,11 @@ Public Class frmDistributions
         Dim blnCompletionStatus As Boolean
         blnCompletionStatus = mspBusinessList.DistributionGetLatest(mdtbDist, intBusiness)
         If blnCompletionStatus = True Then
+            lblPrevDistDate.Text = ""
+            lblPrevDistAmt.Text = ""
             If mdtbDist.Rows.Count > 0 Then
                 With mdtbDist.Rows(0)
-                    ' A null field leaves the label showing its earlier text, and so does an empty
-                    ' result.
+                    ' A null field leaves the label blank, and so does an empty result.
                     If IsDBNull(.Item("dstDateCompleted")) = False Then
                         lblPrevDistDate.Text = Format(.Item("dstDateCompleted"), "dd-MMM-yyyy HH:mm:ss")
                     End If
