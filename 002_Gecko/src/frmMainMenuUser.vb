@@ -34,9 +34,11 @@ Public Class frmMainMenuUser
 
         Cursor = Cursors.WaitCursor
 
-        LoadMembers()
-
-        Cursor = Cursors.Default
+        Try
+            LoadMembers()
+        Finally
+            Cursor = Cursors.Default
+        End Try
 
     End Sub
     Private Sub LoadMembers()
@@ -155,7 +157,11 @@ Public Class frmMainMenuUser
         grdMembers.Columns(ColID).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         grdMembers.Columns(ColID).Visible = pusrCurrent.IsAdmin
 
-        grdMembers.DataSource = tmpGen.GetDataSet(strSQL).Tables(0)
+        Try
+            grdMembers.DataSource = tmpGen.GetDataSet(strSQL).Tables(0)
+        Finally
+            tmpGen.Dispose()
+        End Try
 
         If grdMembers.Rows.Count = 1 Then
             lblStatusBar.Text = grdMembers.Rows.Count & " Account Found"
