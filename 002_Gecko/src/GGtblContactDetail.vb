@@ -296,7 +296,7 @@ Public Class GGtblContactDetail
         If Not blnReturn Then
             Call AddToErrors(GGen.ErrorsAll)
         Else
-            If intRecCount > 0 Then blnReturn = True
+            blnReturn = (intRecCount > 0)
         End If
         Return blnReturn
     End Function
