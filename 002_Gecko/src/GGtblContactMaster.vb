@@ -347,8 +347,10 @@ Public Class GGtblContactMaster
                 '----------------------------------------------------------------------------------------------------
                 'Load the ID
                 '----------------------------------------------------------------------------------------------------
+                Dim strAccountWhere As String = "conAccountID = " & AccountIDGecko
+                If AccountIDGecko = 0 Then strAccountWhere = "conAccountID IS NULL"
                 strSQL = "SELECT TOP 1 conID FROM tblContactMaster (NOLOCK) " & _
-                      " WHERE conAccountID = " & AccountIDGecko & _
+                      " WHERE " & strAccountWhere & _
                       " ORDER BY conID DESC"
 
 
@@ -484,15 +486,11 @@ Public Class GGtblContactMaster
         Dim strSQL As String = BuildUpdateSQL()
         Dim intRecordsAffected As Integer
 
-        ' The result is the command's own success. Zero rows affected, for instance when the ConID
-        ' no longer exists, still returns True.
         UpdateRecord = GGen.ExecCommand(strSQL, intRecordsAffected)
         If UpdateRecord = False Then
             AddToErrors(GGen.ErrorsAll)
         Else
-            If intRecordsAffected > 0 Then
-                UpdateRecord = True
-            End If
+            UpdateRecord = (intRecordsAffected > 0)
         End If
 
         GGen.Dispose()
@@ -584,7 +582,7 @@ Public Class GGtblContactMaster
     '----------------------------------------------------------------------------------------------------
     Private Function GetContactDetails(ByVal ContactDetailType As Integer) As GGtblContactDetail()
 
-        Dim cdts() As GGtblContactDetail
+        Dim cdts(-1) As GGtblContactDetail
         Dim intCounter As Integer = 0
 
         Dim strSQL As String = "Select cdtID From tblContactDetail (NoLock) " & _
