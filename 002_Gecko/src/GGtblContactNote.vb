@@ -390,6 +390,8 @@ Public Class GGtblContactNote
         If blnRet Then
             If rows > 0 Then
                 blnRet = True
+            Else
+                blnRet = False
             End If
         End If
         GGen.Dispose()
@@ -441,7 +443,7 @@ Public Class GGtblContactNote
             strUpdate = strUpdate & "cnnCreateID = " & intCreateID & " "
         End If
 
-        If Not IsDBNull(dttCreateTS) Then
+        If Not IsDBNull(dttCreateTS) And dttCreateTS <> Nothing Then
             If Trim(strUpdate) <> "" Then
                 strUpdate = strUpdate & ","
             End If
