@@ -101,20 +101,24 @@ Public Class GGtblLoadMaster
         Dim StrSQL As String
         StrSQL = "SELECT * FROM tblLoadMaster (NOLOCK) WHERE ldmLoadID = " & LoadID
         Dim dbComm As SqlCommand = New SqlCommand(StrSQL, dbConn)
-        Dim dataRead As SqlDataReader = dbComm.ExecuteReader()
-        ' Only the first matching row is read.
-        If dataRead.HasRows Then
-            Dim dr As SqlDataReader
-            dr = dataRead
-            dr.Read()
-            PopulateObjectFromRecord(dr)
-        Else
-            intLoadID = 0
-        End If
-        dataRead.Close()
-        dbComm.Dispose()
-        dbConn.Close()
-        dbConn.Dispose()
+        Dim dataRead As SqlDataReader = Nothing
+        Try
+            dataRead = dbComm.ExecuteReader()
+            ' Only the first matching row is read.
+            If dataRead.HasRows Then
+                Dim dr As SqlDataReader
+                dr = dataRead
+                dr.Read()
+                PopulateObjectFromRecord(dr)
+            Else
+                intLoadID = 0
+            End If
+        Finally
+            If dataRead IsNot Nothing Then dataRead.Close()
+            dbComm.Dispose()
+            dbConn.Close()
+            dbConn.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -228,15 +232,19 @@ Public Class GGtblLoadMaster
         dbComm = New SqlCommand(StrSQL, dbConn)
         dbComm.CommandType = CommandType.Text
         dbComm.Parameters.AddWithValue("@ldmDescription", If(strDecription, ""))
-        Dim rows As Integer = dbComm.ExecuteNonQuery()
+        Dim rows As Integer
+        Try
+            rows = dbComm.ExecuteNonQuery()
+        Finally
+            dbComm.Dispose()
+            dbConn.Close()
+            GG.Dispose()
+        End Try
         Dim blnRet As Boolean
         blnRet = False
         If rows > 0 Then
             blnRet = True
         End If
-        dbComm.Dispose()
-        dbConn.Close()
-        GG.Dispose()
         Return blnRet
     End Function
 
