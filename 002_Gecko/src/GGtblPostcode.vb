@@ -167,6 +167,8 @@ Public Class GGtblPostcode
             ' Check that the record was updated as expected
             If intRowsAffected > 0 Then
                 objRtn = True
+            Else
+                objRtn = False
             End If
         End If
         GGen.Dispose()
@@ -175,15 +177,15 @@ Public Class GGtblPostcode
     Private Function BuildUpdateSQL() As String
         Dim strSQL As String = "UPDATE tblPostcodes "
         Dim strSET As String = ""
-        If Not IsDBNull(Me.strSuburb) Then
+        If Not IsNothing(Me.strSuburb) Then
             If Trim(strSET) <> "" Then strSET &= ","
             strSET &= "pcdSuburb = '" & GGen.DelimiterCheck(Me.Suburb) & "' "
         End If
-        If Not IsDBNull(Me.strPostcode) Then
+        If Not IsNothing(Me.strPostcode) Then
             If Trim(strSET) <> "" Then strSET &= ","
             strSET &= "pcdPostcode = '" & GGen.DelimiterCheck(Me.strPostcode) & "' "
         End If
-        If Not IsDBNull(Me.strState) Then
+        If Not IsNothing(Me.strState) Then
             If Trim(strSET) <> "" Then strSET &= ","
             strSET &= "pcdState = '" & GGen.DelimiterCheck(Me.strState) & "' "
         End If
