@@ -261,6 +261,7 @@ Public Class GGtblTransactionMaster
 		Dim strSQLSearch As String = "SELECT * FROM tblTransactionMaster (NOLOCK) WHERE trnID = " & TrnID
 
 		DBCmd = New SqlClient.SqlCommand(strSQLSearch, DBConn)
+		Try
 		DBReader = DBCmd.ExecuteReader()
 
 
@@ -274,10 +275,11 @@ Public Class GGtblTransactionMaster
 		End If
 
 		DBReader.Close()
-
+		Finally
 		DBCmd.Dispose()
 		DBConn.Close()
 		DBConn.Dispose()
+		End Try
 	End Sub
 
 	''' <summary>
@@ -462,7 +464,7 @@ Public Class GGtblTransactionMaster
 			SQL2 &= ", @trnAccountName "
 		End If
 
-        If IsNothing(dttPaymentDate) = False Then
+        If IsNothing(dttPaymentDate) = False And dttPaymentDate <> Nothing Then
 			SQL1 &= ", trnPaymentDate "
             SQL2 &= ", '" & GG.ConvertDateToSQLServerFormat(dttPaymentDate, True, True) & "' "
 		End If
@@ -541,19 +543,22 @@ Public Class GGtblTransactionMaster
 		Dim strSQL As String = BuildUpdateSQL()
 
 		DBCmd = New SqlClient.SqlCommand(strSQL, DBConn)
+		Dim ans As Boolean = False
+		Try
 		DBCmd.CommandType = CommandType.Text
 		AddTextParameters(DBCmd)
 		Dim RecCount As Integer = DBCmd.ExecuteNonQuery()
-		Dim ans As Boolean = False
 
 		If RecCount > 0 Then
 			ans = True
 		End If
 
+		Finally
 		DBCmd.Dispose()
 		DBConn.Close()
 
 		GG.Dispose()
+		End Try
 
 		Return ans
 	End Function
@@ -629,7 +634,7 @@ Public Class GGtblTransactionMaster
 			strFields &= "trnCreateID = " & intCreateID & " "
 		End If
 
-		If IsDBNull(dttCreateTS) = False Then
+		If IsDBNull(dttCreateTS) = False And dttCreateTS <> Nothing Then
 			If Trim(strFields) <> "" Then strFields &= ","
 			strFields &= "trnCreateTS = '" & GG.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
 		End If
