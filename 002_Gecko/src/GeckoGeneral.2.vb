@@ -101,11 +101,12 @@ Partial Public Class GeckoGeneral
         strEmailText = drCorrespondence("corText")
       Else
         AddToErrors("Cannot get Correspondence Template")
+        retbln = False
       End If
 
       strSQL = "EXEC ArrangementsByCreditCard; "
 
-      If GetDataTable(strSQL, dt) Then
+      If retbln AndAlso GetDataTable(strSQL, dt) Then
 
         Dim objBankAccount As New GGtblBankAccount
 
@@ -136,7 +137,8 @@ Partial Public Class GeckoGeneral
 
               ' A card counts as expired from the first day of its expiry month onward. No record
               ' of earlier notices is checked here, so each call emails every such card again.
-              If CDate(strDateString) < Now Then
+              If CDate(strDateString) < Now AndAlso Not IsDBNull(dr("rngEmailTo")) AndAlso _
+                 Not IsDBNull(dr("rngEmailAddress")) AndAlso EmailAddressCheck(dr("rngEmailAddress")) Then
                 ' Send Email
                 If SendEmail(5, strEmailText, _
                              dr("busShortName") & " - " & "Credit Card Expiry", _
@@ -267,7 +269,11 @@ Partial Public Class GeckoGeneral
         ' InvariantCulture governs how the DataSet compares, sorts and filters strings. It does
         ' not change the values loaded.
         ds.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adp.Fill(ds)
+        Try
+          adp.Fill(ds)
+        Finally
+          con.Close()
+        End Try
 
       Else
         blnRow = False
@@ -332,10 +338,10 @@ Partial Public Class GeckoGeneral
     Public Function ExecCommand(ByVal SQL As String, Optional ByRef RowsAffected As Integer = 0) As Boolean
 
       Dim retbool As Boolean = True
+      Dim con As New SqlClient.SqlConnection()
 
       Try
 
-        Dim con As New SqlClient.SqlConnection()
         ConnectToDatabase(con)
         Dim cmd As New SqlCommand(SQL, con)
         RowsAffected = cmd.ExecuteNonQuery
@@ -347,6 +353,8 @@ Partial Public Class GeckoGeneral
       Catch ex As Exception
         AddToErrors(ex.Message)
         retbool = False
+      Finally
+        con.Close()
       End Try
 
       Return retbool
@@ -364,22 +372,25 @@ Partial Public Class GeckoGeneral
       Dim con As New SqlClient.SqlConnection()
       ConnectToDatabase(con)
 
-      Dim cmd As New SqlCommand(SQL, con)
-      Dim ada As New SqlDataAdapter
-      ada.SelectCommand = cmd
+      Try
+        Dim cmd As New SqlCommand(SQL, con)
+        Dim ada As New SqlDataAdapter
+        ada.SelectCommand = cmd
 
-      Dim ds As New DataSet
-      ds.Locale = System.Globalization.CultureInfo.InvariantCulture
-      ada.Fill(ds)
-      Dim dt As DataTable = ds.Tables(0)
+        Dim ds As New DataSet
+        ds.Locale = System.Globalization.CultureInfo.InvariantCulture
+        ada.Fill(ds)
+        Dim dt As DataTable = ds.Tables(0)
 
-      If dt.Rows.Count > 0 Then
-        dr = dt.Rows(0)
-      End If
+        If dt.Rows.Count > 0 Then
+          dr = dt.Rows(0)
+        End If
 
-      If con.State = ConnectionState.Open Then
-        con.Close()
-      End If
+      Finally
+        If con.State = ConnectionState.Open Then
+          con.Close()
+        End If
+      End Try
 
       Return dr
 
@@ -774,6 +785,9 @@ Partial Public Class GeckoGeneral
                       strSubject = strEmailText
                   End Select
 
+                  Dim msgResult As DialogResult
+                  Do
+                  msgResult = DialogResult.None
                   Dim mailMessage As New System.Net.Mail.MailMessage
                   Try
                     blnEmailStatus = False
@@ -804,7 +818,6 @@ Partial Public Class GeckoGeneral
 
                     mCount += 1
                   Catch ex As System.Exception
-                    Dim msgResult As DialogResult
                     msgResult = MessageBox.Show("Unable to send email due to error (see details below). " & System.Environment.NewLine & _
                                                 "To Contact = " & dr("rngEmailTo") & " and Email Address = " & dr("rngEmailAddress") & " " & System.Environment.NewLine & _
                                                 "Do you wish to: " & System.Environment.NewLine & System.Environment.NewLine & _
@@ -817,6 +830,8 @@ Partial Public Class GeckoGeneral
                     retbln = False
                   End Try
                   mailMessage.Dispose()
+                  Loop While msgResult = DialogResult.Retry
+                  If msgResult = DialogResult.Abort Then Exit For
 
                   'If the email was sent, log it
                   If blnEmailStatus Then
