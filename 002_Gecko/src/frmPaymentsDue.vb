@@ -140,7 +140,7 @@ Public Class frmPaymentsDue
     End Sub
 
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPayments.CellClick
-        If Me.grdPayments.Columns(e.ColumnIndex).Name = "btnTakePayment" AndAlso e.RowIndex >= 0 Then
+        If e.ColumnIndex >= 0 AndAlso Me.grdPayments.Columns(e.ColumnIndex).Name = "btnTakePayment" AndAlso e.RowIndex >= 0 Then
 
             '-Local Variables
             Dim busID As Integer = 0
@@ -167,6 +167,7 @@ Public Class frmPaymentsDue
                                                                     dblAmount)
 
                 objGecko.ShowDialog()
+                objGecko.Dispose()
                 ' The list reloads with the current filter after the modal window closes, so it
                 ' reflects the payment just taken.
                 LoadArrangementSummary()
