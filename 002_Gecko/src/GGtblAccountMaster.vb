@@ -633,7 +633,6 @@ Public Class GGtblAccountMaster
         ' build and execute query
         strSQL = BuildUpdateSQL()
 
-        ' A True result here is returned even when no row matched the account number.
         booResult = GGen.ExecCommand(strSQL, intRowsAffected)
 
         If Not booResult Then
@@ -643,6 +642,8 @@ Public Class GGtblAccountMaster
             ' update ok
             If intRowsAffected > 0 Then
                 booResult = True
+            Else
+                booResult = False
             End If
 
         End If

@@ -173,8 +173,10 @@ Public Class frmBankAccount
                 .Number3 = txtNumber3.Text
                 ' Save always writes status 1. Delete writes bacStatus 0.
                 .Status = 1
-                .CreateID = intBusinessID
-                .CreateTS = Now
+                If intBankAccountID <= 0 Then
+                    .CreateID = intBusinessID
+                    .CreateTS = Now
+                End If
             End With
 
             If tblNew.Save Then
