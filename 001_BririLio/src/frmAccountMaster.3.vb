@@ -114,14 +114,17 @@ Partial Public Class frmAccountMaster
                 ' The new address is attached to the account's primary contact, not to the account
                 ' itself.
                 cntContactID = acm.GetPrimaryContactID
-                ' With no primary contact the address is not linked and the status bar is left
-                ' unchanged.
+                ' With no primary contact the address is not linked and a message is shown.
                 If cntContactID > 0 Then
                     With frmAddresses.Address
                         If .AddToContact(cntContactID) Then
                             Me.lblStatusBar.Text = "Address Saved Sucessfully"
+                        Else
+                            MessageBox.Show("The address could not be saved.", "Error Saving Address", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                     End With
+                Else
+                    MessageBox.Show("This account has no primary contact, so the address could not be saved.", "Error Saving Address", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             End If
             ' Reloads after any dialog result, including Cancel.
@@ -215,7 +218,9 @@ Partial Public Class frmAccountMaster
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
             End With
-            adr.Save()
+            If Not adr.Save() Then
+                MessageBox.Show("The address could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
 
         ' Reloads whether or not the delete was confirmed.
@@ -336,7 +341,9 @@ Partial Public Class frmAccountMaster
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
             End With
-            cdt.Save()
+            If Not cdt.Save() Then
+                MessageBox.Show("The contact detail could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
 
         LoadContactDetails()
@@ -625,7 +632,9 @@ Partial Public Class frmAccountMaster
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
             End With
-            cdt.Save()
+            If Not cdt.Save() Then
+                MessageBox.Show("The contact note could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
 
         LoadContactNotes()

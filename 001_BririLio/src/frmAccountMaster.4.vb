@@ -486,7 +486,9 @@ Partial Public Class frmAccountMaster
                 .Status = False
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now()
-                .Save()
+                If Not .Save() Then
+                    MessageBox.Show("The grading could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End With
 
         End If
