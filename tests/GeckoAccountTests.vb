@@ -101,6 +101,20 @@ Public Class GeckoAccountTests
             Assert.Equal(1, g.Rows.Count)
             Assert.False(New GGtblContactMaster(ben).Status)
             Assert.Equal(1, New GGtblContactMaster(ben).RelationshipID)
+            ' Another user's edit keeps the creator, and a new contact after it starts with no relationship.
+            Dim ann As Integer = g.Rows(0).Cells("conID").Value
+            g.CurrentCell = Nothing
+            Row(g, "conID", ann)
+            Assert.True(New GeckoGeneral().ExecCommand("INSERT INTO tblUserBusinessPermissions (ubpUserID, ubpBusinessID) VALUES (2, 1)"))
+            GGtblUserContact.SetCurrentUser(2, "clerk")
+            C(f, "cboContactRelationship").SelectedValue = 1
+            AddContact(f, "Anne", "Quill")
+            GGtblUserContact.SetCurrentUser(1, "admin")
+            Dim con As New GGtblContactMaster(ann)
+            Assert.Equal("Anne 1 1", String.Join(" ", con.FirstName, con.CreateID, con.RelationshipID))
+            Click(f, "btnContactNew")
+            AddContact(f, "Cal", "Quill")
+            Assert.Equal(0, New GGtblContactMaster(CInt(Row(g, "ContactName", "Cal Quill").Cells("conID").Value)).RelationshipID)
         End Using
     End Sub
 
@@ -279,6 +293,13 @@ Public Class GeckoAccountTests
     <Fact>
     Public Sub PaymentMovesTheNextDateAFailedOneSetsARebillAndPayingTheRebillClearsIt()
         Begin()
+        ' An arrangement with no next date shows its first date as the next one.
+        Dim u As New GGtblArrangementMaster(1, Arrangement(910021, Today)) With {.PaymentDateNext = Nothing}
+        Assert.True(u.Save(True), u.ErrorsAll)
+        Using a As New frmArrangementDetails(1, 910021, u.RngID)
+            a.Show()
+            Assert.Equal(Format(Today, "Short Date"), C(a, "lblPaymentDateNext").Text)
+        End Using
         Dim id = Arrangement(910020, Today)
         Using a As New frmArrangementDetails(1, 910020, id)
             a.Show()
@@ -361,6 +382,8 @@ Public Class GeckoAccountTests
             Dim g As DataGridView = C(f, "grdPayments")
             Dim r = Row(g, "rngID", id)
             Assert.True(g.Columns("btnTakePayment").Width > 40)
+            ' A click on the row header opens nothing.
+            f.GetType.GetMethod("DataGridView1_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(-1, r.Index)})
             Answer(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r.Index)}), Sub(p) Click(p, "btnSave"))
             Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow), Function(x) CInt(x.Cells("rngID").Value) = id)
         End Using

@@ -86,6 +86,7 @@ Public Class GeckoLoadTests
         End Using
         Assert.False(New GGtblArrangementMaster(1, r2).Status)
         Assert.Contains("The payment arrangement for account 900302 has been completed.", Mail("account 900302"))
+        Assert.Contains("Subject: Arrangement Completed Notification", Mail("account 900302"))
     End Sub
 
     <Fact>
@@ -192,8 +193,9 @@ Public Class GeckoLoadTests
     <Fact>
     Public Sub DistributionsShowNextAndPreviousListTheirTransactionsAndAreMarkedDistributed()
         Begin()
-        Dim sp As New clsGeckoStoredProcedures, bus, d As Integer
+        Dim sp As New clsGeckoStoredProcedures, bus, other, d As Integer
         Assert.True(sp.BusinessCreate("Dist Business", "DIST", "dist@gecko.example", bus))
+        Assert.True(sp.BusinessCreate("Dist Two", "DIS2", "dist2@gecko.example", other))
         Arrangement(bus, 900501, 0, "032001", "12345678", 50, Today, "dist@gecko.example")
         Assert.True(sp.LoadCreate(bus, Today.AddDays(1).AddSeconds(-1), "DIST", 1, 1, d))
         Assert.True(New GeckoGeneral().ExecCommand("INSERT INTO tblDistributionMaster (dstBusinessID, dstStageID, dstDateDue, dstTransFrom, dstTransTo, dstAmountGross, dstAmountComm, dstAmountDist, dstCompleted, dstDateCompleted, dstStatus) VALUES " &
@@ -207,6 +209,9 @@ Public Class GeckoLoadTests
             Assert.Equal("50 5 45", String.Join(" ", CDbl(r.Cells("GrossAmount").Value), CDbl(r.Cells("CommissionAmount").Value), CDbl(r.Cells("ClientAmount").Value)))
             Click(f, "btnMarkDistributed")
             Assert.Equal("Yes", Row(g, "DistID", id).Cells("DistStatus").Value)
+            ' A business with no distribution yet shows no previous one.
+            C(Of ComboBox)(f, "cboBusiness").SelectedValue = other
+            Assert.Equal(" ", C(Of Label)(f, "lblPrevDistDate").Text & " " & C(Of Label)(f, "lblPrevDistAmt").Text)
         End Using
     End Sub
 
@@ -228,10 +233,12 @@ Public Class GeckoLoadTests
         Begin()
         Arrangement(1, 900601, 1, "5555555555554444", "0120", 10, Today.AddDays(20), "expired@gecko.example")
         Arrangement(1, 900602, 2, "4242424242424242", Today.AddYears(2).ToString("MMyy"), 10, Today.AddDays(20), "valid@gecko.example")
+        Arrangement(1, 900603, 2, "4242424242424242", "0120", 10, Today.AddDays(20), "typo.gecko.example")
         Dim ids() As String = Nothing, t As DataTable = Nothing
         Assert.True(New GeckoGeneral().CreditCardExpiryCheck(ids))
         Assert.Contains("1-900601", ids)
         Assert.DoesNotContain("1-900602", ids)
+        Assert.DoesNotContain("1-900603", ids) ' no mail went to the mistyped address
         Assert.Contains("Dear Holder 900601,<p>The credit card", Mail("To: expired@gecko.example"))
         Assert.DoesNotContain("valid@gecko.example", Mail(""))
         Assert.True(New clsGeckoStoredProcedures().CorrespondenceLogGet(t))
