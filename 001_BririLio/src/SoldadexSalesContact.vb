@@ -176,23 +176,7 @@ Public Class SoldadexSalesContact
         ' whatever values were set before the call.
         If oConn.State = ConnectionState.Open = False Then Exit Sub
 
-        Dim strSQL As String = "SELECT * FROM tblSalesContact (NOLOCK) WHERE slcID = " & intSlcID.ToString
-        Dim oCmd As New SqlClient.SqlCommand(strSQL, oConn)
-        Dim dr As SqlClient.SqlDataReader = Nothing
-        Try
-            dr = oCmd.ExecuteReader()
-            If dr.HasRows = True Then
-                dr.Read()
-                PopulateObjectFromRecord(dr)
-            Else
-                intSlcID = 0
-            End If
-        Finally
-            If dr IsNot Nothing Then dr.Close()
-            oCmd.Dispose()
-            oConn.Close()
-            oConn.Dispose()
-        End Try
+        LoadFromSQL(oConn, "SELECT * FROM tblSalesContact (NOLOCK) WHERE slcID = " & intSlcID.ToString)
     End Sub
 
     ''' <summary>
@@ -205,7 +189,13 @@ Public Class SoldadexSalesContact
 
         ' Only active links (slcStatus = 1) match. If several rows share the sale and contact, the
         ' one with the highest slcID is loaded.
-        Dim strSQL As String = "SELECT Top 1 * FROM tblSalesContact (NOLOCK) WHERE slcSalesHeaderID = " & intSalesHeaderID.ToString & " AND slcContactID = " & intContactID.ToString & " AND slcStatus = 1 ORDER By slcID DESC"
+        LoadFromSQL(oConn, "SELECT Top 1 * FROM tblSalesContact (NOLOCK) WHERE slcSalesHeaderID = " & intSalesHeaderID.ToString & " AND slcContactID = " & intContactID.ToString & " AND slcStatus = 1 ORDER By slcID DESC")
+    End Sub
+
+    ''' <summary>
+    ''' Loads the first row of strSQL, or sets slcID to 0 when there is none, and closes oConn.
+    ''' </summary>
+    Private Sub LoadFromSQL(ByVal oConn As SqlClient.SqlConnection, ByVal strSQL As String)
         Dim oCmd As New SqlClient.SqlCommand(strSQL, oConn)
         Dim dr As SqlClient.SqlDataReader = Nothing
         Try

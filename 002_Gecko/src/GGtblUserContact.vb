@@ -249,7 +249,6 @@ Public Class GGtblUserContact
         Dim lcmdSoap As SqlClient.SqlCommand
         Dim lconSoap As SqlClient.SqlConnection
         Dim lstrSQL As String
-        Dim lrdoReader As SqlClient.SqlDataReader
 
         Dim lobjGG As New GeckoGeneral
         Dim lstrError As String = ""
@@ -268,24 +267,7 @@ Public Class GGtblUserContact
                       "WHERE UsrID = " & CStr(UserID) & " "
 
             lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
-            Try
-                lrdoReader = lcmdSoap.ExecuteReader()
-
-                If lrdoReader.HasRows Then
-                    PopulateMe(lrdoReader)
-                Else
-                    ' With no matching row every field is reset, so UserID reads 0 even though the
-                    ' constructor had set it.
-                    InitialiseMe()
-                End If
-
-            Finally
-                If lrdoReader IsNot Nothing Then lrdoReader.Close()
-                lcmdSoap.Dispose()
-                lconSoap.Close()
-                lconSoap.Dispose()
-                lobjGG.Dispose()
-            End Try
+            LoadFromCommand(lcmdSoap, lobjGG)
 
         End With
 
@@ -296,7 +278,6 @@ Public Class GGtblUserContact
         Dim lcmdSoap As SqlClient.SqlCommand
         Dim lconSoap As SqlClient.SqlConnection
         Dim lstrSQL As String
-        Dim lrdoReader As SqlClient.SqlDataReader
 
         Dim lobjGG As New GeckoGeneral
         Dim lstrError As String = ""
@@ -315,27 +296,40 @@ Public Class GGtblUserContact
                         "AND usrStatus = 1"
 
             lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
-            Try
-                ' A parameter whose value is Nothing counts as not supplied, so Nothing is sent as
-                ' DBNull. That comparison then matches no row.
-                lcmdSoap.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
-                lrdoReader = lcmdSoap.ExecuteReader()
-
-                If lrdoReader.HasRows Then
-                    PopulateMe(lrdoReader)
-                Else
-                    InitialiseMe()
-                End If
-
-            Finally
-                If lrdoReader IsNot Nothing Then lrdoReader.Close()
-                lcmdSoap.Dispose()
-                lconSoap.Close()
-                lconSoap.Dispose()
-                lobjGG.Dispose()
-            End Try
+            ' A parameter whose value is Nothing counts as not supplied, so Nothing is sent as
+            ' DBNull. That comparison then matches no row.
+            lcmdSoap.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
+            LoadFromCommand(lcmdSoap, lobjGG)
 
         End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Reads the first row into the fields, or resets every field when there is none, and then
+    ''' releases the command, its connection and the helper.
+    ''' </summary>
+    Private Sub LoadFromCommand(ByVal lcmdSoap As SqlClient.SqlCommand, ByVal lobjGG As GeckoGeneral)
+
+        Dim lrdoReader As SqlClient.SqlDataReader = Nothing
+        Try
+            lrdoReader = lcmdSoap.ExecuteReader()
+
+            If lrdoReader.HasRows Then
+                PopulateMe(lrdoReader)
+            Else
+                ' With no matching row every field is reset, so UserID reads 0 even though the
+                ' constructor had set it.
+                InitialiseMe()
+            End If
+
+        Finally
+            If lrdoReader IsNot Nothing Then lrdoReader.Close()
+            lcmdSoap.Connection.Close()
+            lcmdSoap.Connection.Dispose()
+            lcmdSoap.Dispose()
+            lobjGG.Dispose()
+        End Try
 
     End Sub
 

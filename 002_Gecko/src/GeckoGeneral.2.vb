@@ -281,10 +281,6 @@ Partial Public Class GeckoGeneral
 
       End If
 
-      If con.State = ConnectionState.Open Then
-        con.Close()
-      End If
-
       Return blnRow
 
     End Function
@@ -345,10 +341,6 @@ Partial Public Class GeckoGeneral
         ConnectToDatabase(con)
         Dim cmd As New SqlCommand(SQL, con)
         RowsAffected = cmd.ExecuteNonQuery
-
-        If con.State = ConnectionState.Open Then
-          con.Close()
-        End If
 
       Catch ex As Exception
         AddToErrors(ex.Message)
