@@ -33,21 +33,21 @@ Public Class clsGeckoFunctions
         'Look up the Sales Header for the arrangement
         Dim r_intSLHID As Integer
         Dim dtr As DataRow
-        Dim f_Career As New ElrotraGeneral
+        Dim f_General As New ElrotraGeneral
 
-        dtr = f_Career.GetDataRow("Select * From tblSalesHeader Where slhBusinessID = " & ElrotraBusinessID.ToString & "  And slhAccountID = " & AccountID.ToString & " And slhGeckoArrangementID = " & GeckoArngID.ToString & "  And slhActive = 1 And slhStatus = 1 ")
+        dtr = f_General.GetDataRow("Select * From tblSalesHeader Where slhBusinessID = " & ElrotraBusinessID.ToString & "  And slhAccountID = " & AccountID.ToString & " And slhGeckoArrangementID = " & GeckoArngID.ToString & "  And slhActive = 1 And slhStatus = 1 ")
 
         If Not IsNothing(dtr) Then
             r_intSLHID = CType(dtr("slhID"), Integer)
         Else
             'Failed
             r_intSLHID = -1
-            If Not IsNothing(f_Career.Errors) Then
-                MsgBox(f_Career.Errors(0))
+            If Not IsNothing(f_General.Errors) Then
+                MsgBox(f_General.Errors(0))
             End If
         End If
 
-        f_Career = Nothing
+        f_General = Nothing
 
         Return r_intSLHID
     End Function

@@ -39,10 +39,10 @@ Public Class frmClassRegistrationAdmin
         Dim ag As New ElrotraGeneral
         ' The setting counts as on only when its first value is "true" in any case. A missing or
         ' empty lookup leaves the box unchecked, because the index error is caught.
-        Dim strGentle() As String = ag.GeneralLookupItemGet(pintElrotraBusinessID, "BarcodeScanner", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
+        Dim strLookupValues() As String = ag.GeneralLookupItemGet(pintElrotraBusinessID, "BarcodeScanner", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
         Try
-            If Not IsNothing(strGentle) Then
-                If strGentle(0).ToLower = "true" Then
+            If Not IsNothing(strLookupValues) Then
+                If strLookupValues(0).ToLower = "true" Then
                     chkScanner.CheckState = CheckState.Checked
                 End If
             End If
@@ -52,12 +52,12 @@ Public Class frmClassRegistrationAdmin
 
         ' The default of True stays when the setting is missing or CBool cannot read it. Only a
         ' value that parses as False turns it off.
-        strGentle = ag.GeneralLookupItemGet(pintElrotraBusinessID, "EnrollOnlyWithSale", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
+        strLookupValues = ag.GeneralLookupItemGet(pintElrotraBusinessID, "EnrollOnlyWithSale", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
         Try
-            If strGentle(0) = "True" Then
+            If strLookupValues(0) = "True" Then
                 blnRequiresValidSale = True
             Else
-                If CBool(strGentle(0)) = False Then
+                If CBool(strLookupValues(0)) = False Then
                     blnRequiresValidSale = False
                 End If
             End If
@@ -152,19 +152,19 @@ Public Class frmClassRegistrationAdmin
 
             End Try
             If blnReturn = False Then
-                Dim arncls As New SoldadexClassMaster
+                Dim objClass As New SoldadexClassMaster
 
-                arncls.TypeID = sdr.Item("ctiTypeID")
+                objClass.TypeID = sdr.Item("ctiTypeID")
                 ' The start time is built as text from the display date and the timetable time,
                 ' then parsed back with CDate. Both formats and the parse use the current culture.
-                arncls.StartTime = CDate(Format(dtpDisplay.Value, "Short Date") & " " & Format(sdr.Item("ctiStartTime"), "Short Time"))
-                arncls.InstructorID = 0
-                arncls.Notes = ""
-                arncls.Status = True
-                arncls.CreateID = pusrCurrent.UserID
-                arncls.CreateTS = Now()
-                If arncls.Save() = False Then
-                    MessageBox.Show(arncls.ErrorsAll, "Unexpected Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objClass.StartTime = CDate(Format(dtpDisplay.Value, "Short Date") & " " & Format(sdr.Item("ctiStartTime"), "Short Time"))
+                objClass.InstructorID = 0
+                objClass.Notes = ""
+                objClass.Status = True
+                objClass.CreateID = pusrCurrent.UserID
+                objClass.CreateTS = Now()
+                If objClass.Save() = False Then
+                    MessageBox.Show(objClass.ErrorsAll, "Unexpected Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             End If
         Loop

@@ -99,20 +99,20 @@ Public Class frmGradingAdd
         End If
     End Sub
     Private Sub cboStyle_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboStyle.SelectedIndexChanged
-        Dim intgsy As Integer = -1
+        Dim intStyleID As Integer = -1
         Try
             ' A selected value that will not convert to Integer is treated as no style (-1).
-            intgsy = cboStyle.SelectedValue
+            intStyleID = cboStyle.SelectedValue
         Catch ex As Exception
-            intgsy = -1
+            intStyleID = -1
         End Try
         ' With no valid style the grade list is left as it was.
-        If intgsy < 0 Then
+        If intStyleID < 0 Then
             Beep() : cboStyle.Focus() : Exit Sub
         End If
         Dim gnl As New ElrotraGeneral
         ' Now load the grades wrt current contact
-        If Not gnl.LoadDropDown_Gradings(cboGrading, intgsy) Then
+        If Not gnl.LoadDropDown_Gradings(cboGrading, intStyleID) Then
             MessageBox.Show(gnl.ErrorsAll, "Error(s) Loading Grading List", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
         gnl.Dispose() : gnl = Nothing

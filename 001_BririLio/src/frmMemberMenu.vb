@@ -550,11 +550,11 @@ Public Class frmMemberMenu
         fwXML.WriteLine("<Accounts>")
 
 
-        Dim sgal As New ElrotraGeneral, Cmd As SQ.SqlCommand
+        Dim objElrotra As New ElrotraGeneral, Cmd As SQ.SqlCommand
 
-        Dim Conn As SQ.SqlConnection = sgal.ConnectToDatabase()
+        Dim Conn As SQ.SqlConnection = objElrotra.ConnectToDatabase()
 
-        Cmd = New SQ.SqlCommand("exec spRpt0002 '" & sgal.ConvertDateToSQLServerFormat(SinceDate, True, True) & "' ", Conn)
+        Cmd = New SQ.SqlCommand("exec spRpt0002 '" & objElrotra.ConvertDateToSQLServerFormat(SinceDate, True, True) & "' ", Conn)
         Cmd.CommandType = CommandType.Text
         Dim dtr As SQ.SqlDataReader = Cmd.ExecuteReader()
 
@@ -569,7 +569,7 @@ Public Class frmMemberMenu
                 End If
 
                 ' Ampersands and angle brackets are escaped so they are not read as markup.
-                strData = sgal.CharacterCheckForXML(strData)
+                strData = objElrotra.CharacterCheckForXML(strData)
                 fwXML.WriteLine("    <" & dtr.GetName(intfld) & ">" & strData & "</" & dtr.GetName(intfld) & ">")
 
             Next
@@ -585,7 +585,7 @@ Public Class frmMemberMenu
 
         Conn.Dispose()
 
-        sgal.Dispose()
+        objElrotra.Dispose()
 
     End Function
 

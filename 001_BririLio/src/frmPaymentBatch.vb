@@ -22,8 +22,8 @@ Public Class frmPaymentBatch
         ' Load the payment batches for this business into the grid
 
         Dim strSQL As String
-        Dim novarArno As ElrotraGeneral
-        Dim novarConn As SqlClient.SqlConnection
+        Dim objElrotra As ElrotraGeneral
+        Dim cnn As SqlClient.SqlConnection
         Dim intColumn As Integer
 
         ' Rebuilding from scratch keeps columns from piling up on each reload. With
@@ -43,8 +43,8 @@ Public Class frmPaymentBatch
             " Where pmbStatus = 1 " & _
             " And pmbBusinessID = " & pintElrotraBusinessID.ToString & _
             " ORDER BY pmbDateOpen Desc "
-        novarArno = New ElrotraGeneral
-        novarConn = novarArno.ConnectToDatabase
+        objElrotra = New ElrotraGeneral
+        cnn = objElrotra.ConnectToDatabase
 
         intColumn = 0
         intColumn = grdBatches.Columns.Add("pmbID", "pmbID")
@@ -75,9 +75,9 @@ Public Class frmPaymentBatch
         grdBatches.Columns(intColumn).DataPropertyName = "DefaultBatch"
         grdBatches.Columns(intColumn).Width = grdBatches.Width * 0.125
 
-        grdBatches.DataSource = novarArno.GetData(strSQL).Tables(0)
+        grdBatches.DataSource = objElrotra.GetData(strSQL).Tables(0)
 
-        novarArno.Dispose()
+        objElrotra.Dispose()
 
     End Sub
 
@@ -109,12 +109,12 @@ Public Class frmPaymentBatch
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Save either a new or an existing batch
 
-        Dim novarPayB As SoldadexPaymentBatch
+        Dim objPaymentBatch As SoldadexPaymentBatch
 
         If intSelectedID = 0 Then
-            novarPayB = New SoldadexPaymentBatch
+            objPaymentBatch = New SoldadexPaymentBatch
 
-            With novarPayB
+            With objPaymentBatch
 
                 .CreateID = pusrCurrent.UserID
                 .CreateTS = Now
@@ -123,11 +123,11 @@ Public Class frmPaymentBatch
             End With
 
         Else
-            novarPayB = New SoldadexPaymentBatch(intSelectedID)
+            objPaymentBatch = New SoldadexPaymentBatch(intSelectedID)
 
         End If
 
-        With novarPayB
+        With objPaymentBatch
 
             If chkClose.Checked Then
                 .Open = False
@@ -142,7 +142,7 @@ Public Class frmPaymentBatch
 
         End With
 
-        If novarPayB.Save Then
+        If objPaymentBatch.Save Then
 
             InitialiseForm()
             LoadBatches()
@@ -152,7 +152,7 @@ Public Class frmPaymentBatch
             btnNew_Click(sender, e)
 
         Else
-            MessageBox.Show(novarPayB.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(objPaymentBatch.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End If
 
@@ -178,10 +178,10 @@ Public Class frmPaymentBatch
 
     Private Sub LoadBatch()
 
-        Dim novarPayB As SoldadexPaymentBatch
-        novarPayB = New SoldadexPaymentBatch(intSelectedID)
+        Dim objPaymentBatch As SoldadexPaymentBatch
+        objPaymentBatch = New SoldadexPaymentBatch(intSelectedID)
 
-        With novarPayB
+        With objPaymentBatch
             If .Open Then
                 chkClose.Checked = False
                 ' So that it displays the default value for the date picker
@@ -205,7 +205,7 @@ Public Class frmPaymentBatch
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
-        Dim novarPayB As SoldadexPaymentBatch
+        Dim objPaymentBatch As SoldadexPaymentBatch
         Dim intDeleteID As Integer
 
         Try
@@ -217,25 +217,25 @@ Public Class frmPaymentBatch
             Exit Sub
         End Try
 
-        novarPayB = New SoldadexPaymentBatch(intDeleteID)
+        objPaymentBatch = New SoldadexPaymentBatch(intDeleteID)
 
         ' No is the default button, so pressing Enter does not delete.
-        If MessageBox.Show("Are you sure you wish to Delete " & novarPayB.Name & " ?", "Confirm Delete", _
+        If MessageBox.Show("Are you sure you wish to Delete " & objPaymentBatch.Name & " ?", "Confirm Delete", _
                 MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
 
             ' The delete is soft: the batch stays stored but drops out of the list, which shows
             ' pmbStatus = 1 only.
-            novarPayB.Status = False
-            novarPayB.InactiveID = pusrCurrent.UserID
-            novarPayB.InactiveTS = Now
+            objPaymentBatch.Status = False
+            objPaymentBatch.InactiveID = pusrCurrent.UserID
+            objPaymentBatch.InactiveTS = Now
 
-            If novarPayB.Save Then
+            If objPaymentBatch.Save Then
 
                 InitialiseForm()
                 LoadBatches()
 
             Else
-                MessageBox.Show(novarPayB.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(objPaymentBatch.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End If
 
@@ -246,7 +246,7 @@ Public Class frmPaymentBatch
     Private Sub btnSetDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetDefault.Click
         ' Set the selected batch as the default for this business
 
-        Dim novarArno As ElrotraGeneral
+        Dim objElrotra As ElrotraGeneral
 
         Try
             intSelectedID = CInt(Me.grdBatches.CurrentRow.Cells("pmbID").Value)
@@ -255,34 +255,34 @@ Public Class frmPaymentBatch
             Exit Sub
         End Try
 
-        novarArno = New ElrotraGeneral
+        objElrotra = New ElrotraGeneral
 
         ' Write the info and then reload the list of batches
-        If novarArno.GeneralLookupItemSet(pintElrotraBusinessID, "DefaultPaymentBatch", 0, intSelectedID.ToString) Then
+        If objElrotra.GeneralLookupItemSet(pintElrotraBusinessID, "DefaultPaymentBatch", 0, intSelectedID.ToString) Then
 
             LoadBatches()
 
         End If
 
-        novarArno.Dispose()
+        objElrotra.Dispose()
 
     End Sub
 
     Private Sub frmPaymentBatch_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
 
-        Dim novarHelp As frmHelp
-        novarHelp = New frmHelp
-        novarHelp.Icon = Me.Icon
-        novarHelp.Show()
+        Dim frm As frmHelp
+        frm = New frmHelp
+        frm.Icon = Me.Icon
+        frm.Show()
 
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
 
-        Dim novarHelp As frmHelp
-        novarHelp = New frmHelp("payment-batches.aspx")
-        novarHelp.Icon = Me.Icon
-        novarHelp.Show()
+        Dim frm As frmHelp
+        frm = New frmHelp("payment-batches.aspx")
+        frm.Icon = Me.Icon
+        frm.Show()
 
     End Sub
 

@@ -109,16 +109,16 @@ Public Class frmRpt0013_AccountSource
         Next i
 
         'Gather Data
-        Dim dtDestiny As New DataTable
+        Dim dtLeads As New DataTable
         Dim ActualMonth As String
         Dim ActualDateString As String
         Dim MonthNumber As Integer
         Dim dateEnd As String
         Dim sql As String
 
-        dtDestiny.Columns.Add("Leads", GetType(Integer))
-        dtDestiny.Columns.Add("MonthName", GetType(String))
-        dtDestiny.Columns.Add("LeadDesc", GetType(String))
+        dtLeads.Columns.Add("Leads", GetType(Integer))
+        dtLeads.Columns.Add("MonthName", GetType(String))
+        dtLeads.Columns.Add("LeadDesc", GetType(String))
 
         If ListOfMonths Is Nothing Then ListOfMonths = New String() {}
 
@@ -136,8 +136,8 @@ Public Class frmRpt0013_AccountSource
 
             If ObjElrotra.GetDataTable(sql, dt1) = True Then
                 For Each dataSourceType In dt1.Rows
-                    ' Values follow dtDestiny's column order: Leads, MonthName, LeadDesc.
-                    dtDestiny.Rows.Add(dataSourceType("Accounts"), ActualMonth, dataSourceType("SourceDesc"))
+                    ' Values follow dtLeads's column order: Leads, MonthName, LeadDesc.
+                    dtLeads.Rows.Add(dataSourceType("Accounts"), ActualMonth, dataSourceType("SourceDesc"))
                 Next
             Else
                 ' A failed month is reported and skipped, and the remaining months are still
@@ -146,9 +146,9 @@ Public Class frmRpt0013_AccountSource
             End If
         Next
 
-        grdColSource1.DataSource = dtDestiny
+        grdColSource1.DataSource = dtLeads
 
-        Dim dtView1 As New DataView(dtDestiny)
+        Dim dtView1 As New DataView(dtLeads)
 
         ' Clears the designer's Series1 so only the series made by the cross-table bind are left.
         chtColSource1.Series.Clear()

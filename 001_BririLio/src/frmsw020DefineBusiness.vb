@@ -152,7 +152,7 @@ Public Class frmsw020DefineBusiness
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim BusinessNameShort As String
-        Dim vbuln As Integer
+        Dim intSpacePos As Integer
         Dim rtn As Boolean
         Dim rtnU As SoldadexUserContact
 
@@ -170,14 +170,14 @@ Public Class frmsw020DefineBusiness
                 BusinessNameShort = txtBusinessName.Text.Trim
             Else
                 'If spaces, try to find a first string of text to make the short name
-                vbuln = txtBusinessName.Text.Trim.IndexOf(" ")
+                intSpacePos = txtBusinessName.Text.Trim.IndexOf(" ")
                 ' Business names over 10 characters are cut at the first space if it falls within
                 ' the first 10 characters, else hard-cut to 10. For example, "Acme Plumbing
                 ' Services" gives "Acme", and "Consolidated Traders" (first space at 12) gives
                 ' "Consolidat". IndexOf returns -1 when there is no space, which takes the
                 ' hard-cut branch.
-                If vbuln > 0 And vbuln <= 10 Then
-                    BusinessNameShort = txtBusinessName.Text.Trim.Substring(0, vbuln)
+                If intSpacePos > 0 And intSpacePos <= 10 Then
+                    BusinessNameShort = txtBusinessName.Text.Trim.Substring(0, intSpacePos)
                 Else
                     BusinessNameShort = txtBusinessName.Text.Trim.Substring(0, 10)
                 End If
