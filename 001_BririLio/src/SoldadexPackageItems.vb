@@ -412,7 +412,7 @@ Public Class SoldadexPackageItems
 
         If Not IsNothing(intCreateID) Then
             strFields &= ", pkiCreateID "
-            strValues &= ", " & CType(intCreateID, Int32) & " "
+            strValues &= ", " & intCreateID & " "
         End If
 
         ' The date is compared to its default value. An unset date leaves the column out, so the
@@ -424,7 +424,7 @@ Public Class SoldadexPackageItems
 
         If Not IsNothing(intInactiveID) Then
             strFields &= ", pkiInactiveID "
-            strValues &= ", " & CType(intInactiveID, Int32) & " "
+            strValues &= ", " & intInactiveID & " "
         End If
 
         If Not IsNothing(dttInactiveTS) And dttInactiveTS <> Nothing Then
@@ -521,7 +521,7 @@ Public Class SoldadexPackageItems
 
         If Not IsNothing(intCreateID) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkiCreateID = " & CType(intCreateID, Int32) & " " 'Number field 
+            strFields &= "pkiCreateID = " & intCreateID & " " 'Number field 
         End If
 
         If Not IsNothing(dttCreateTS) And dttCreateTS <> Nothing Then
@@ -531,7 +531,7 @@ Public Class SoldadexPackageItems
 
         If Not IsNothing(intInactiveID) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkiInactiveID = " & CType(intInactiveID, Int32) & " " 'Number field 
+            strFields &= "pkiInactiveID = " & intInactiveID & " " 'Number field 
         End If
 
         If Not IsNothing(dttInactiveTS) And dttInactiveTS <> Nothing Then

@@ -349,7 +349,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(intCreateID) Then
             strFields &= ", pkgCreateID "
-            strValues &= ", " & CType(intCreateID, Int32) & " "
+            strValues &= ", " & intCreateID & " "
         End If
 
         ' The date is compared to its default value, so an unset date leaves the column out of the
@@ -361,7 +361,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(intInactiveID) Then
             strFields &= ", pkgInactiveID "
-            strValues &= ", " & CType(intInactiveID, Int32) & " "
+            strValues &= ", " & intInactiveID & " "
         End If
 
         If Not IsNothing(dttInactiveTS) And dttInactiveTS <> Nothing Then
@@ -441,7 +441,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(intCreateID) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkgCreateID = " & CType(intCreateID, Int32) & " " 'Number field 
+            strFields &= "pkgCreateID = " & intCreateID & " " 'Number field 
         End If
 
         ' Unlike the insert, the date is always written here; the default Date is written as NULL.
@@ -452,7 +452,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(intInactiveID) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkgInactiveID = " & CType(intInactiveID, Int32) & " " 'Number field 
+            strFields &= "pkgInactiveID = " & intInactiveID & " " 'Number field 
         End If
 
         If Not IsNothing(dttInactiveTS) Then
@@ -462,7 +462,7 @@ Public Class SoldadexPackageMaster
 
         If Not IsNothing(intBusinessID) Then
             If Trim(strFields) <> "" Then strFields &= "," 'Comma delimited
-            strFields &= "pkgBusinessID = " & CType(intBusinessID, Int32) & " " 'Number field 
+            strFields &= "pkgBusinessID = " & intBusinessID & " " 'Number field 
         End If
 
         ' Without this check, an empty list would leave no SET clause before WHERE.

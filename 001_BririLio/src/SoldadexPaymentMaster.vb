@@ -217,14 +217,14 @@ Public Class SoldadexPaymentMaster
     ''' returning.
     ''' </summary>
     Private Sub LoadByPaymentID()
-        Dim constr As SqlConnection
-        constr = SoldadexGen.ConnectToDatabase
-        If constr.State <> ConnectionState.Open Then
+        Dim cnnDB As SqlConnection
+        cnnDB = SoldadexGen.ConnectToDatabase
+        If cnnDB.State <> ConnectionState.Open Then
             Exit Sub
         End If
         Dim strSQL As String
         strSQL = "SELECT * FROM tblPaymentMaster (NOLOCK) WHERE pmtID = " & Me.PaymentID.ToString()
-        Dim cmd As SqlCommand = New SqlCommand(strSQL, constr)
+        Dim cmd As SqlCommand = New SqlCommand(strSQL, cnnDB)
         Dim dr As SqlDataReader = Nothing
         Try
             dr = cmd.ExecuteReader()
@@ -241,8 +241,8 @@ Public Class SoldadexPaymentMaster
         Finally
             If dr IsNot Nothing Then dr.Close()
             cmd.Dispose()
-            constr.Close()
-            constr.Dispose()
+            cnnDB.Close()
+            cnnDB.Dispose()
         End Try
     End Sub
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlDataReader)
@@ -282,16 +282,16 @@ Public Class SoldadexPaymentMaster
     Private Function AddNew() As Boolean
         Dim blnSuccess As Boolean
         Dim cmd As SqlCommand = Nothing
-        Dim constr As SqlConnection = SoldadexGen.ConnectToDatabase
+        Dim cnnDB As SqlConnection = SoldadexGen.ConnectToDatabase
 
         Dim SQL As String = Me.BuildInsertSQL
 
         blnSuccess = False
 
-        Dim rowSql As Integer = 0
+        Dim intRowsAffected As Integer = 0
         Dim intNewID As Integer = 0
         Try
-            cmd = New SqlCommand(SQL & "; SELECT CAST(SCOPE_IDENTITY() AS INT)", constr)
+            cmd = New SqlCommand(SQL & "; SELECT CAST(SCOPE_IDENTITY() AS INT)", cnnDB)
             cmd.CommandType = CommandType.Text
             ' This parameter is added only when Identifier is set, which matches
             ' BuildInsertSQL naming @pmtIdentifier only in that case. Both checks must change
@@ -300,21 +300,21 @@ Public Class SoldadexPaymentMaster
             Dim objNewID As Object = cmd.ExecuteScalar
             If Not IsNothing(objNewID) AndAlso Not IsDBNull(objNewID) Then
                 intNewID = objNewID
-                rowSql = 1
+                intRowsAffected = 1
             End If
         Catch ex As Exception
             AddToErrors(ex.Message)
         End Try
 
-        ' rowSql stays 0 when the insert threw, so the ID lookup is skipped.
-        If rowSql > 0 Then
+        ' intRowsAffected stays 0 when the insert threw, so the ID lookup is skipped.
+        If intRowsAffected > 0 Then
             Try
                 ' The new row's ID is read back using the identity value returned by the
                 ' insert.
                 SQL = "SELECT TOP 1 pmtID FROM tblPaymentMaster (NOLOCK) " & _
                        " WHERE pmtID = " & intNewID.ToString & _
                        " ORDER BY pmtID DESC"
-                cmd = New SqlCommand(SQL, constr)
+                cmd = New SqlCommand(SQL, cnnDB)
                 Dim drGetID As SqlDataReader = cmd.ExecuteReader
                 If drGetID.Read Then
                     intPmtID = drGetID(0)
@@ -328,7 +328,7 @@ Public Class SoldadexPaymentMaster
 
         cmd.Dispose()
 
-        constr.Close()
+        cnnDB.Close()
         SoldadexGen.Dispose()
 
         ' This overrides blnSuccess from above. An insert whose lookup returns no row
@@ -418,31 +418,31 @@ Public Class SoldadexPaymentMaster
     ''' </summary>
     Private Function UpdateRecord() As Boolean
         Dim blnSuccess As Boolean
-        Dim constr As SqlConnection
+        Dim cnnDB As SqlConnection
         Dim cmd As SqlCommand
-        constr = SoldadexGen.ConnectToDatabase
+        cnnDB = SoldadexGen.ConnectToDatabase
 
         Dim strSQL As String
-        Dim rowSql As Integer
+        Dim intRowsAffected As Integer
         strSQL = BuildUpdateSQL()
 
-        cmd = New SqlCommand(strSQL, constr)
+        cmd = New SqlCommand(strSQL, cnnDB)
         Try
             cmd.CommandType = CommandType.Text
             ' This follows the same rule as the insert: the parameter exists only when
             ' BuildUpdateSQL names @pmtIdentifier.
             If Not IsNothing(strIdentifier) Then cmd.Parameters.AddWithValue("@pmtIdentifier", strIdentifier)
-            rowSql = cmd.ExecuteNonQuery
+            intRowsAffected = cmd.ExecuteNonQuery
 
             blnSuccess = False
 
-            If rowSql > 0 Then
+            If intRowsAffected > 0 Then
                 blnSuccess = True
             End If
         Finally
             cmd.Dispose()
 
-            constr.Close()
+            cnnDB.Close()
             SoldadexGen.Dispose()
         End Try
 

@@ -123,14 +123,14 @@ Public Class SoldadexPostcode
 
     End Sub
     Private Sub LoadByPostcodeID()
-        Dim constr As SqlConnection
-        constr = SoldadexGen.ConnectToDatabase
-        If constr.State <> ConnectionState.Open Then
+        Dim cnnDB As SqlConnection
+        cnnDB = SoldadexGen.ConnectToDatabase
+        If cnnDB.State <> ConnectionState.Open Then
             Exit Sub
         End If
         Dim strSQL As String
         strSQL = "SELECT * FROM tblPostcodes (NOLOCK) WHERE pcdID = " & Me.PcdID.ToString()
-        Dim cmd As SqlCommand = New SqlCommand(strSQL, constr)
+        Dim cmd As SqlCommand = New SqlCommand(strSQL, cnnDB)
         Dim dr As SqlDataReader = cmd.ExecuteReader()
 
         If dr.HasRows Then
@@ -142,8 +142,8 @@ Public Class SoldadexPostcode
 
         dr.Close()
         cmd.Dispose()
-        constr.Close()
-        constr.Dispose()
+        cnnDB.Close()
+        cnnDB.Dispose()
     End Sub
     ''' <summary>
     ''' A DBNull column keeps the default from InitialiseObject, so a null pcdState stays
@@ -177,32 +177,32 @@ Public Class SoldadexPostcode
     Private Function AddNew() As Boolean
         Dim blnSuccess As Boolean
         Dim cmd As SqlCommand = Nothing
-        Dim constr As SqlConnection = SoldadexGen.ConnectToDatabase
+        Dim cnnDB As SqlConnection = SoldadexGen.ConnectToDatabase
 
         Dim SQL As String = Me.BuildInsertSQL
 
         blnSuccess = False
 
-        Dim rowSql As Integer = 0
+        Dim intRowsAffected As Integer = 0
         Try
-            cmd = New SqlCommand(SQL, constr)
+            cmd = New SqlCommand(SQL, cnnDB)
             cmd.CommandType = CommandType.Text
             ' Each parameter is added only for a string that is set, in step with
             ' BuildInsertSQL, which names the same three placeholders under the same checks.
             If Not IsNothing(strSuburb) Then cmd.Parameters.AddWithValue("@pcdSuburb", strSuburb)
             If Not IsNothing(strPostcode) Then cmd.Parameters.AddWithValue("@pcdPostcode", strPostcode)
             If Not IsNothing(strState) Then cmd.Parameters.AddWithValue("@pcdState", strState)
-            rowSql = cmd.ExecuteNonQuery
+            intRowsAffected = cmd.ExecuteNonQuery
         Catch ex As Exception
             AddToErrors(ex.Message)
         End Try
 
-        ' rowSql stays 0 when the insert threw, so the ID lookup is skipped.
-        If rowSql > 0 Then
+        ' intRowsAffected stays 0 when the insert threw, so the ID lookup is skipped.
+        If intRowsAffected > 0 Then
             Try
                 ' The new row's ID is read back as the identity made by the insert above on this connection.
                 SQL = "SELECT CAST(@@IDENTITY AS int)"
-                cmd = New SqlCommand(SQL, constr)
+                cmd = New SqlCommand(SQL, cnnDB)
                 Dim drGetID As SqlDataReader = cmd.ExecuteReader
                 If drGetID.Read Then
                     intPcdID = drGetID(0)
@@ -216,7 +216,7 @@ Public Class SoldadexPostcode
 
         cmd.Dispose()
 
-        constr.Close()
+        cnnDB.Close()
         SoldadexGen.Dispose()
 
         ' This overrides blnSuccess from above. A lookup that finds no row gives False.
@@ -263,32 +263,32 @@ Public Class SoldadexPostcode
     End Function
     Private Function UpdateRecord() As Boolean
         Dim blnSuccess As Boolean
-        Dim constr As SqlConnection
+        Dim cnnDB As SqlConnection
         Dim cmd As SqlCommand
-        constr = SoldadexGen.ConnectToDatabase
+        cnnDB = SoldadexGen.ConnectToDatabase
 
         Dim strSQL As String
-        Dim rowSql As Integer
+        Dim intRowsAffected As Integer
         strSQL = BuildUpdateSQL()
 
-        cmd = New SqlCommand(strSQL, constr)
+        cmd = New SqlCommand(strSQL, cnnDB)
         cmd.CommandType = CommandType.Text
         ' All three parameters are always supplied because BuildUpdateSQL always names them. A
         ' string of Nothing is sent as "".
         cmd.Parameters.AddWithValue("@pcdSuburb", If(strSuburb, ""))
         cmd.Parameters.AddWithValue("@pcdPostcode", If(strPostcode, ""))
         cmd.Parameters.AddWithValue("@pcdState", If(strState, ""))
-        rowSql = cmd.ExecuteNonQuery
+        intRowsAffected = cmd.ExecuteNonQuery
 
         blnSuccess = False
 
-        If rowSql > 0 Then
+        If intRowsAffected > 0 Then
             blnSuccess = True
         End If
 
         cmd.Dispose()
 
-        constr.Close()
+        cnnDB.Close()
         SoldadexGen.Dispose()
 
         Return blnSuccess

@@ -367,48 +367,46 @@ Public Class SoldadexSalesContact
     ''' </summary>
     ''' <returns>String of the SQL to use</returns>
     Private Function BuildUpdateSQL() As String
-        Dim retVar As String
-        Dim strSQLFields As String = "UPDATE tblSalesContact "
-        Dim strSQL As String = ""
+        Dim strUpdate As String = "UPDATE tblSalesContact "
+        Dim strSet As String = ""
         If IsNothing(intSalesHeaderID) = False Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcSalesHeaderID = " & intSalesHeaderID.ToString & " "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcSalesHeaderID = " & intSalesHeaderID.ToString & " "
         End If
         If IsNothing(intContactID) = False Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcContactID = " & intContactID.ToString & " "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcContactID = " & intContactID.ToString & " "
         End If
         If IsNothing(blnStatus) = False Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcStatus = " & blnStatus.GetHashCode() & " "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcStatus = " & blnStatus.GetHashCode() & " "
         End If
         If IsNothing(intCreateID) = False Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcCreateID = " & intCreateID & " "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcCreateID = " & intCreateID & " "
         End If
         ' Like the insert, a create timestamp left at DateTime.MinValue is not written.
         If IsNothing(dttCreateTS) = False And dttCreateTS <> Nothing Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcCreateTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttCreateTS, True, True) & "' "
         End If
         If IsNothing(intInactiveID) = False Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcInactiveID = " & intInactiveID & " "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcInactiveID = " & intInactiveID & " "
         End If
         If IsNothing(dttInactiveTS) = False And dttInactiveTS <> Nothing Then
-            If Trim(strSQL) <> "" Then strSQL += ","
-            strSQL += "slcInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
+            If Trim(strSet) <> "" Then strSet += ","
+            strSet += "slcInactiveTS = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttInactiveTS, True, True) & "' "
         End If
 
         'Add values to the SQL
-        If Trim(strSQL) <> "" Then strSQLFields += "SET " + strSQL + " "
+        If Trim(strSet) <> "" Then strUpdate += "SET " + strSet + " "
 
         'Build the overall SQL
-        strSQLFields += "WHERE slcID = " + intSlcID.ToString
+        strUpdate += "WHERE slcID = " + intSlcID.ToString
 
         'Return SQL
-        retVar = strSQLFields
-        Return retVar
+        Return strUpdate
     End Function
 
 #End Region

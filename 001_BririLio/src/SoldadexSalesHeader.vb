@@ -464,7 +464,7 @@ Public Class SoldadexSalesHeader
         '    ' Purpose:    This adds a new SoldadexSalesHeader into the database
         '    ' returns:    True if successfull, else false
 
-        Dim blnStatus As Boolean   'status returned from this function
+        Dim blnSuccess As Boolean   'status returned from this function
         Dim cmdInsert As SqlClient.SqlCommand
         Dim cnnConnection As SqlClient.SqlConnection
         Dim intRowsAffected As Integer
@@ -472,12 +472,10 @@ Public Class SoldadexSalesHeader
 
         cnnConnection = SoldadexGen.ConnectToDatabase()
 
-        ' BuildInsertSQL reads the Status field. The local blnStatus declared above hides that
-        ' field only inside this function.
         strSQL = BuildInsertSQL()
 
         'set the success flag to false
-        blnStatus = False
+        blnSuccess = False
 
         intRowsAffected = 0
 
@@ -519,7 +517,7 @@ Public Class SoldadexSalesHeader
 
                 End If
 
-                blnStatus = True
+                blnSuccess = True
 
             Catch ex As Exception
                 AddToErrors(ex.Message)
@@ -535,12 +533,12 @@ Public Class SoldadexSalesHeader
         If slhID > 0 Then
             ' Save only calls this function with slhID <= 0, so a positive slhID here can only
             ' come from the select above.
-            blnStatus = True
+            blnSuccess = True
         Else
-            blnStatus = False
+            blnSuccess = False
         End If
 
-        Return blnStatus
+        Return blnSuccess
 
     End Function
 
@@ -646,7 +644,7 @@ Public Class SoldadexSalesHeader
     ''' Returns True only when at least one row matched both slhID and BusinessID.
     ''' </summary>
     Private Function UpdateRecord() As Boolean
-        Dim blnStatus As Boolean   'status returned from this function
+        Dim blnSuccess As Boolean   'status returned from this function
         Dim cmdUpdate As SqlClient.SqlCommand
         Dim cnnConnection As SqlClient.SqlConnection
         Dim intRowsAffected As Integer
@@ -669,17 +667,17 @@ Public Class SoldadexSalesHeader
         End Try
 
         'set the success flag to false
-        blnStatus = False
+        blnSuccess = False
 
         If intRowsAffected > 0 Then
-            blnStatus = True
+            blnSuccess = True
         End If
 
         cmdUpdate.Dispose()
         cnnConnection.Close()
         SoldadexGen.Dispose()
 
-        Return blnStatus
+        Return blnSuccess
 
     End Function
 
@@ -950,18 +948,18 @@ Public Class SoldadexSalesHeader
 
         Dim dtData As DataTable
         Dim strSQL As String
-        Dim dr As BririLio.ElrotraGeneral
+        Dim gen As BririLio.ElrotraGeneral
         Dim dRow As DataRow
         Dim intNextInvoiceID As Integer = 0
 
         strSQL = "Select Max(slhInvoiceID) From tblSalesHeader Where slhBusinessId = " & BusinessID.ToString() & "; "
 
-        dr = New BririLio.ElrotraGeneral()
+        gen = New BririLio.ElrotraGeneral()
 
         ' On failure this shows a message box and returns 0, so Save can raise UI on a failed
         ' lookup.
-        If dr.GetDataTable(strSQL, dtData) = False Then
-            MessageBox.Show(dr.ErrorsAll, "Error(s) Saving InvoiceID", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        If gen.GetDataTable(strSQL, dtData) = False Then
+            MessageBox.Show(gen.ErrorsAll, "Error(s) Saving InvoiceID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             dRow = dtData.Rows(0)
             If IsDBNull(dRow.Item(0)) Then
@@ -975,7 +973,7 @@ Public Class SoldadexSalesHeader
 
         End If
 
-        dr = Nothing
+        gen = Nothing
 
         Return intNextInvoiceID
 

@@ -281,19 +281,19 @@ Public Class SoldadexSalesLines
 
         Dim strSQL As String = BuildInsertSQL()
         Dim NewKey As Integer = 0
-        Dim RowID As Integer = 0
+        Dim intRowsAffected As Integer = 0
         AddNew = False
         ' add new record into table
         Try
             Cmd = New SqlClient.SqlCommand(strSQL, Conn)
             Cmd.CommandType = CommandType.Text
-            RowID = Cmd.ExecuteNonQuery
+            intRowsAffected = Cmd.ExecuteNonQuery
         Catch ex As Exception
             AddToErrors(ex.Message)
         End Try
 
         'Get the NewKey
-        If RowID > 0 Then
+        If intRowsAffected > 0 Then
             ' get new key from table
             Try
                 ' The new key is read back as the identity made by the insert above on this connection.
@@ -397,9 +397,9 @@ Public Class SoldadexSalesLines
             Cmd.CommandType = CommandType.Text
             ' Errors here are not caught, so they reach the caller rather than Errors. The result is
             ' True only when a row with this sllID was changed.
-            Dim RowID As Integer = Cmd.ExecuteNonQuery
+            Dim intRowsAffected As Integer = Cmd.ExecuteNonQuery
             UpdateRecord = False
-            If RowID > 0 Then
+            If intRowsAffected > 0 Then
                 UpdateRecord = True
             End If
         Finally

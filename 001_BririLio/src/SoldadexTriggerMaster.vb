@@ -377,7 +377,7 @@ Public Class SoldadexTriggerMaster
         Dim strSQL As String = BuildUpdateSQL()
         Dim comUpdate As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, conElrotra)
         Dim intRowsAffected As Integer = 0
-        Dim blnStatus As Boolean
+        Dim blnSuccess As Boolean
 
         comUpdate.CommandType = System.Data.CommandType.Text
         Try
@@ -388,14 +388,14 @@ Public Class SoldadexTriggerMaster
             conElrotra.Close()
             SoldadexGen.Dispose()
         End Try
-        blnStatus = False
+        blnSuccess = False
 
         ' One row affected? Should have affected one row
         If intRowsAffected > 0 Then
-            blnStatus = True
+            blnSuccess = True
         End If
 
-        UpdateRecord = blnStatus
+        UpdateRecord = blnSuccess
 
     End Function 'UpdateRecord
 

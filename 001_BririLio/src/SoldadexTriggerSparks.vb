@@ -13,7 +13,7 @@ Public Class SoldadexTriggerSparks
 
     ' Properties
     Private intTrsID As Integer
-    Private intTiggerID As Integer
+    Private intTriggerID As Integer
     Private intEffectTypeID As Integer
     Private intSparkID As Integer
     Private blnStatus As Boolean
@@ -34,12 +34,12 @@ Public Class SoldadexTriggerSparks
     End Property
 
     ' Read/write properties
-    Public Property TiggerID() As Integer
+    Public Property TriggerID() As Integer
         Get
-            TiggerID = intTiggerID
+            TriggerID = intTriggerID
         End Get
         Set(value As Integer)
-            intTiggerID = value
+            intTriggerID = value
         End Set
     End Property
 
@@ -174,7 +174,7 @@ Public Class SoldadexTriggerSparks
         ' private sub to clear all properties and initialise them to default values
 
         intTrsID = 0
-        intTiggerID = 0
+        intTriggerID = 0
         intEffectTypeID = 0
         intSparkID = 0
         ' New objects default to active, so an insert writes trsStatus 1 unless Status is set to
@@ -249,9 +249,9 @@ Public Class SoldadexTriggerSparks
             intTrsID = dr("TrsID")
         End If
 
-        ' TiggerID
+        ' TriggerID
         If Not IsDBNull(dr("trsTiggerID")) Then
-            intTiggerID = dr("trsTiggerID")
+            intTriggerID = dr("trsTiggerID")
         End If
 
         ' EffectTypeID
@@ -425,11 +425,11 @@ Public Class SoldadexTriggerSparks
             strValues = strValues & ", " & intSparkID.ToString & " "
         End If
 
-        ' TiggerID
-        If Not IsNothing(intTiggerID) Then
+        ' TriggerID
+        If Not IsNothing(intTriggerID) Then
             ' Set flags
             strFields = strFields & ", trsTiggerID "
-            strValues = strValues & ", '" & SoldadexGen.DelimiterCheck(intTiggerID) & "' "
+            strValues = strValues & ", '" & SoldadexGen.DelimiterCheck(intTriggerID) & "' "
         End If
 
         ' Status
@@ -544,10 +544,10 @@ Public Class SoldadexTriggerSparks
             strUpdate = strUpdate & "trsSparkID = " & intSparkID.ToString & " "
         End If
 
-        ' TiggerID - Always update it
-        If Not IsDBNull(intTiggerID) Then
+        ' TriggerID - Always update it
+        If Not IsDBNull(intTriggerID) Then
             If Trim(strUpdate) <> "" Then strUpdate = strUpdate & ","
-            strUpdate = strUpdate & "trsTiggerID = '" & intTiggerID.ToString & "' "
+            strUpdate = strUpdate & "trsTiggerID = '" & intTriggerID.ToString & "' "
         End If
 
         ' Status - Always update it
