@@ -730,8 +730,7 @@ Public Class ElrotraGeneral
         Dim dsResults As New DataSet
         dsResults.Locale = System.Globalization.CultureInfo.InvariantCulture
         sqlAdp.Fill(dsResults)
-        Dim dtResults As DataTable = dsResults.Tables(0)
-        Return dtResults
+        Return dsResults.Tables(0)
         End Using
 
     End Function
@@ -790,12 +789,12 @@ Public Class ElrotraGeneral
         sqlCmd.CommandType = CommandType.Text
         Dim sqlAdapter As New SqlClient.SqlDataAdapter
         sqlAdapter.SelectCommand = sqlCmd
-        Dim dtSQLData As New DataSet
-        dtSQLData.Locale = System.Globalization.CultureInfo.InvariantCulture
+        Dim dsSQLData As New DataSet
+        dsSQLData.Locale = System.Globalization.CultureInfo.InvariantCulture
 
-        sqlAdapter.Fill(dtSQLData)
+        sqlAdapter.Fill(dsSQLData)
 
-        Return dtSQLData
+        Return dsSQLData
         End Using
     End Function
 
@@ -1041,16 +1040,16 @@ Public Class ElrotraGeneral
         'with the grading style requested
 
         Dim sqlDataTable As DataTable = Nothing
-        Dim PaymentMethodSQL As String = "SELECT grdID, grdName FROM tblGradeMaster (NoLock) WHERE grdStyleID = " & GradingStyle.ToString & " AND grdBusinessID = " & pintElrotraBusinessID.ToString & " "
+        Dim strSQL As String = "SELECT grdID, grdName FROM tblGradeMaster (NoLock) WHERE grdStyleID = " & GradingStyle.ToString & " AND grdBusinessID = " & pintElrotraBusinessID.ToString & " "
 
-        PaymentMethodSQL &= "AND grdStatus = 1 "
-        PaymentMethodSQL &= " ORDER BY grdSort ASC"
+        strSQL &= "AND grdStatus = 1 "
+        strSQL &= " ORDER BY grdSort ASC"
 
         Container.DataSource = Nothing
         LoadDropDown_Gradings = True
 
         'Fill combooh
-        If Me.GetDataTable(PaymentMethodSQL, sqlDataTable) Then
+        If Me.GetDataTable(strSQL, sqlDataTable) Then
             Container.DataSource = sqlDataTable
             Container.ValueMember = "grdID"
             Container.DisplayMember = "grdName"
@@ -1196,16 +1195,16 @@ Public Class ElrotraGeneral
 
         Dim sqlDataTable As Data.DataTable
         Dim strSQL As String = "Select pmbID, pmbName From tblPaymentBatch Where pmbBusinessID = " & BusinessID.ToString & " " & Environment.NewLine
-        Dim PaymentMethodWhere As String = ""
+        Dim PaymentBatchWhere As String = ""
 
         Select Case OpenBatches
-            Case PaymentBatchStatus.OpenOnly : PaymentMethodWhere &= " AND pmbOpen = 1 "
-            Case PaymentBatchStatus.ClosedOnly : PaymentMethodWhere &= " AND pmbOpen = 0 "
+            Case PaymentBatchStatus.OpenOnly : PaymentBatchWhere &= " AND pmbOpen = 1 "
+            Case PaymentBatchStatus.ClosedOnly : PaymentBatchWhere &= " AND pmbOpen = 0 "
         End Select
         If ActiveStatusOnly Then
-            PaymentMethodWhere &= " And pmbStatus = 1 "
+            PaymentBatchWhere &= " And pmbStatus = 1 "
         End If
-        strSQL &= PaymentMethodWhere
+        strSQL &= PaymentBatchWhere
         Select Case Sort
             Case SortOrder.Ascending : strSQL &= " ORDER BY pmbDateOpen ASC"
             Case SortOrder.Descending : strSQL &= " ORDER BY pmbDateOpen DESC"
@@ -1291,8 +1290,8 @@ Public Class ElrotraGeneral
             Dim intRowCount As Integer = 0
             Dim intFieldIndex As Integer
             Dim cnSQL As New SqlClient.SqlConnection
-            Dim SQLCon As ElrotraGeneral = New BririLio.ElrotraGeneral
-            cnSQL = SQLCon.ConnectToDatabase
+            Dim objGeneral As ElrotraGeneral = New BririLio.ElrotraGeneral
+            cnSQL = objGeneral.ConnectToDatabase
             Using cnSQL
             Using sw As New StreamWriter(ToFileName, False)
             sw.WriteLine("<" & RecordsetName & "s>")
@@ -1334,7 +1333,7 @@ Public Class ElrotraGeneral
             End Using
             cmdSQL.Dispose()
             cnSQL.Dispose()
-            SQLCon.Dispose()
+            objGeneral.Dispose()
             sw.WriteLine("</" & RecordsetName & "s>")
             sw.Close()
             End Using

@@ -224,7 +224,7 @@ Public Class clsElrotraVer1
                 .CreateID = pusrCurrent.UserID
                 .CreateTS = v1Members.CreatedDate
                 .ContactID = saveCon.ConID
-                .TypeID = 0
+                .TypeID = SoldadexContactMaster.enumCtmCodes.MobilePhone
                 '0 = mobile in V2
                 .Value = v1Members.Phone02
 
@@ -241,7 +241,7 @@ Public Class clsElrotraVer1
                 .CreateID = pusrCurrent.UserID
                 .CreateTS = v1Members.CreatedDate
                 .ContactID = saveCon.ConID
-                .TypeID = 3
+                .TypeID = SoldadexContactMaster.enumCtmCodes.Email
                 '3 = Email in V2
                 .Value = v1Members.Email
 

@@ -148,8 +148,8 @@ Public Class clsGeckoFunctions
         Dim strg As String
         Dim intSLHID As Integer
         Dim rowOrg As DataRow
-        Dim rneSLH As SoldadexSalesHeader
-        Dim rneSLL As SoldadexSalesLines
+        Dim objSLH As SoldadexSalesHeader
+        Dim objSLL As SoldadexSalesLines
         Dim blnRet As Boolean = True
 
         ' Type 3 rows are cost transactions.
@@ -172,24 +172,24 @@ Public Class clsGeckoFunctions
         End If
 
         'Instantiate the Elrotra Business object
-        rneSLH = New SoldadexSalesHeader(ElrotraBusinessID, intSLHID)
+        objSLH = New SoldadexSalesHeader(ElrotraBusinessID, intSLHID)
 
         For Each rowOrg In dt.Rows
-            rneSLL = New SoldadexSalesLines
-            rneSLL.SalesHeaderID = intSLHID
+            objSLL = New SoldadexSalesLines
+            objSLL.SalesHeaderID = intSLHID
             ' The next line number comes from the header's current line count.
-            rneSLL.LineNumber = rneSLH.LineCount(True) + 1
-            rneSLL.StartDate = CDate(rowOrg("trnPaymentDate"))
+            objSLL.LineNumber = objSLH.LineCount(True) + 1
+            objSLL.StartDate = CDate(rowOrg("trnPaymentDate"))
             ' The amount is treated as including tax at one eleventh. For example, 110 gives base
             ' 100 and tax 10. Abs turns a negative amount into a positive price.
-            rneSLL.PriceBase = CDec(Math.Abs((rowOrg("trnPaymentAmount") / 11) * 10)) 'Subtracting out the Tax
-            rneSLL.PriceTax = CDec(Math.Abs((rowOrg("trnPaymentAmount") / 11))) 'Adding Just the Tax
-            rneSLL.ItemID = cCostSalesItemType    'Need to map this somehow, Probably with the Gecko.ItemBase.ForeignID but there is not mapping for items yet, I have tagged this to this so that it could be done.
-            rneSLL.CreateTS = Now()
-            If rneSLL.Save Then
+            objSLL.PriceBase = CDec(Math.Abs((rowOrg("trnPaymentAmount") / 11) * 10)) 'Subtracting out the Tax
+            objSLL.PriceTax = CDec(Math.Abs((rowOrg("trnPaymentAmount") / 11))) 'Adding Just the Tax
+            objSLL.ItemID = cCostSalesItemType    'Need to map this somehow, Probably with the Gecko.ItemBase.ForeignID but there is not mapping for items yet, I have tagged this to this so that it could be done.
+            objSLL.CreateTS = Now()
+            If objSLL.Save Then
                 ' The new sales line ID is written back the same way as for payments, so this row
                 ' is not copied again.
-                If dg.ExecCommand("Update tblTransactionMaster Set trnForeignID = " & rneSLL.SllID & " " & "Where trnID = " & rowOrg("trnID"), 0) Then
+                If dg.ExecCommand("Update tblTransactionMaster Set trnForeignID = " & objSLL.SllID & " " & "Where trnID = " & rowOrg("trnID"), 0) Then
                 Else
                     'Failed
                     blnRet = False
@@ -199,7 +199,7 @@ Public Class clsGeckoFunctions
             Else
                 'Failed
                 blnRet = False
-                MsgBox(rneSLL.ErrorsAll)
+                MsgBox(objSLL.ErrorsAll)
                 Exit For
             End If
         Next

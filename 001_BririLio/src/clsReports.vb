@@ -40,14 +40,12 @@ Public Class clsReports
 
         Dim reportSource As New crp008_QueryResults
         Dim rptDataset As New DataSet
-        Dim strTempFileFolder As String
         Dim strFile As String
         Dim e As Exception
 
         ' The file name is appended straight onto pstrApplicationFolder, so that folder string
         ' must already end with a path separator.
-        strTempFileFolder = pstrApplicationFolder
-        strFile = strTempFileFolder & "QueryResult.xml"
+        strFile = pstrApplicationFolder & "QueryResult.xml"
 
         ' QueryResult.xml is overwritten on every call, and ReadXml reads it back straight after.
         Call CreateXMLFile(strFile, SourceSQL, "QueryResult")

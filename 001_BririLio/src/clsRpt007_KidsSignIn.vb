@@ -32,7 +32,7 @@ Public Class clsRpt007_KidsSignIn
         Dim rptDataset As New DataSet
         Dim strTempFileFolder As String
         Dim strFile As String
-        Dim strResult As String
+        Dim strSQL As String
         Dim e As Exception
 
         reportSource.SummaryInfo.ReportTitle = ReportTitle
@@ -47,10 +47,10 @@ Public Class clsRpt007_KidsSignIn
 
         ' Only the integer business ID is placed into the SQL text. The class types go through the
         ' @ClassTypes parameter.
-        strResult = "EXEC KidsSignInSheet " + pintElrotraBusinessID.ToString + " , @ClassTypes"
+        strSQL = "EXEC KidsSignInSheet " + pintElrotraBusinessID.ToString + " , @ClassTypes"
         ' If(strClassTypes, "") makes sure the parameter always carries a string value, never
         ' Nothing.
-        Call CreateXMLFile(strFile, strResult, "KidName", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@ClassTypes", If(strClassTypes, ""))})
+        Call CreateXMLFile(strFile, strSQL, "KidName", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@ClassTypes", If(strClassTypes, ""))})
 
         rptDataset = New DataSet
         rptDataset.ReadXml(strFile)

@@ -112,7 +112,7 @@ Public Class clsRpt010_Invoice
         ' returns 1 when the header was written, -1 when the sale was not found
         '
 
-        Dim intLinesCount As Integer = 0
+        Dim intResult As Integer = 0
 
         Dim strmWriter As New StreamWriter(XMLFile, False)
         ' Write a main header - <...s> for each group of records
@@ -121,7 +121,7 @@ Public Class clsRpt010_Invoice
 
         If IsNothing(objSLH) Then
 
-            intLinesCount = -1
+            intResult = -1
 
         Else
             '
@@ -213,7 +213,7 @@ Public Class clsRpt010_Invoice
             strmWriter.Write("   <SaleDate>")
             ' "Short Date" follows the machine's regional settings, so the header date text can
             ' differ between PCs.
-            strmWriter.Write(Format(objSLH.SaleDate, "Short Date").ToString)
+            strmWriter.Write(Format(objSLH.SaleDate, "Short Date"))
             strmWriter.WriteLine("</SaleDate>")
 
             strmWriter.Write("   <Description>")
@@ -230,7 +230,7 @@ Public Class clsRpt010_Invoice
             strmWriter.Write(objSLH.SaleBalance.ToString)
             strmWriter.WriteLine("</Balance>")
             '
-            intLinesCount = 1
+            intResult = 1
             '
 
             ' write end recordset to the file
@@ -240,7 +240,7 @@ Public Class clsRpt010_Invoice
         End If
 
         ' The caller treats any value above zero as success.
-        Return intLinesCount
+        Return intResult
 
     End Function
     '

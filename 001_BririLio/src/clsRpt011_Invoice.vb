@@ -184,7 +184,7 @@ Public Class clsRpt011_Invoice
       outFile.Write("   <SaleDate>")
       ' "Short Date" follows the current culture, so the date text depends on the machine's
       ' regional settings.
-      outFile.Write(Format(objHeader.SaleDate, "Short Date").ToString)
+      outFile.Write(Format(objHeader.SaleDate, "Short Date"))
       outFile.WriteLine("</SaleDate>")
 
       outFile.Write("   <Description>")
