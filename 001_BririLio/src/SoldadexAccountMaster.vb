@@ -523,7 +523,6 @@ Public Class SoldadexAccountMaster
     ''' <returns>The SQL for updating the object.</returns>
     ''' <remarks></remarks>
     Private Function BuildUpdateSQL() As String
-        Dim ReturnValue As String
         Dim strFields As String
         'Always update the latest info based on what's on screen
         Dim strSQL As String = "UPDATE tblAccountMaster "
@@ -571,10 +570,7 @@ Public Class SoldadexAccountMaster
         strSQL = strSQL & "WHERE accBusinessID = " & intBusinessID.ToString & _
             " AND accAccountID = " & intAccountID.ToString
 
-        ReturnValue = strSQL
-
-
-        Return ReturnValue
+        Return strSQL
     End Function
 
 #End Region

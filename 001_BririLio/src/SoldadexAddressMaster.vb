@@ -147,12 +147,10 @@ Public Class SoldadexAddressMaster
 
     ReadOnly Property AddressLine() As String
         Get
-            Dim strReturn As String
             ' VB joins Nothing as an empty string. Trim only clears the outer spaces, so an empty
             ' Street2 leaves a double space: "1 Main St" & " " & "" & " " & "Kew" gives "1 Main St
             ' Kew".
-            strReturn = strStreet1 & " " & strStreet2 & " " & strSuburb
-            AddressLine = strReturn.Trim
+            AddressLine = (strStreet1 & " " & strStreet2 & " " & strSuburb).Trim
         End Get
     End Property
 
@@ -217,7 +215,7 @@ Public Class SoldadexAddressMaster
         Dim SoldadexGen As New ElrotraGeneral
         Dim cnnElrotra As SqlConnection = SoldadexGen.ConnectToDatabase()
         Dim strSQL As String
-        Dim cmdStatusWork As SqlCommand
+        Dim cmdInsert As SqlCommand
         Dim intRowsAdded As Integer
 
         strSQL = "INSERT INTO tblContactAddress (cadContactID, cadAddressID, cadTypeID ,cadStatus, cadCreateID, cadCreateTS) "
@@ -226,12 +224,12 @@ Public Class SoldadexAddressMaster
         strSQL = strSQL & "VALUES (@ContactID, " & AdrID.ToString & ", 1 ,1, "
         strSQL = strSQL & pusrCurrent.UserID & ", '"
         strSQL = strSQL & SoldadexGen.ConvertDateToSQLServerFormat(Now(), True, True) & "') "
-        cmdStatusWork = New SqlCommand(strSQL, cnnElrotra)
+        cmdInsert = New SqlCommand(strSQL, cnnElrotra)
         Try
         ' ContactID is untyped, so it is sent through its ToString text.
-        cmdStatusWork.Parameters.AddWithValue("@ContactID", ContactID.ToString)
+        cmdInsert.Parameters.AddWithValue("@ContactID", ContactID.ToString)
         ' No Catch here; any insert error goes to the caller.
-        intRowsAdded = cmdStatusWork.ExecuteNonQuery()
+        intRowsAdded = cmdInsert.ExecuteNonQuery()
 
         ' True when at least one link row was written.
         If intRowsAdded > 0 Then
@@ -241,7 +239,7 @@ Public Class SoldadexAddressMaster
         End If
 
         Finally
-            cmdStatusWork.Dispose()
+            cmdInsert.Dispose()
             cnnElrotra.Close()
             SoldadexGen.Dispose()
         End Try
@@ -382,19 +380,19 @@ Public Class SoldadexAddressMaster
     Private Function AddNew() As Boolean
         Dim cnnElrotra As SqlConnection = SoldadexGen.ConnectToDatabase()
         Dim strSQL As String = BuildInsertSQL()
-        Dim cmdAddClient As SqlCommand
+        Dim cmdAddress As SqlCommand
         Dim intRowsAffected As Integer
 
         AddNew = False
         intRowsAffected = 0
 
         Try
-            cmdAddClient = New SqlCommand(strSQL, cnnElrotra)
-            cmdAddClient.CommandType = CommandType.Text
+            cmdAddress = New SqlCommand(strSQL, cnnElrotra)
+            cmdAddress.CommandType = CommandType.Text
             ' The statement names only the parameters for the strings that were set. The extra
             ' parameters added here are unused for that statement.
-            Call AddAddressParameters(cmdAddClient)
-            intRowsAffected = cmdAddClient.ExecuteNonQuery()
+            Call AddAddressParameters(cmdAddress)
+            intRowsAffected = cmdAddress.ExecuteNonQuery()
         Catch ex As Exception
             ' On failure intRowsAffected stays 0, so the AdrID lookup below is skipped.
             Call AddToErrors(ex.Message)
@@ -407,9 +405,9 @@ Public Class SoldadexAddressMaster
                 ' The identity read back is the one made by the insert above on this same
                 ' connection.
                 strSQL = "SELECT CAST(@@IDENTITY AS int) AS AdrID"
-                cmdAddClient = New SqlCommand(strSQL, cnnElrotra)
+                cmdAddress = New SqlCommand(strSQL, cnnElrotra)
 
-                Dim rdrTemp As SqlDataReader = cmdAddClient.ExecuteReader()
+                Dim rdrTemp As SqlDataReader = cmdAddress.ExecuteReader()
 
                 If rdrTemp.Read() Then
                     intAdrID = rdrTemp(0)
@@ -422,7 +420,7 @@ Public Class SoldadexAddressMaster
         End If
 
         'cleanup
-        cmdAddClient.Dispose()
+        cmdAddress.Dispose()
         cnnElrotra.Close()
         SoldadexGen.Dispose()
 

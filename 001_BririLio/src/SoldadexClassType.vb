@@ -108,8 +108,8 @@ Public Class SoldadexClassType
             If Errors Is Nothing Then
                 Return strAllErrors
             End If
-            For Each lst As String In Errors
-                strAllErrors &= lst & Environment.NewLine
+            For Each strError As String In Errors
+                strAllErrors &= strError & Environment.NewLine
             Next
             Return strAllErrors
         End Get

@@ -418,10 +418,10 @@ Public Class SoldadexContactDetail
 		End Try
 	End Function
 	Private Function BuildUpdateSQL() As String
-		Dim strSet As String
+		Dim strSQL As String
 		Dim strFields As String
 
-		strSet = "UPDATE tblContactDetail "
+		strSQL = "UPDATE tblContactDetail "
 		strFields = ""
 		' IsDBNull is never true for these fields, so every column is always included in the SET
 		' list and a comma goes before each one except the first.
@@ -483,11 +483,11 @@ Public Class SoldadexContactDetail
 		End If
 
 		If Trim(strFields) <> "" Then
-			strSet &= "SET " & strFields & " "
+			strSQL &= "SET " & strFields & " "
 		End If
 
-		strSet &= "WHERE CdtID = " & intCdtID.ToString
-		Return strSet
+		strSQL &= "WHERE CdtID = " & intCdtID.ToString
+		Return strSQL
 	End Function
 
 #End Region

@@ -210,11 +210,9 @@ Public Class SoldadexContactMaster
 
     Public ReadOnly Property Name() As String
         Get
-            Dim str As String
             ' Parts are joined with single spaces and only the ends are trimmed. For example,
             ' title Nothing, "Ann", "Lee" gives "Ann Lee", while "Mr", "", "Lee" gives "Mr  Lee".
-            str = strTitle & " " & strFirstName & " " & strLastName
-            Return str.Trim()
+            Return (strTitle & " " & strFirstName & " " & strLastName).Trim()
         End Get
     End Property
 

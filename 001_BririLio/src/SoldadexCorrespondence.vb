@@ -228,7 +228,7 @@ Public Class SoldadexCorrespondence
             ' The parameters are only added when the string is set. This matches BuildInsertSQL,
             ' which only names @crsSubject and @crsDetails in that case, so the two must change
             ' together.
-            If Not IsNothing(Me.strSubject) Then sqlCmd.Parameters.AddWithValue("@crsSubject", strSubject.ToString)
+            If Not IsNothing(Me.strSubject) Then sqlCmd.Parameters.AddWithValue("@crsSubject", strSubject)
             If Not IsNothing(Me.strDetails) Then sqlCmd.Parameters.AddWithValue("@crsDetails", strDetails)
             intCount = sqlCmd.ExecuteNonQuery()
         Catch ex As Exception

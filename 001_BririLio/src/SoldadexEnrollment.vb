@@ -25,7 +25,7 @@ Public Class SoldadexEnrollment
     ''' <summary>
     ''' Set only by loading a row or by AddNew. Save uses it to choose between insert and update.
     ''' </summary>
-    Public ReadOnly Property itmID() As Integer
+    Public ReadOnly Property EnlID() As Integer
         Get
             Return intEnlID
         End Get
@@ -151,7 +151,7 @@ Public Class SoldadexEnrollment
     End Sub
 
     ''' <summary>
-    ''' Loads straight away, so after construction itmID is either the loaded key or 0 when no row
+    ''' Loads straight away, so after construction EnlID is either the loaded key or 0 when no row
     ''' was found.
     ''' </summary>
     Public Sub New(ByVal EntrollID As Integer)
@@ -419,7 +419,7 @@ Public Class SoldadexEnrollment
 
     Private Function BuildUpdateSQL() As String
         'Get Valid Fields and Data
-        Dim strSET As String = "UPDATE tblEnrollment "
+        Dim strUpdateSQL As String = "UPDATE tblEnrollment "
         Dim strFields As String = ""
 
         ' IsNothing is never true for these value types, so every column, including both dates, is
@@ -476,10 +476,10 @@ Public Class SoldadexEnrollment
         End If
 
         ' Only adds SET when at least one assignment was built.
-        If Trim(strFields) <> "" Then strSET &= "SET " & strFields & " "
+        If Trim(strFields) <> "" Then strUpdateSQL &= "SET " & strFields & " "
 
         'Build SQL
-        Dim strSQL As String = strSET & "WHERE enlID = " & intEnlID.ToString
+        Dim strSQL As String = strUpdateSQL & "WHERE enlID = " & intEnlID.ToString
         Return strSQL
     End Function
 
