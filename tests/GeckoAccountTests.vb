@@ -383,7 +383,7 @@ Public Class GeckoAccountTests
             Dim r = Row(g, "rngID", id)
             Assert.True(g.Columns("btnTakePayment").Width > 40)
             ' A click on the row header opens nothing.
-            f.GetType.GetMethod("DataGridView1_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(-1, r.Index)})
+            f.GetType.GetMethod("grdPayments_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(-1, r.Index)})
             Answer(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("btnTakePayment").Index, r.Index)}), Sub(p) Click(p, "btnSave"))
             Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow), Function(x) CInt(x.Cells("rngID").Value) = id)
         End Using

@@ -809,7 +809,7 @@ Public Class GGtblAccountMaster
     End Function
 
     Private Function CheckForNoteFlag() As Boolean
-        Dim bResult As Boolean = False, ds As DataTable, strSQL As String
+        Dim bResult As Boolean = False, dt As DataTable, strSQL As String
 
         'if no id
         If intAccountIDGecko <= 0 Then Return False
@@ -820,9 +820,9 @@ Public Class GGtblAccountMaster
                     "Inner Join tblContactNote (NoLock) On conID = cnnContactID And cnnStatus = 1 " & _
                     "Where conAccountID = " & Me.intAccountIDGecko.ToString & " And cnnFlag = 1 And conStatus = 1 "
 
-        ds = GGen.GetDataTable(strSQL)
-        If Not IsNothing(ds) AndAlso ds.Rows.Count > 0 Then
-            Dim dr As DataRow = ds.Rows(0)
+        dt = GGen.GetDataTable(strSQL)
+        If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
+            Dim dr As DataRow = dt.Rows(0)
 
             If dr(0) > 0 Then bResult = True
         End If

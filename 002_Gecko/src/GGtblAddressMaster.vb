@@ -129,9 +129,7 @@ Public Class GGtblAddressMaster
 
     Public ReadOnly Property AddressLine() As String
         Get
-            Dim strTmp As String
-            strTmp = strStreet1 & " " & strStreet2 & " " & strSuburb
-            Return strTmp.Trim
+            Return (strStreet1 & " " & strStreet2 & " " & strSuburb).Trim
         End Get
     End Property
 
@@ -174,7 +172,7 @@ Public Class GGtblAddressMaster
 
     Public Function AddToContact(ByVal ContactID) As Boolean
         Dim boolRetVal As Boolean
-        Dim intLastID As Integer
+        Dim intRowsAffected As Integer
         Dim lngContactID As Long
         Dim strSQL As String
         If Not Long.TryParse(Convert.ToString(ContactID), lngContactID) Then
@@ -183,8 +181,8 @@ Public Class GGtblAddressMaster
         End If
         strSQL = "INSERT INTO tblContactAddress (cadContactID, cadAddressID, cadTypeID ,cadStatus, cadCreateID, cadCreateTS) VALUES (" & lngContactID.ToString & ", " & AdrID.ToString & ", 1 ,1, " & pusrCurrent.UserID & ", '" & GGen.ConvertDateToSQLServerFormat(Now, True, True) & "') "
 
-        If GGen.ExecCommand(strSQL, intLastID) Then
-            If intLastID > 0 Then
+        If GGen.ExecCommand(strSQL, intRowsAffected) Then
+            If intRowsAffected > 0 Then
                 boolRetVal = True
             Else
                 boolRetVal = False
@@ -216,15 +214,15 @@ Public Class GGtblAddressMaster
     End Sub
 
     Private Sub LoadByAdrID()
-        Dim dttData As DataTable
+        Dim dtData As DataTable
         Dim drData As DataRow
         Dim strSQL As String
 
         strSQL = "SELECT * FROM tblAddressMaster (NOLOCK) WHERE AdrID = " & AdrID
-        dttData = GGen.GetDataTable(strSQL)
+        dtData = GGen.GetDataTable(strSQL)
 
-        If dttData.Rows.Count > 0 Then
-            drData = dttData.Rows(0)
+        If dtData.Rows.Count > 0 Then
+            drData = dtData.Rows(0)
             PopulateObjectFromRecord(drData)
         Else
             intAdrID = 0
@@ -262,13 +260,13 @@ Public Class GGtblAddressMaster
 
     Private Function AddNew() As Boolean
         Dim boolRetVal As Boolean
-        Dim intLastID As Integer = -1
+        Dim intRowsAffected As Integer = -1
         Dim strSQL As String
 
         strSQL = BuildInsertSQL()
-        If GGen.ExecCommand(strSQL, intLastID) Then
-            'New command executed successfully.  Check the LasInsertID is greater than 0
-            If intLastID > 0 Then
+        If GGen.ExecCommand(strSQL, intRowsAffected) Then
+            'New command executed successfully.  Check the row count is greater than 0
+            If intRowsAffected > 0 Then
                 boolRetVal = True
             Else
                 boolRetVal = False
@@ -279,7 +277,7 @@ Public Class GGtblAddressMaster
         End If
 
         GGen.Dispose()
-        If intLastID > 0 Then
+        If intRowsAffected > 0 Then
             'Now we need to retrieve the new AdrID
             Try
                 strSQL = "SELECT TOP 1 AdrID FROM tblAddressMaster (NOLOCK)  WHERE adrSuburb = '" & GGen.DelimiterCheck(strSuburb) & "' ORDER BY AdrID DESC"

@@ -156,50 +156,50 @@ Public Class GGtblBankAccount
     End Function
     Function BankAccountNumber_Encrypt(ByVal AccountNumber As String) As String
         'Purpose : Encrypt Bank account number
-        Dim strNumber As String = AccountNumber.ToString
-        Dim cboCharacters As String = ""
+        Dim strNumber As String = AccountNumber
+        Dim strEncrypted As String = ""
         Dim intCounter As Integer = 1
         For Each singleCharacter As Char In strNumber.ToCharArray
             'Check if this is the beginning of Account Number or 9 and 10 digits and 3 random characters
             If intCounter = 1 Then
-                cboCharacters &= ThreeRandomLetters()
+                strEncrypted &= ThreeRandomLetters()
                 intCounter = 4
             ElseIf intCounter = 7 Then
-                cboCharacters &= ThreeRandomLetters()
+                strEncrypted &= ThreeRandomLetters()
                 intCounter = 10
             End If
             'encrypt main account number
             Select Case singleCharacter
                 Case "0"
-                    cboCharacters &= "X"
+                    strEncrypted &= "X"
                 Case "1"
-                    cboCharacters &= "W"
+                    strEncrypted &= "W"
                 Case "2"
-                    cboCharacters &= "U"
+                    strEncrypted &= "U"
                 Case "3"
-                    cboCharacters &= "E"
+                    strEncrypted &= "E"
                 Case "4"
-                    cboCharacters &= "O"
+                    strEncrypted &= "O"
                 Case "5"
-                    cboCharacters &= "H"
+                    strEncrypted &= "H"
                 Case "6"
-                    cboCharacters &= "F"
+                    strEncrypted &= "F"
                 Case "7"
-                    cboCharacters &= "V"
+                    strEncrypted &= "V"
                 Case "8"
-                    cboCharacters &= "Q"
+                    strEncrypted &= "Q"
                 Case "9"
-                    cboCharacters &= "N"
+                    strEncrypted &= "N"
             End Select
             intCounter += 1
         Next
-        Return cboCharacters
+        Return strEncrypted
     End Function
     Function BankAccountNumber_Decrypt(ByVal EncryptedString As String) As String
         'Purpose : Decrypt Bank account number'
-        Dim strNumber As String = EncryptedString.ToString
+        Dim strNumber As String = EncryptedString
 
-        Dim cboCharacters As String = ""
+        Dim strDecrypted As String = ""
         Dim intCounter As Integer = 1
         For Each singleCharacter As Char In strNumber.ToCharArray
             If intCounter = 1 Or intCounter = 2 Or intCounter = 3 Then
@@ -209,31 +209,31 @@ Public Class GGtblBankAccount
             Else
                 Select Case singleCharacter
                     Case "X"
-                        cboCharacters &= "0"
+                        strDecrypted &= "0"
                     Case "W"
-                        cboCharacters &= "1"
+                        strDecrypted &= "1"
                     Case "U"
-                        cboCharacters &= "2"
+                        strDecrypted &= "2"
                     Case "E"
-                        cboCharacters &= "3"
+                        strDecrypted &= "3"
                     Case "O"
-                        cboCharacters &= "4"
+                        strDecrypted &= "4"
                     Case "H"
-                        cboCharacters &= "5"
+                        strDecrypted &= "5"
                     Case "F"
-                        cboCharacters &= "6"
+                        strDecrypted &= "6"
                     Case "V"
-                        cboCharacters &= "7"
+                        strDecrypted &= "7"
                     Case "Q"
-                        cboCharacters &= "8"
+                        strDecrypted &= "8"
                     Case "N"
-                        cboCharacters &= "9"
+                        strDecrypted &= "9"
                 End Select
                 intCounter += 1
             End If
 
         Next
-        Return cboCharacters
+        Return strDecrypted
     End Function
     Function LoadCombo(ByRef cbo As ComboBox, ByVal BusinessID As Integer, ByVal AccountID As Integer) As Boolean
         Dim tblBankAccount As DataTable

@@ -163,11 +163,9 @@ Public Class GGtblContactMaster
     '------------------------------------------------------------------------------------
     Public ReadOnly Property Name() As String
         Get
-            Dim strName As String
             ' Trim only removes outer spaces. With no title, " Ann Lee" becomes "Ann Lee", but
             ' with no first name "Mr  Lee" keeps its inner double space.
-            strName = strTitle & " " & strFirstName & " " & strLastName
-            Return strName.Trim
+            Return (strTitle & " " & strFirstName & " " & strLastName).Trim
         End Get
     End Property
     Public ReadOnly Property Errors() As String()

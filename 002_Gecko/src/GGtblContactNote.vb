@@ -190,10 +190,10 @@ Public Class GGtblContactNote
     ''' SqlParameter can belong to only one command, so callers build new ones for each call.
     ''' </summary>
     Private Function ExecWithParameters(ByVal Gen As GeckoGeneral, ByVal StrSQL As String, ByRef rows As Integer, ByVal ParamArray Params() As SqlParameter) As Boolean
-        Dim connStr As String = ""
+        Dim strServerName As String = ""
         Dim dbConn As SqlConnection = Nothing
         rows = 0
-        If Not Gen.ConnectToDatabase(dbConn, connStr) Then
+        If Not Gen.ConnectToDatabase(dbConn, strServerName) Then
             AddToErrors(Gen.ErrorsAll)
             Return False
         End If

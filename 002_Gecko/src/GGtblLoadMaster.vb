@@ -88,9 +88,9 @@ Public Class GGtblLoadMaster
     ''' connection that is not open returns without a message.
     ''' </summary>
     Private Sub LoadByLoadID()
-        Dim connStr As String = ""
+        Dim strServerName As String = ""
         Dim dbConn As SqlConnection
-        If Not GG.ConnectToDatabase(dbConn, connStr) Then
+        If Not GG.ConnectToDatabase(dbConn, strServerName) Then
             MsgBox(GG.ErrorsAll)
             Exit Sub
         End If
@@ -146,9 +146,9 @@ Public Class GGtblLoadMaster
     ''' The result depends only on LoadID ending above 0.
     ''' </summary>
     Private Function AddNew() As Boolean
-        Dim connStr As String = ""
+        Dim strServerName As String = ""
         Dim dbConn As SqlConnection
-        If Not GG.ConnectToDatabase(dbConn, connStr) Then
+        If Not GG.ConnectToDatabase(dbConn, strServerName) Then
             MsgBox(GG.ErrorsAll)
             Return False
         End If
@@ -219,9 +219,9 @@ Public Class GGtblLoadMaster
     End Function
 
     Private Function UpdateRecord() As Boolean
-        Dim connStr As String = ""
+        Dim strServerName As String = ""
         Dim dbConn As SqlConnection
-        If Not GG.ConnectToDatabase(dbConn, connStr) Then
+        If Not GG.ConnectToDatabase(dbConn, strServerName) Then
             MsgBox(GG.ErrorsAll)
             Exit Function
         End If

@@ -129,8 +129,7 @@ Public Class GGtblPostcode
                     If dt.Rows.Count > 0 Then
                         Dim dr As DataRow = dt.Rows(0)                 'Populate object variables from the database row
                         'ID
-                        Dim intID As Integer = CType(dr(0), Integer)
-                        Me.intPcdID = intID
+                        Me.intPcdID = CType(dr(0), Integer)
                     End If
                     objRtn = True
                 Catch ex As Exception

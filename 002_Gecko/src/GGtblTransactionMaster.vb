@@ -255,8 +255,8 @@ Public Class GGtblTransactionMaster
 			Exit Sub
 		End If
 
-		' A state of 1 is ConnectionState.Open. The query runs only on an open connection.
-		If DBConn.State <> 1 Then Exit Sub
+		' The query runs only on an open connection.
+		If DBConn.State <> ConnectionState.Open Then Exit Sub
 
 		Dim strSQLSearch As String = "SELECT * FROM tblTransactionMaster (NOLOCK) WHERE trnID = " & TrnID
 

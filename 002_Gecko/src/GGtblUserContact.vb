@@ -143,11 +143,11 @@ Public Class GGtblUserContact
             Dim larrBusinessIDs() As Integer
             Dim intIndex As Integer = 0
 
-            Dim larrSQL As String = "SELECT ubpBusinessID " & _
+            Dim lstrSQL As String = "SELECT ubpBusinessID " & _
                                     "From tblUserBusinessPermissions " & _
                                    "WHERE ubpUserID = " & intUserID.ToString
 
-            lobjDT = lobjGG.GetDataTable(larrSQL)
+            lobjDT = lobjGG.GetDataTable(lstrSQL)
 
             For Each ldrRow As DataRow In lobjDT.Rows
 
@@ -246,18 +246,18 @@ Public Class GGtblUserContact
 
     Private Sub LoadByUserID()
 
-        Dim lcmdSoap As SqlClient.SqlCommand
-        Dim lconSoap As SqlClient.SqlConnection
+        Dim lcmdUser As SqlClient.SqlCommand
+        Dim lconUser As SqlClient.SqlConnection
         Dim lstrSQL As String
 
         Dim lobjGG As New GeckoGeneral
-        Dim lstrError As String = ""
+        Dim lstrServerName As String = ""
 
         With lobjGG
 
             ' If the connection fails, the error is shown and the fields keep their reset values
             ' plus the ID or name passed in.
-            If Not .ConnectToDatabase(lconSoap, lstrError) Then
+            If Not .ConnectToDatabase(lconUser, lstrServerName) Then
                 MsgBox(lobjGG.ErrorsAll)
                 Exit Sub
             End If
@@ -266,8 +266,8 @@ Public Class GGtblUserContact
                       "FROM tblUserMaster (NOLOCK) " & _
                       "WHERE UsrID = " & CStr(UserID) & " "
 
-            lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
-            LoadFromCommand(lcmdSoap, lobjGG)
+            lcmdUser = New SqlClient.SqlCommand(lstrSQL, lconUser)
+            LoadFromCommand(lcmdUser, lobjGG)
 
         End With
 
@@ -275,16 +275,16 @@ Public Class GGtblUserContact
 
     Private Sub LoadByUsername()
 
-        Dim lcmdSoap As SqlClient.SqlCommand
-        Dim lconSoap As SqlClient.SqlConnection
+        Dim lcmdUser As SqlClient.SqlCommand
+        Dim lconUser As SqlClient.SqlConnection
         Dim lstrSQL As String
 
         Dim lobjGG As New GeckoGeneral
-        Dim lstrError As String = ""
+        Dim lstrServerName As String = ""
 
         With lobjGG
 
-            If Not .ConnectToDatabase(lconSoap, lstrError) Then
+            If Not .ConnectToDatabase(lconUser, lstrServerName) Then
                 MsgBox(lobjGG.ErrorsAll)
                 Exit Sub
             End If
@@ -295,11 +295,11 @@ Public Class GGtblUserContact
                       "WHERE usrUserName = @UserName " & _
                         "AND usrStatus = 1"
 
-            lcmdSoap = New SqlClient.SqlCommand(lstrSQL, lconSoap)
+            lcmdUser = New SqlClient.SqlCommand(lstrSQL, lconUser)
             ' A parameter whose value is Nothing counts as not supplied, so Nothing is sent as
             ' DBNull. That comparison then matches no row.
-            lcmdSoap.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
-            LoadFromCommand(lcmdSoap, lobjGG)
+            lcmdUser.Parameters.AddWithValue("@UserName", If(UserName, CObj(DBNull.Value)))
+            LoadFromCommand(lcmdUser, lobjGG)
 
         End With
 
@@ -309,11 +309,11 @@ Public Class GGtblUserContact
     ''' Reads the first row into the fields, or resets every field when there is none, and then
     ''' releases the command, its connection and the helper.
     ''' </summary>
-    Private Sub LoadFromCommand(ByVal lcmdSoap As SqlClient.SqlCommand, ByVal lobjGG As GeckoGeneral)
+    Private Sub LoadFromCommand(ByVal lcmdUser As SqlClient.SqlCommand, ByVal lobjGG As GeckoGeneral)
 
         Dim lrdoReader As SqlClient.SqlDataReader = Nothing
         Try
-            lrdoReader = lcmdSoap.ExecuteReader()
+            lrdoReader = lcmdUser.ExecuteReader()
 
             If lrdoReader.HasRows Then
                 PopulateMe(lrdoReader)
@@ -325,9 +325,9 @@ Public Class GGtblUserContact
 
         Finally
             If lrdoReader IsNot Nothing Then lrdoReader.Close()
-            lcmdSoap.Connection.Close()
-            lcmdSoap.Connection.Dispose()
-            lcmdSoap.Dispose()
+            lcmdUser.Connection.Close()
+            lcmdUser.Connection.Dispose()
+            lcmdUser.Dispose()
             lobjGG.Dispose()
         End Try
 

@@ -706,24 +706,24 @@ Partial Public Class GeckoGeneral
       Dim dt As DataTable
       Dim retbln As Boolean = True
       Dim mCount As Integer = 0
-      Dim strEmailText, strSubject, strEmailTextAlternate As String
+      Dim strEmailText, strBody, strEmailTextAlternate As String
 
-      Dim Items As New clsGeckoStoredProcedures
+      Dim objGeckoSPs As New clsGeckoStoredProcedures
       strEmailText = ""
       strEmailTextAlternate = ""
-      If Items.CorrespondenceMasterGetText(strEmailText, GeckoGeneral.EmailType.UpcomingPayment) = False Then
-        MessageBox.Show(Items.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      If objGeckoSPs.CorrespondenceMasterGetText(strEmailText, GeckoGeneral.EmailType.UpcomingPayment) = False Then
+        MessageBox.Show(objGeckoSPs.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
         retbln = False
       End If
-      If Items.CorrespondenceMasterGetText(strEmailTextAlternate, CType(6, GeckoGeneral.EmailType)) = False Then
-        MessageBox.Show(Items.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      If objGeckoSPs.CorrespondenceMasterGetText(strEmailTextAlternate, CType(6, GeckoGeneral.EmailType)) = False Then
+        MessageBox.Show(objGeckoSPs.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
         retbln = False
       End If
 
       'Get all rows for arrangements with a payment date range of today and the next 3 days
       If retbln Then
         ' Skipped when either template failed to load, so no email goes out with an empty body.
-        retbln = Items.CorrespondenceCheckByArrangement(dt, 1, 4)
+        retbln = objGeckoSPs.CorrespondenceCheckByArrangement(dt, GeckoGeneral.EmailType.UpcomingPayment, 4)
       End If
 
       If retbln Then
@@ -744,37 +744,37 @@ Partial Public Class GeckoGeneral
               If EmailAddressCheck(dr("rngEmailAddress")) Then
 
                 'Check to see if email has already been sent within the last 8 days
-                Dim blnSendEmail As Boolean = False
+                Dim blnSentRecently As Boolean = False
 
-                ' blnSendEmail set to True means the row is skipped. A row is emailed when
+                ' blnSentRecently set to True means the row is skipped. A row is emailed when
                 ' LastSent is null, or when LastSent falls more than 8 days before today plus 4.
                 ' If the last email went 5 days ago the gap is 9, so it sends again. If it went 4
                 ' days ago the gap is 8, so it skips.
                 If IsDBNull(dr("LastSent")) Then
-                  blnSendEmail = False
+                  blnSentRecently = False
                 Else
                   Dim datDaysBefore As DateTime
                   datDaysBefore = DateAdd(DateInterval.Day, 4, Date.Now.Date)
                   If DateDiff(DateInterval.Day, CDate(dr("LastSent")), datDaysBefore) <= 8 Then
-                    blnSendEmail = True
+                    blnSentRecently = True
                   End If
                 End If
 
-                If blnSendEmail = False Then
+                If blnSentRecently = False Then
 
                   Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
                   smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
 
                   Dim blnEmailStatus As Boolean = False
 
-                  ' strSubject is rebuilt from the template for every row, so placeholders filled
+                  ' strBody is rebuilt from the template for every row, so placeholders filled
                   ' for one debtor never carry into the next. Business 15 gets the template
                   ' fetched as type 6, and every other business gets the UpcomingPayment template.
                   Select Case dr("busID")
                     Case 15
-                      strSubject = strEmailTextAlternate
+                      strBody = strEmailTextAlternate
                     Case Else
-                      strSubject = strEmailText
+                      strBody = strEmailText
                   End Select
 
                   Dim msgResult As DialogResult
@@ -786,24 +786,24 @@ Partial Public Class GeckoGeneral
                     mailMessage.From = New MailAddress("DoNotReply@payments.example", "The Pritaza Gecko Payment System")
                     mailMessage.To.Add(dr.Item("rngEmailAddress"))
                     mailMessage.Subject = "Upcoming Payment Notification"
-                    strSubject = strSubject.Replace("<rngEmailTo>", dr("rngEmailTo"))
-                    strSubject = strSubject.Replace("<busFullName>", dr("busFullName"))
+                    strBody = strBody.Replace("<rngEmailTo>", dr("rngEmailTo"))
+                    strBody = strBody.Replace("<busFullName>", dr("busFullName"))
 
                     Dim strPaymentAmount As String
                     ' PaymentAmount is concatenated as returned, with "$" in front and no number
                     ' formatting.
                     strPaymentAmount = "<strong>" & "$" & dr("PaymentAmount") & "</strong>"
 
-                    strSubject = strSubject.Replace("<rngPaymentAmount>", strPaymentAmount)
+                    strBody = strBody.Replace("<rngPaymentAmount>", strPaymentAmount)
                     Dim strDateNext As String
                     strDateNext = "<strong>" & Format(dr("rngPaymentDateNext"), "dddd dd-MMM-yyyy") & "</strong>"
-                    strSubject = strSubject.Replace("<rngPaymentDateNext>", strDateNext)
+                    strBody = strBody.Replace("<rngPaymentDateNext>", strDateNext)
 
                     ' The body is sent as HTML, so the template's line-break markers become
                     ' paragraph tags.
-                    strSubject = strSubject.Replace("<crlf>", "<p>")
+                    strBody = strBody.Replace("<crlf>", "<p>")
 
-                    mailMessage.Body = strSubject
+                    mailMessage.Body = strBody
                     mailMessage.IsBodyHtml = True
                     smtpClient.Send(mailMessage)
                     blnEmailStatus = True
@@ -827,17 +827,17 @@ Partial Public Class GeckoGeneral
 
                   'If the email was sent, log it
                   If blnEmailStatus Then
-                    If Items.CorrespondenceLogInsert(GeckoGeneral.EmailType.UpcomingPayment, _
-                                                     dr("rngID"), strSubject, dr("rngEmailAddress"), 1) = False Then
+                    If objGeckoSPs.CorrespondenceLogInsert(GeckoGeneral.EmailType.UpcomingPayment, _
+                                                     dr("rngID"), strBody, dr("rngEmailAddress"), 1) = False Then
                       retbln = False
-                      AddToErrors(Items.ErrorsAll)
+                      AddToErrors(objGeckoSPs.ErrorsAll)
                       If ShowResult Then
-                        MessageBox.Show(Items.ErrorsAll, "Error(s) - CorrespondenceLogInsert", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        MessageBox.Show(objGeckoSPs.ErrorsAll, "Error(s) - CorrespondenceLogInsert", MessageBoxButtons.OK, MessageBoxIcon.Error)
                       End If
                     End If
                   End If
 
-                End If 'blnSendEmail = False
+                End If 'blnSentRecently = False
               End If 'EmailAddressCheck
             End If 'IsDBNull(dr("rngEmailTo"))
           Next
@@ -849,9 +849,9 @@ Partial Public Class GeckoGeneral
         End If
       Else
         retbln = False
-        AddToErrors(Items.ErrorsAll)
+        AddToErrors(objGeckoSPs.ErrorsAll)
         If ShowResult Then
-          MessageBox.Show(Items.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
+          MessageBox.Show(objGeckoSPs.ErrorsAll, "Error(s) Getting Arrangements", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
       End If
 
@@ -881,7 +881,7 @@ Partial Public Class GeckoGeneral
         smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
 
         Dim blnEmailStatus As Boolean = False
-        Dim strSubject As String = CorrespondenceTemplate
+        Dim strBody As String = CorrespondenceTemplate
 
         Dim mailMessage As New System.Net.Mail.MailMessage
         Try
@@ -889,16 +889,16 @@ Partial Public Class GeckoGeneral
           mailMessage.From = New MailAddress("DoNotReply@payments.example", "The Pritaza Gecko Payment System")
           mailMessage.To.Add(EmailAddress)
           mailMessage.Subject = EmailSubject
-          strSubject = strSubject.Replace("<rngEmailTo>", EmailTo)
-          strSubject = strSubject.Replace("<busFullName>", BusinessName)
+          strBody = strBody.Replace("<rngEmailTo>", EmailTo)
+          strBody = strBody.Replace("<busFullName>", BusinessName)
           Dim strDateNext As String
           ' The date placeholder is always filled, so a caller passing Date.MinValue gets that
           ' value formatted into any "<rngPaymentDateNext>" in the template.
           strDateNext = "<strong>" & Format(PaymentDateNext, "dddd dd-MMM-yyyy") & "</strong>"
-          strSubject = strSubject.Replace("<rngPaymentDateNext>", strDateNext)
-          strSubject = strSubject.Replace("<crlf>", "<p>")
+          strBody = strBody.Replace("<rngPaymentDateNext>", strDateNext)
+          strBody = strBody.Replace("<crlf>", "<p>")
 
-          mailMessage.Body = strSubject
+          mailMessage.Body = strBody
           mailMessage.IsBodyHtml = True
           smtpClient.Send(mailMessage)
           blnEmailStatus = True
@@ -911,13 +911,13 @@ Partial Public Class GeckoGeneral
 
         'If the email was sent, log it
         If blnEmailStatus Then
-          Dim Items As New clsGeckoStoredProcedures
-          If Items.CorrespondenceLogInsert(CorrespondenceID, _
-                                           0, strSubject, EmailAddress, 1) = False Then
+          Dim objGeckoSPs As New clsGeckoStoredProcedures
+          If objGeckoSPs.CorrespondenceLogInsert(CorrespondenceID, _
+                                           0, strBody, EmailAddress, 1) = False Then
             retbln = False
-            AddToErrors(Items.ErrorsAll)
+            AddToErrors(objGeckoSPs.ErrorsAll)
           End If
-          Items = Nothing
+          objGeckoSPs = Nothing
         End If
 
       End If

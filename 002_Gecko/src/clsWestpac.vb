@@ -94,7 +94,7 @@ Public Class clsWestpac
             blnOK = False
         Else
             ' Adds a trailing separator so the folder and the file name join into a valid path.
-            If Not strGeneralLookupItems(0).ToString.EndsWith("\") Then
+            If Not strGeneralLookupItems(0).EndsWith("\") Then
                 strGeneralLookupItems(0) = strGeneralLookupItems(0) & "\"
             End If
             ' The name is the folder, "GECKO", the load ID padded to width 5, and ".txt", so

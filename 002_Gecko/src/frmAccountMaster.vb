@@ -360,7 +360,7 @@ Public Class frmAccountMaster
     Private Function UpdateAccountDetails() As GGtblAccountMaster
         'Update / Create new account record
 
-        Dim AccountID As Integer = pusrCurrent.BusinessIDDefault
+        Dim intBusinessID As Integer = pusrCurrent.BusinessIDDefault
         Dim a As New GGtblAccountMaster
 
         Dim g As New GeckoGeneral
@@ -382,7 +382,7 @@ Public Class frmAccountMaster
                 End If
                 .CreateID = pusrCurrent.UserID
                 .CreateTS = Now
-                .BusinessID = AccountID
+                .BusinessID = intBusinessID
                 .AccountIDExternal = txtAccountIDExt.Text
             End With
         Else
@@ -465,20 +465,20 @@ Public Class frmAccountMaster
         grdAddresses.Columns.Clear()
         grdAddresses.AutoGenerateColumns = False
 
-        Dim grdSQL As String
+        Dim strSQL As String
         Dim cn As SqlClient.SqlConnection
         Dim g As New GeckoGeneral
         With g
-            Dim strError As String = ""
+            Dim strServerName As String = ""
 
-            If Not g.ConnectToDatabase(cn, strError) Then
+            If Not g.ConnectToDatabase(cn, strServerName) Then
 
                 MessageBox.Show(.ErrorsAll, "Error Loading Addresses (Connection)", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 ' Addresses are reached through the account's contacts, so an address with no
                 ' active contact link is not listed. Trimming removes the joining space when
                 ' Street2 is empty, e.g. "12 High St" + " " + "" gives "12 High St".
-                grdSQL = "Select adrID " & _
+                strSQL = "Select adrID " & _
                         ",LTrim(RTrim(adrStreet1 + ' ' + adrStreet2)) As Street       " & _
                         ",adrSuburb,adrState,adrPostcode,adrCountry" & _
                         " From  tblAddressMaster (NoLock)" & _
@@ -503,7 +503,7 @@ Public Class frmAccountMaster
 
                 'Load ListBox
                 Dim ds As DataSet
-                If .GetData(grdSQL, ds) Then
+                If .GetData(strSQL, ds) Then
                     grdAddresses.DataSource = ds.Tables(0)
                 Else
                     MessageBox.Show(.ErrorsAll, "Error Loading Addresses", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1122,17 +1122,17 @@ Public Class frmAccountMaster
 
     Private Sub grdArrangements_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdArrangements.CellMouseDoubleClick
         Me.Cursor = Cursors.WaitCursor
-        LoadArrangment()
+        LoadArrangement()
         Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub btnArngEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArngEdit.Click
         Me.Cursor = Cursors.WaitCursor
-        LoadArrangment()
+        LoadArrangement()
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub LoadArrangment()
+    Private Sub LoadArrangement()
         Dim intArrangementID As Integer = 0
         Try
             intArrangementID = CType(Me.grdArrangements.CurrentRow.Cells("rngID").Value, Integer)

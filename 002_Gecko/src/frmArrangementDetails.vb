@@ -280,14 +280,14 @@ Public Class frmArrangementDetails
     End Sub
 
     Private Sub LoadTransactions()
-        Dim DtArrangements As DataTable
+        Dim DtTransactions As DataTable
         Dim Gen As New GeckoGeneral
 
         ' The columns are rebuilt before binding so a reload never adds duplicate columns.
-        If Gen.GetDataTable("exec TransactionsByArrangement " & intArrangementID.ToString, DtArrangements) Then
+        If Gen.GetDataTable("exec TransactionsByArrangement " & intArrangementID.ToString, DtTransactions) Then
             SetDataGridTransactions()
 
-            grdTransactions.DataSource = DtArrangements
+            grdTransactions.DataSource = DtTransactions
         Else
             MessageBox.Show(Gen.ErrorsAll)
         End If
@@ -367,7 +367,7 @@ Public Class frmArrangementDetails
     ''' <summary>
     ''' btnClose is also the form's CancelButton, so Escape closes without saving too.
     ''' </summary>
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         '  ------ Just Exit, saves the user from themsleves -----
         Me.Close()
     End Sub
@@ -390,7 +390,7 @@ Public Class frmArrangementDetails
         If IsNothing(cboArngFrequency.SelectedItem) Then
             Valid = False
             strError = strError & "You define the debit Frequency for the Arrangement you're creating" & Environment.NewLine
-        ElseIf cboArngFrequency.SelectedValue = 1 Then
+        ElseIf cboArngFrequency.SelectedValue = CInt(GeckoGeneral.PaymentFrequency.Daily) Then
             ' Frequency value 1 is daily and needs confirming, with No as the default button.
             ' Answering No fails validation without adding a message, so no error box is shown.
             If MessageBox.Show("You've set this arrangement to Debit DAILY. Are you sure this is correct?", _
@@ -747,7 +747,7 @@ Public Class frmArrangementDetails
         End If
 
         '  ------ Only Allow REVERSAL of FOR PAYMENT Transactions -----
-        If grdTransactions.CurrentRow.Cells.Item("trnTypeID").Value <> 1 Then
+        If grdTransactions.CurrentRow.Cells.Item("trnTypeID").Value <> CInt(GeckoGeneral.TransactionType.Payment) Then
             Beep()
             Exit Sub
         End If

@@ -67,7 +67,7 @@ Public Class frmBankAccount
         txtNumber3.Text = tblBankAccount.Number3
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
@@ -210,7 +210,7 @@ Public Class frmBankAccount
     Private Sub btnCancelArng_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelArng.Click
         Dim objGeckoGeneral As GeckoGeneral
         Dim strSQL As String
-        Dim intReturnID As Integer
+        Dim intRowsAffected As Integer
 
         ' Nothing has been saved yet, so there is nothing to delete.
         If intBankAccountID <= 0 Then
@@ -227,7 +227,7 @@ Public Class frmBankAccount
         ' The row is kept but marked inactive with a timestamp, and the ID comes from an Integer.
         strSQL = "UPDATE tblBankAccountMaster SET bacStatus = 0, bacInactiveTS = GetDate() WHERE bacID = " & intBankAccountID.ToString
 
-        If objGeckoGeneral.ExecCommand(strSQL, intReturnID) = False Then
+        If objGeckoGeneral.ExecCommand(strSQL, intRowsAffected) = False Then
             MessageBox.Show(objGeckoGeneral.ErrorsAll, "Error(s) Deleting Bank Account", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             ' Refresh...
@@ -240,10 +240,10 @@ Public Class frmBankAccount
     Private Sub btnSendExpiryEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendExpiryEmail.Click
         ' Send Email...
         If intBankAccountID > 0 Then
-            Dim objeClass As New clsEmail
+            Dim objEmail As New clsEmail
 
-            If objeClass.SendEmail_CreditCardExpiry(intBankAccountID) = False Then
-                MessageBox.Show(objeClass.ErrorsAll, "Error(s) Sending Email", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If objEmail.SendEmail_CreditCardExpiry(intBankAccountID) = False Then
+                MessageBox.Show(objEmail.ErrorsAll, "Error(s) Sending Email", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Else
             MessageBox.Show("Must Save Bank Account First", "Cannont Send Email", MessageBoxButtons.OK, MessageBoxIcon.Information)

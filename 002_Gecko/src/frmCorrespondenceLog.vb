@@ -24,16 +24,16 @@ Public Class frmCorrespondenceLog
     End Sub
 
     Private Sub LoadLog()
-        Dim lcolLogCollection As DataTable
+        Dim ldtLog As DataTable
 
         Dim lobjGecko As New clsGeckoStoredProcedures
         'If the server returns some data
-        If lobjGecko.CorrespondenceLogGet(lcolLogCollection) Then
+        If lobjGecko.CorrespondenceLogGet(ldtLog) Then
 
             ' SetDataGridLog clears the data source and columns, so it must run before the new
             ' table is bound.
             SetDataGridLog()
-            grdLog.DataSource = lcolLogCollection
+            grdLog.DataSource = ldtLog
         Else
             MessageBox.Show(lobjGecko.ErrorsAll, "Error(s) Getting Log Summary", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

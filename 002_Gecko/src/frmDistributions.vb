@@ -109,66 +109,66 @@ Public Class frmDistributions
         ' With AutoGenerateColumns off, binding adds no columns beyond the ones defined here.
         ' Clearing DataSource first lets the columns be rebuilt on every reload.
         grdDistributionMaster.AutoGenerateColumns = False
-        Dim intdRow As Integer = 0
+        Dim intColumn As Integer = 0
 
         'add Accounts columns to the datagrid
-        intdRow = grdDistributionMaster.Columns.Add("DistID", "DistID")
+        intColumn = grdDistributionMaster.Columns.Add("DistID", "DistID")
         ' DataPropertyName equals the column Name, so each column binds to the result field of the
         ' same name. The selection and mark handlers also read DistID and BusID by these names.
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
         If pusrCurrent.IsAdmin Then
-            grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.05)
+            grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.05)
         Else
             ' DistID is hidden rather than removed for non-admins, because the selection and mark
             ' handlers still read it from the current row.
-            grdDistributionMaster.Columns(intdRow).Visible = False
+            grdDistributionMaster.Columns(intColumn).Visible = False
         End If
 
-        intdRow = grdDistributionMaster.Columns.Add("BusID", "BusID")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
+        intColumn = grdDistributionMaster.Columns.Add("BusID", "BusID")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
         ' BusID must stay in the grid even though hidden. The transaction lookup takes the
         ' business from the selected row, not from the combo box.
-        grdDistributionMaster.Columns(intdRow).Visible = False
+        grdDistributionMaster.Columns(intColumn).Visible = False
 
-        intdRow = grdDistributionMaster.Columns.Add("BusShortName", "Business")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
+        intColumn = grdDistributionMaster.Columns.Add("BusShortName", "Business")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
         ' Widths are fractions of the grid width at setup, for example 941 × 0.18 = 169.38, which
         ' CInt rounds to 169. Visible columns total 96% of the width for admins and 91% for
         ' others.
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.18)
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.18)
 
-        intdRow = grdDistributionMaster.Columns.Add("DistDateDue", "Date Due")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Format = "dd-MMM-yyyy"
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.18)
+        intColumn = grdDistributionMaster.Columns.Add("DistDateDue", "Date Due")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Format = "dd-MMM-yyyy"
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.18)
 
-        intdRow = grdDistributionMaster.Columns.Add("AmountGross", "Total Amount")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        intColumn = grdDistributionMaster.Columns.Add("AmountGross", "Total Amount")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         ' Money columns show 1234.5 as $1,234.50.
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.1)
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.1)
 
-        intdRow = grdDistributionMaster.Columns.Add("AmountComm", "Commission")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.1)
+        intColumn = grdDistributionMaster.Columns.Add("AmountComm", "Commission")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.1)
 
-        intdRow = grdDistributionMaster.Columns.Add("AmountDist", "Distribution")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.1)
+        intColumn = grdDistributionMaster.Columns.Add("AmountDist", "Distribution")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.1)
 
-        intdRow = grdDistributionMaster.Columns.Add("DistStatus", "Distribution Sent")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.1)
+        intColumn = grdDistributionMaster.Columns.Add("DistStatus", "Distribution Sent")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.1)
 
-        intdRow = grdDistributionMaster.Columns.Add("DistDateActual", "Distributed Date/Time")
-        grdDistributionMaster.Columns(intdRow).DataPropertyName = grdDistributionMaster.Columns(intdRow).Name
-        grdDistributionMaster.Columns(intdRow).DefaultCellStyle.Format = "dd-MMM-yyyy HH:mm:ss"
-        grdDistributionMaster.Columns(intdRow).Width = CInt(grdDistributionMaster.Width * 0.15)
+        intColumn = grdDistributionMaster.Columns.Add("DistDateActual", "Distributed Date/Time")
+        grdDistributionMaster.Columns(intColumn).DataPropertyName = grdDistributionMaster.Columns(intColumn).Name
+        grdDistributionMaster.Columns(intColumn).DefaultCellStyle.Format = "dd-MMM-yyyy HH:mm:ss"
+        grdDistributionMaster.Columns(intColumn).Width = CInt(grdDistributionMaster.Width * 0.15)
 
     End Sub
 
@@ -216,53 +216,53 @@ Public Class frmDistributions
         grdDistributionTrans.DataSource = Nothing
         grdDistributionTrans.Columns.Clear()
         grdDistributionTrans.AutoGenerateColumns = False
-        Dim intdRow As Integer = 0
+        Dim intColumn As Integer = 0
 
         'add Account columns to the datagrid
-        intdRow = grdDistributionTrans.Columns.Add("trnID", "TranID")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).Visible = True
+        intColumn = grdDistributionTrans.Columns.Add("trnID", "TranID")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).Visible = True
         ' The transaction columns total 95% of the grid width, about 1094 of 1152 pixels.
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.05)
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.05)
 
-        intdRow = grdDistributionTrans.Columns.Add("trnPaymentDate", "Date")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Format = "dd-MMM-yyyy"
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("trnPaymentDate", "Date")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Format = "dd-MMM-yyyy"
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
-        intdRow = grdDistributionTrans.Columns.Add("AccountName", "Account Name")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.15)
+        intColumn = grdDistributionTrans.Columns.Add("AccountName", "Account Name")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.15)
 
-        intdRow = grdDistributionTrans.Columns.Add("trnReference", "ReceiptID")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("trnReference", "ReceiptID")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
-        intdRow = grdDistributionTrans.Columns.Add("trnDescription", "More Info")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.15)
+        intColumn = grdDistributionTrans.Columns.Add("trnDescription", "More Info")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.15)
 
-        intdRow = grdDistributionTrans.Columns.Add("TransactionType", "TransactionType")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("TransactionType", "TransactionType")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
-        intdRow = grdDistributionTrans.Columns.Add("GrossAmount", "Gross Amt")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("GrossAmount", "Gross Amt")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
-        intdRow = grdDistributionTrans.Columns.Add("CommissionAmount", "Commission")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("CommissionAmount", "Commission")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
-        intdRow = grdDistributionTrans.Columns.Add("ClientAmount", "Client Amt")
-        grdDistributionTrans.Columns(intdRow).DataPropertyName = grdDistributionTrans.Columns(intdRow).Name
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdDistributionTrans.Columns(intdRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdDistributionTrans.Columns(intdRow).Width = CInt(grdDistributionTrans.Width * 0.1)
+        intColumn = grdDistributionTrans.Columns.Add("ClientAmount", "Client Amt")
+        grdDistributionTrans.Columns(intColumn).DataPropertyName = grdDistributionTrans.Columns(intColumn).Name
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdDistributionTrans.Columns(intColumn).DefaultCellStyle.Format = "$#,##0.00"
+        grdDistributionTrans.Columns(intColumn).Width = CInt(grdDistributionTrans.Width * 0.1)
 
     End Sub
 
@@ -309,13 +309,13 @@ Public Class frmDistributions
         ' -1 when no row could be read. GetDate() takes the time from the database server's clock.
         Dim mstrSQL As String = "UPDATE tblDistributionMaster SET dstStageID = 2, dstCompleted = 1 , dstDateCompleted = GetDate() Where dstID = " & mintDistID.ToString
 
-        Dim objExecCommand As New GeckoGeneral
+        Dim objGeckoGeneral As New GeckoGeneral
         Dim intRowsAffected As Integer = 0
         ' The summary reloads after any successful execute, even one that updated no row.
-        If objExecCommand.ExecCommand(mstrSQL, intRowsAffected) = True Then
+        If objGeckoGeneral.ExecCommand(mstrSQL, intRowsAffected) = True Then
             LoadDistSummary()
         Else
-            MessageBox.Show(objExecCommand.ErrorsAll, "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(objGeckoGeneral.ErrorsAll, "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
         Me.Cursor = Cursors.Default

@@ -90,16 +90,16 @@ Public Class frmMainMenuUser
             strSQL += "And conLastName Like '" & tmpGen.DelimiterCheck(txtLastName.Text) & "%' "
         End If
 
-        Dim iteStatus As Integer = 0
+        Dim intAccountStatusID As Integer = 0
         Try
-            iteStatus = CInt(cboAccountStatus.SelectedValue)
+            intAccountStatusID = CInt(cboAccountStatus.SelectedValue)
         Catch ex As Exception
-            iteStatus = -1
+            intAccountStatusID = -1
         End Try
 
 
-        If iteStatus > 0 Then
-            strSQL += "And accAccountStatusID = " & iteStatus.ToString & " "
+        If intAccountStatusID > 0 Then
+            strSQL += "And accAccountStatusID = " & intAccountStatusID.ToString & " "
         End If
 
         If chkExcludeClosed.Checked Then

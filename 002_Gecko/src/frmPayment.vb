@@ -40,13 +40,13 @@ Public Class frmPayment
 
         'Initiate the fixed failure reasons
         Dim clsGen As New GeckoGeneral
-        Dim cboFailureItemArray() As String
+        Dim strFailureReasons() As String
         ' The reason list is filled only if the lookup succeeds; the combo is still editable, so a
         ' reason can be typed (up to 100 characters).
-        If clsGen.GeneralLookupItemGet(cboFailureItemArray, "ManualPaymentFailureCode", True) = True Then
+        If clsGen.GeneralLookupItemGet(strFailureReasons, "ManualPaymentFailureCode", True) = True Then
             'Loading the array into the combobox
             Dim strItem As String
-            For Each strItem In cboFailureItemArray
+            For Each strItem In strFailureReasons
                 cboFailureReason.Items.Add(strItem)
             Next
         End If
@@ -181,11 +181,11 @@ Public Class frmPayment
 
         ' Zero or negative values leave both account boxes blank.
         If intCurrentValue > 0 Then
-            Dim intTypeID As Integer
+            Dim intBankAccountID As Integer
             Dim sSQL As String
             Dim dts As DataTable
 
-            intTypeID = 0
+            intBankAccountID = 0
             Dim clsGen As New GeckoGeneral
 
             ' Picks the newest active account of the chosen type, by highest bacID.
@@ -201,10 +201,10 @@ Public Class frmPayment
                     'There is details on file, show them
                     Dim dtr As DataRow
                     dtr = dts.Rows(0)
-                    intTypeID = CInt(dtr.Item("bacID"))
+                    intBankAccountID = CInt(dtr.Item("bacID"))
 
                     'Instantiate
-                    Dim bacThis As New GGtblBankAccount(intTypeID)
+                    Dim bacThis As New GGtblBankAccount(intBankAccountID)
 
                     ' A 16-digit number such as 1234567812345678 shows as "1234  5678  1234
                     ' 5678".

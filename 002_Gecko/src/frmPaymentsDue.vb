@@ -139,7 +139,7 @@ Public Class frmPaymentsDue
 
     End Sub
 
-    Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPayments.CellClick
+    Private Sub grdPayments_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPayments.CellClick
         If e.ColumnIndex >= 0 AndAlso Me.grdPayments.Columns(e.ColumnIndex).Name = "btnTakePayment" AndAlso e.RowIndex >= 0 Then
 
             '-Local Variables
@@ -161,13 +161,13 @@ Public Class frmPaymentsDue
 
             ' Only a positive rngID opens the window, so 0 is rejected too.
             If rngID > 0 Then
-                Dim objGecko As New frmPayment(CType(busID, Integer), _
-                                                                    CType(accAccountID, Integer), _
-                                                                    CType(rngID, Integer), _
+                Dim frmPay As New frmPayment(busID, _
+                                                                    accAccountID, _
+                                                                    rngID, _
                                                                     dblAmount)
 
-                objGecko.ShowDialog()
-                objGecko.Dispose()
+                frmPay.ShowDialog()
+                frmPay.Dispose()
                 ' The list reloads with the current filter after the modal window closes, so it
                 ' reflects the payment just taken.
                 LoadArrangementSummary()
