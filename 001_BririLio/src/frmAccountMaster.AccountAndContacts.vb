@@ -89,9 +89,9 @@ Partial Public Class frmAccountMaster
             Me.Text = .AccountName
             Me.cboAccountStatus.SelectedValue = .AccountStatusID
             If .ReferralContactID > 0 Then
-                Dim obcContact As New SoldadexContactMaster(.ReferralContactID)
+                Dim objContact As New SoldadexContactMaster(.ReferralContactID)
                 Me.txtAccountReferralContact.Tag = .ReferralContactID
-                Me.txtAccountReferralContact.Text = obcContact.Name
+                Me.txtAccountReferralContact.Text = objContact.Name
             End If
             ' Keep this order. Setting the source type fills cboSourceGeneral, and setting the
             ' general source fills cboSourceSpecific, so each value must exist before its child is

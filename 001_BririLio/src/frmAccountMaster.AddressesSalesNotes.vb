@@ -77,7 +77,7 @@ Partial Public Class frmAccountMaster
         ' Opens the picker at this form's top-left corner.
         frmContactSelect.Top = Me.Top
         frmContactSelect.Left = Me.Left
-        drsResp = CType(frmContactSelect.ShowDialog, Windows.Forms.DialogResult)
+        drsResp = frmContactSelect.ShowDialog
         If drsResp = Windows.Forms.DialogResult.OK Then
             cm = New SoldadexContactMaster(frmContactSelect.ContactID)
             Me.txtAccountReferralContact.Text = cm.Name
@@ -103,7 +103,7 @@ Partial Public Class frmAccountMaster
             frmAddresses = New frmAddressMaster
             frmAddresses.Location = Me.Location
             frmAddresses.lblAccountName.Text = txtAccountName.Text
-            DlgResp = CType(frmAddresses.ShowDialog, Windows.Forms.DialogResult)
+            DlgResp = frmAddresses.ShowDialog
             If DlgResp = Windows.Forms.DialogResult.OK Then
                 'link to the contact
                 Dim cntContactID As Integer
@@ -188,7 +188,7 @@ Partial Public Class frmAccountMaster
         frmAddresses.Top = 75
         frmAddresses.Left = 75
         frmAddresses.lblAccountName.Text = Me.txtAccountName.Text
-        DlgResp = CType(frmAddresses.ShowDialog, Windows.Forms.DialogResult)
+        DlgResp = frmAddresses.ShowDialog
         If DlgResp = Windows.Forms.DialogResult.OK Then
             'link to the contact
             LoadAddresses()
@@ -250,12 +250,12 @@ Partial Public Class frmAccountMaster
 
             frmDetails = New frmContactDetail(intSelectedContactID)
             frmDetails.Location = Me.Location
-            DlgResp = CType(frmDetails.ShowDialog, Windows.Forms.DialogResult)
+            DlgResp = frmDetails.ShowDialog
             If DlgResp = Windows.Forms.DialogResult.OK Then
                 'link to the contact
-                Dim cntAccID As SoldadexAccountMaster
+                Dim objAccount As SoldadexAccountMaster
 
-                cntAccID = New SoldadexAccountMaster(pintElrotraBusinessID, intThisAccountID)
+                objAccount = New SoldadexAccountMaster(pintElrotraBusinessID, intThisAccountID)
             End If
             LoadContactDetails()
         Else
@@ -313,7 +313,7 @@ Partial Public Class frmAccountMaster
         ' Edits an existing detail under the currently selected contact.
         frmDetails = New frmContactDetail(intSelectedContactID, cntDetailID)
         frmDetails.Location = Me.Location
-        DlgResp = CType(frmDetails.ShowDialog, Windows.Forms.DialogResult)
+        DlgResp = frmDetails.ShowDialog
         If DlgResp = Windows.Forms.DialogResult.OK Then
             'link to the contact
             LoadContactDetails()
@@ -595,12 +595,12 @@ Partial Public Class frmAccountMaster
         frmNote = New frmContactNote(intSelectedContactID)
         frmNote.Top = 75
         frmNote.Left = 75
-        DlgResp = CType(frmNote.ShowDialog, Windows.Forms.DialogResult)
+        DlgResp = frmNote.ShowDialog
         If DlgResp = Windows.Forms.DialogResult.OK Then
             'link to the contact
-            Dim cntAccID As SoldadexAccountMaster
+            Dim objAccount As SoldadexAccountMaster
 
-            cntAccID = New SoldadexAccountMaster(pintElrotraBusinessID, intThisAccountID)
+            objAccount = New SoldadexAccountMaster(pintElrotraBusinessID, intThisAccountID)
         End If
 
         ' Reloads after any dialog result.
@@ -625,14 +625,14 @@ Partial Public Class frmAccountMaster
         End Try
 
         If MessageBox.Show("Are you sure you wish to delete the selected contact note record?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-            Dim cdt As New SoldadexContactNote(cntNoteID)
+            Dim objNote As New SoldadexContactNote(cntNoteID)
 
-            With cdt
+            With objNote
                 .Status = False
                 .InactiveID = pusrCurrent.UserID
                 .InactiveTS = Now
             End With
-            If Not cdt.Save() Then
+            If Not objNote.Save() Then
                 MessageBox.Show("The contact note could not be deleted.", "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
@@ -713,7 +713,7 @@ Partial Public Class frmAccountMaster
         frmNote = New frmContactNote(intSelectedContactID, cntNoteID)
         frmNote.Top = 75
         frmNote.Left = 75
-        DlgResp = CType(frmNote.ShowDialog, Windows.Forms.DialogResult)
+        DlgResp = frmNote.ShowDialog
         If DlgResp = Windows.Forms.DialogResult.OK Then
             'link to the contact
             LoadContactNotes()

@@ -358,7 +358,7 @@ Partial Public Class frmAccountMaster
         'Clear Listing
 
         Dim objElrotra As New ElrotraGeneral
-        Dim intRow As Integer
+        Dim intColNum As Integer
         Dim intID As Integer = 0
         Dim dtsData As System.Data.DataTable
         Dim strSQL As String
@@ -379,30 +379,30 @@ Partial Public Class frmAccountMaster
         grdGradingAndClasses.AutoGenerateColumns = False
 
         'Define columns
-        intRow = grdGradingAndClasses.Columns.Add("ContactGradeID", "ContactGradeID")
+        intColNum = grdGradingAndClasses.Columns.Add("ContactGradeID", "ContactGradeID")
         ' Each DataPropertyName must match a column name returned by GradingHistoryByContact.
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "ContactGradeID"
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "ContactGradeID"
         ' Hidden, but the delete button reads the ID from this cell.
-        grdGradingAndClasses.Columns(intRow).Visible = False
+        grdGradingAndClasses.Columns(intColNum).Visible = False
 
-        intRow = grdGradingAndClasses.Columns.Add("GradeID", "GradeID")
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "GradeID"
-        grdGradingAndClasses.Columns(intRow).Visible = False
+        intColNum = grdGradingAndClasses.Columns.Add("GradeID", "GradeID")
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "GradeID"
+        grdGradingAndClasses.Columns(intColNum).Visible = False
 
-        intRow = grdGradingAndClasses.Columns.Add("GradedDate", "GradedDate")
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "GradedDate"
+        intColNum = grdGradingAndClasses.Columns.Add("GradedDate", "GradedDate")
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "GradedDate"
         ' The date format applies only when GradedDate comes back as a date type.
-        grdGradingAndClasses.Columns(intRow).DefaultCellStyle.Format = "dd-MM-yyyy"
+        grdGradingAndClasses.Columns(intColNum).DefaultCellStyle.Format = "dd-MM-yyyy"
 
-        intRow = grdGradingAndClasses.Columns.Add("Style", "Style")
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "Style"
+        intColNum = grdGradingAndClasses.Columns.Add("Style", "Style")
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "Style"
 
-        intRow = grdGradingAndClasses.Columns.Add("GradedTo", "GradedTo")
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "GradedTo"
+        intColNum = grdGradingAndClasses.Columns.Add("GradedTo", "GradedTo")
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "GradedTo"
 
-        intRow = grdGradingAndClasses.Columns.Add("Classes", "Classes")
-        grdGradingAndClasses.Columns(intRow).DataPropertyName = "Classes"
-        grdGradingAndClasses.Columns(intRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        intColNum = grdGradingAndClasses.Columns.Add("Classes", "Classes")
+        grdGradingAndClasses.Columns(intColNum).DataPropertyName = "Classes"
+        grdGradingAndClasses.Columns(intColNum).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         'Load data
         strSQL = "exec GradingHistoryByContact " & intID.ToString
@@ -416,11 +416,11 @@ Partial Public Class frmAccountMaster
 
         intClasses = 0
         Try
-            For Each dtmRow As DataRow In dtsData.Rows
+            For Each drRow As DataRow In dtsData.Rows
                 ' Classes is summed row by row, e.g. 10, 12 and 8 give 30. If the query failed,
                 ' dtsData is unset and the loop throws. A Null or non-numeric Classes value also
                 ' throws. Either way the catch keeps whatever total was reached so far.
-                intClasses += dtmRow("Classes")
+                intClasses += drRow("Classes")
             Next
         Catch ex As Exception
             'ignore
@@ -444,7 +444,7 @@ Partial Public Class frmAccountMaster
         Else
 
             Dim frmGradingAddNew As frmGradingAdd
-            Dim frmResult As System.Windows.Forms.DialogResult
+            Dim DlgResp As System.Windows.Forms.DialogResult
 
             Try
                 intSelectedContactID = lstGradingContacts.SelectedValue
@@ -455,10 +455,10 @@ Partial Public Class frmAccountMaster
 
             frmGradingAddNew = New frmGradingAdd(intSelectedContactID)
             frmGradingAddNew.Location = Me.Location
-            frmResult = frmGradingAddNew.ShowDialog
+            DlgResp = frmGradingAddNew.ShowDialog
 
             ' The list is reloaded only when the add form returns OK.
-            If frmResult = Windows.Forms.DialogResult.OK Then
+            If DlgResp = Windows.Forms.DialogResult.OK Then
                 LoadContactGradings()
             End If
 
@@ -691,7 +691,7 @@ Partial Public Class frmAccountMaster
 
     Private Sub LoadArrangements()
 
-        Dim intRow As Integer
+        Dim intColNum As Integer
         Dim strSQL As String
         Dim dtsData As System.Data.DataTable
         Dim objGecko As Gecko.GeckoGeneral
@@ -704,43 +704,43 @@ Partial Public Class frmAccountMaster
         grdArrangements.Columns.Clear()
         grdArrangements.AutoGenerateColumns = False
 
-        intRow = grdArrangements.Columns.Add("rngID", "rngID")
+        intColNum = grdArrangements.Columns.Add("rngID", "rngID")
         ' DataPropertyName copies the column Name. Each Name must match a column returned by
         ' ArrangementsByAccount.
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = False
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = False
 
-        intRow = grdArrangements.Columns.Add("rngPaymentDateFirst", "Start Date")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("rngPaymentDateFirst", "Start Date")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("PaymentDateNext2", "Next Date")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("PaymentDateNext2", "Next Date")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("rngPaymentDateRebill", "Rebill Date")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("rngPaymentDateRebill", "Rebill Date")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("rngPaymentDateLast", "Last Date")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("rngPaymentDateLast", "Last Date")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("rngPaymentAmount", "Payment Amount")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).DefaultCellStyle.Format = "$#,##0.00"
-        grdArrangements.Columns(intRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("rngPaymentAmount", "Payment Amount")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).DefaultCellStyle.Format = "$#,##0.00"
+        grdArrangements.Columns(intColNum).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("ArngFreq", "Frequency")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).Visible = True
+        intColNum = grdArrangements.Columns.Add("ArngFreq", "Frequency")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).Visible = True
 
-        intRow = grdArrangements.Columns.Add("StillActive", "Active")
-        grdArrangements.Columns(intRow).DataPropertyName = grdArrangements.Columns(intRow).Name
-        grdArrangements.Columns(intRow).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        intColNum = grdArrangements.Columns.Add("StillActive", "Active")
+        grdArrangements.Columns(intColNum).DataPropertyName = grdArrangements.Columns(intColNum).Name
+        grdArrangements.Columns(intColNum).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         ' The Active column is half as wide as the Frequency column before it, e.g. 100 gives 50.
-        grdArrangements.Columns(intRow).Width = grdArrangements.Columns(intRow - 1).Width / 2
+        grdArrangements.Columns(intColNum).Width = grdArrangements.Columns(intColNum - 1).Width / 2
 
         'Load data
         strSQL = "EXEC ArrangementsByAccount " & pintElrotraBusinessID & "," & intThisAccountID.ToString

@@ -260,23 +260,23 @@ Public Class frmAccountSaleDetails
         txtTax.Text = Format(coSaleTax, "$#,##0.00")
         txtTotal.Text = Format(coSalePrice + coSaleTax, "$#,##0.00")
 
-        Dim lblTotalPaid As Double = 0
+        Dim dblTotalPaid As Double = 0
         Try
             Dim x As Integer = 0
             For x = 0 To grdPayments.Rows.Count - 1
-                lblTotalPaid = lblTotalPaid + grdPayments.Rows(x).Cells("pmtAmount").Value
+                dblTotalPaid = dblTotalPaid + grdPayments.Rows(x).Cells("pmtAmount").Value
             Next
         Catch
         End Try
 
-        lblPaid.Text = Format(lblTotalPaid, "$#,##0.00")
+        lblPaid.Text = Format(dblTotalPaid, "$#,##0.00")
         Try
             ' Paid is read back from its formatted text; if that text will not convert under the
             ' current culture, the balance shows $0.00. btnPaymentNew reads lblBalance.Text the
             ' same way, so both labels must keep a format CDbl accepts.
-            Dim lblBal As Double = (coSalePrice + coSaleTax) - lblPaid.Text
-            lblBalance.Text = Format(lblBal, "$#,##0.00")
-            If lblBal <= 0 Then
+            Dim dblBalance As Double = (coSalePrice + coSaleTax) - lblPaid.Text
+            lblBalance.Text = Format(dblBalance, "$#,##0.00")
+            If dblBalance <= 0 Then
                 lblBalance.ForeColor = Color.Black
             Else
                 lblBalance.ForeColor = Color.Red
@@ -314,7 +314,7 @@ Public Class frmAccountSaleDetails
     ''' </summary>
     Private Sub btnItemsAdd_Click(sender As System.Object, e As System.EventArgs) Handles btnItemsAdd.Click
         Dim blnGReq As Boolean = False
-        Dim bytFrameSet As Integer = 1
+        Dim intLineNumber As Integer = 1
 
         Dim frm As New frmSalesLineAdd
         With frm
@@ -323,15 +323,15 @@ Public Class frmAccountSaleDetails
             .Icon = Me.Icon
 
             If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim intPackageIndex As Integer = 0
+                Dim intPackageID As Integer = 0
                 Dim strPackageName As String = ""
                 Try
                     ' With no package selected this throws; -1 then means single items from the
                     ' item master.
-                    intPackageIndex = CInt(CType(.lstPackage.SelectedItem, ListItem).ItemData)
+                    intPackageID = CInt(CType(.lstPackage.SelectedItem, ListItem).ItemData)
                     strPackageName = CType(.lstPackage.SelectedItem, ListItem).ItemDisplay.ToString.Trim
                 Catch ex As Exception
-                    intPackageIndex = -1
+                    intPackageID = -1
                 End Try
 
 
@@ -341,9 +341,9 @@ Public Class frmAccountSaleDetails
                             'If there is an open sales header already - then add this item(package) into it
                             Dim soldadexSH As New SoldadexSalesHeader(pintElrotraBusinessID, intThisSalesHeaderID)
                             ' Line numbers continue one past the value soldadexSH(False) returns.
-                            bytFrameSet = soldadexSH(False) + 1
+                            intLineNumber = soldadexSH(False) + 1
 
-                        ElseIf intPackageIndex > 0 Then
+                        ElseIf intPackageID > 0 Then
                             ' A package sale takes the package name as its description; single
                             ' items take the display text of the first selected item. A failed
                             ' create leaves the handler before anything is reloaded.
@@ -362,7 +362,7 @@ Public Class frmAccountSaleDetails
                         Dim soldadexSL As New SoldadexSalesLines
                         soldadexSL.SalesHeaderID = intThisSalesHeaderID
 
-                        If intPackageIndex > 0 Then
+                        If intPackageID > 0 Then
                             ' In package mode ItemData is a package item ID, otherwise an item
                             ' master ID. Each line copies the price and tax current at that
                             ' moment.
@@ -379,7 +379,7 @@ Public Class frmAccountSaleDetails
                             If soldadexIM.GeckoArngTypeID > 0 Then blnGReq = True
                         End If
 
-                        soldadexSL.LineNumber = bytFrameSet
+                        soldadexSL.LineNumber = intLineNumber
                         soldadexSL.CreateID = pusrCurrent.UserID
                         soldadexSL.CreateTS = Now()
                         soldadexSL.StartDate = Now()
@@ -392,7 +392,7 @@ Public Class frmAccountSaleDetails
                             Exit For
                         End If
 
-                        bytFrameSet = bytFrameSet + 1
+                        intLineNumber = intLineNumber + 1
                     End If
                     Application.DoEvents()
                 Next x
@@ -442,17 +442,17 @@ Public Class frmAccountSaleDetails
                     End If
                 End If
 
-                Dim g As New Gecko.frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, coAmount, GeckoGeneral.ArrangementType.DD_Recurring, GeckoGeneral.PaymentFrequency.Monthly, Me.dtpSaleDate.Value, strName, strEMail)
-                g.Top = Me.Top
-                g.Left = Me.Left
-                g.Icon = Me.Icon
+                Dim frmArrangement As New Gecko.frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, coAmount, GeckoGeneral.ArrangementType.DD_Recurring, GeckoGeneral.PaymentFrequency.Monthly, Me.dtpSaleDate.Value, strName, strEMail)
+                frmArrangement.Top = Me.Top
+                frmArrangement.Left = Me.Left
+                frmArrangement.Icon = Me.Icon
 
-                If g.ShowDialog(Me) = Windows.Forms.DialogResult.OK Or g.ArrangementID <> 0 Then
+                If frmArrangement.ShowDialog(Me) = Windows.Forms.DialogResult.OK Or frmArrangement.ArrangementID <> 0 Then
                     ' The dialog's Save closes it without OK, so a saved or failed ArrangementID
                     ' counts too; only a positive one links the arrangement to the sale.
-                    If g.ArrangementID > 0 Then
+                    If frmArrangement.ArrangementID > 0 Then
                         Dim soldadexSH As New SoldadexSalesHeader(pintElrotraBusinessID, intThisSalesHeaderID)
-                        soldadexSH.GeckoArrangementID = g.ArrangementID
+                        soldadexSH.GeckoArrangementID = frmArrangement.ArrangementID
                         If soldadexSH.Save Then
                             lblArrangementActive.BackColor = colArngActive
                             lblArrangementActive.Tag = soldadexSH.GeckoArrangementID.ToString
@@ -893,12 +893,12 @@ Public Class frmAccountSaleDetails
         sw.WriteLine("objText.insertString objCursor, ""Invoice Number: " & intThisSalesHeaderID.ToString & """ & vbLf , False")
         sw.WriteLine("objText.insertString objCursor, ""Membership ID: " & soldadexSH.AccountID.ToString & """ & vbLf , False")
         sw.WriteLine("objText.insertString objCursor, ""Member Name: " & Replace(soldadexAM.AccountName, """", """""") & """ & vbLf , False")
-        sw.WriteLine("objText.insertString objCursor, ""Sale Date: " & Format(soldadexSH.SaleDate, "Short Date").ToString & """ & vbLf , False")
+        sw.WriteLine("objText.insertString objCursor, ""Sale Date: " & Format(soldadexSH.SaleDate, "Short Date") & """ & vbLf , False")
         sw.WriteLine("objText.insertString objCursor, ""Sale Description: " & Replace(soldadexSH.Description, """", """""") & """ & vbLf , False")
         sw.WriteLine("objText.insertString objCursor, ""                  " & Replace(soldadexSH.Notes, """", """""") & """ & vbLf , False")
 
         Dim dt As DataTable = Nothing
-        Dim dtp As DataTable = Nothing
+        Dim dtPayments As DataTable = Nothing
         Dim intRow As Integer
 
         Rpt005CreateLines(dt)
@@ -927,7 +927,7 @@ Public Class frmAccountSaleDetails
         sw.WriteLine("insertIntoCell ""E1"", ""Total Price"", objTable ")
 
         intRow = 1
-        Dim intSaleTotal As Double = 0
+        Dim dblSaleTotal As Double = 0
 
         ' Dates and prices go in as their default text, not in currency format.
         For Each dr In dt.Rows
@@ -938,24 +938,24 @@ Public Class frmAccountSaleDetails
             sw.WriteLine("insertIntoCell ""C" & intRow.ToString & """, """ & dr.Item("sllPriceBase") & """ , objtable ")
             sw.WriteLine("insertIntoCell ""D" & intRow.ToString & """, """ & dr.Item("sllPriceTax") & """ , objtable ")
             sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & dr.Item("SalePrice") & """ , objtable ")
-            intSaleTotal = intSaleTotal + dr.Item("SalePrice")
+            dblSaleTotal = dblSaleTotal + dr.Item("SalePrice")
         Next
 
-        Dim coTotal As Double, coPayTotal As Double
-        Rpt005Payments(dtp)
+        Dim coBalance As Double, coPayTotal As Double
+        Rpt005Payments(dtPayments)
         ' Rpt005Payments always returns one row; its value is NULL when the sale has no active
         ' payments.
-        coPayTotal = CDbl(dtp.Rows(0).Item(0))
-        coTotal = intSaleTotal - coPayTotal
+        coPayTotal = CDbl(dtPayments.Rows(0).Item(0))
+        coBalance = dblSaleTotal - coPayTotal
         intRow = intRow + 1
         sw.WriteLine("insertIntoCell ""D" & intRow.ToString & """, ""Sale Total:"" , objtable ")
-        sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & intSaleTotal.ToString & """ , objtable ")
+        sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & dblSaleTotal.ToString & """ , objtable ")
         intRow = intRow + 1
         sw.WriteLine("insertIntoCell ""D" & intRow.ToString & """, ""Payments:"" , objtable ")
         sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & coPayTotal.ToString & """ , objtable ")
         intRow = intRow + 1
         sw.WriteLine("insertIntoCell ""D" & intRow.ToString & """, ""Balance:"" , objtable ")
-        sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & coTotal.ToString & """ , objtable ")
+        sw.WriteLine("insertIntoCell ""E" & intRow.ToString & """, """ & coBalance.ToString & """ , objtable ")
 
         sw.Close()
 
@@ -1017,7 +1017,7 @@ Public Class frmAccountSaleDetails
             sw.WriteLine("</AccountName>")
 
             sw.Write("   <SaleDate>")
-            sw.Write(Format(soldadexSH.SaleDate, "Short Date").ToString)
+            sw.Write(Format(soldadexSH.SaleDate, "Short Date"))
             sw.WriteLine("</SaleDate>")
 
             sw.Write("   <Description>")
@@ -1435,14 +1435,14 @@ Public Class frmAccountSaleDetails
         Dim soldadexSH As New SoldadexSalesHeader(pintElrotraBusinessID, intThisSalesHeaderID)
         If soldadexSH.GeckoArrangementID > 0 And lblArrangementActive.BackColor = colArngActive Then
             'Open the existing arrangement
-            Dim g As New frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, soldadexSH.GeckoArrangementID)
-            g.Top = Me.Top
-            g.Left = Me.Left
-            g.Icon = Me.Icon
+            Dim frmArrangement As New frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, soldadexSH.GeckoArrangementID)
+            frmArrangement.Top = Me.Top
+            frmArrangement.Left = Me.Left
+            frmArrangement.Icon = Me.Icon
 
-            If g.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                If g.ArrangementID > 0 Then
-                    soldadexSH.GeckoArrangementID = g.ArrangementID
+            If frmArrangement.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                If frmArrangement.ArrangementID > 0 Then
+                    soldadexSH.GeckoArrangementID = frmArrangement.ArrangementID
                     If soldadexSH.Save Then
                         lblArrangementActive.BackColor = colArngActive
                         lblArrangementActive.Tag = soldadexSH.GeckoArrangementID.ToString
@@ -1522,17 +1522,17 @@ Public Class frmAccountSaleDetails
                     End If
                 End If
 
-                Dim g As New Gecko.frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, coAmount, GeckoGeneral.ArrangementType.DD_Recurring, frq, dtpSaleDate.Value, strName, strEMail)
-                g.Top = Me.Top
-                g.Left = Me.Left
-                g.Icon = Me.Icon
+                Dim frmArrangement As New Gecko.frmArrangementDetails(pintGeckoBusinessID, intThisAccountID, coAmount, GeckoGeneral.ArrangementType.DD_Recurring, frq, dtpSaleDate.Value, strName, strEMail)
+                frmArrangement.Top = Me.Top
+                frmArrangement.Left = Me.Left
+                frmArrangement.Icon = Me.Icon
 
                 ' The dialog result is not checked; only a positive ArrangementID links the
                 ' arrangement.
-                g.ShowDialog()
+                frmArrangement.ShowDialog()
 
-                If g.ArrangementID > 0 Then
-                    soldadexSH.GeckoArrangementID = g.ArrangementID
+                If frmArrangement.ArrangementID > 0 Then
+                    soldadexSH.GeckoArrangementID = frmArrangement.ArrangementID
                     If soldadexSH.Save Then
                         lblArrangementActive.BackColor = colArngActive
                         lblArrangementActive.Tag = soldadexSH.GeckoArrangementID.ToString

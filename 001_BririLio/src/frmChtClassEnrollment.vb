@@ -209,22 +209,22 @@ Public Class frmChtClassEnrollment
         Next
         Dim pdtr As SqlClient.SqlDataReader = pcmd.ExecuteReader
         Dim intIndex As Integer = 0
-        Dim pstrSales(1, 0) As String
-        Dim intSales As Integer
+        Dim pstrAttendance(1, 0) As String
+        Dim intAttendance As Integer
 
         Do While pdtr.Read
-            ReDim Preserve pstrSales(1, intIndex)
+            ReDim Preserve pstrAttendance(1, intIndex)
             ' A session's total is its active enrolments plus its non-member count.
-            intSales = pdtr("EnlCount") + pdtr("clsNonMembers")
-            pstrSales(0, intIndex) = Format(pdtr("clsStart"), "ddd d-MMM-yyyy h:mm tttt")
-            pstrSales(1, intIndex) = intSales
+            intAttendance = pdtr("EnlCount") + pdtr("clsNonMembers")
+            pstrAttendance(0, intIndex) = Format(pdtr("clsStart"), "ddd d-MMM-yyyy h:mm tttt")
+            pstrAttendance(1, intIndex) = intAttendance
             intIndex += 1
         Loop
         pdtr.Close()
         pcmd.Dispose()
         pobjElrotraGeneral.Dispose()
 
-        Chart1.DataSource = pstrSales
+        Chart1.DataSource = pstrAttendance
         Dim pobjSeries As Series
         pobjSeries = Chart1.Series.Item("Series1")
         pobjSeries.Name = "Sales"

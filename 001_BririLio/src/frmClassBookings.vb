@@ -79,7 +79,7 @@ Public Class frmClassBookings
             Me.grdClasses.AutoGenerateColumns = False
 
             Dim objGeneral As New ElrotraGeneral
-            Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+            Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
 
             Dim strSQL As String = "EXEC EnrollmentsByClassType " & intSelectedClassType.ToString & " , 0 " & " , '" & objGeneral.ConvertDateToSQLServerFormat(ForDate, True, False) & "'; "
             Dim i As Integer = 0
@@ -106,7 +106,7 @@ Public Class frmClassBookings
             Me.grdClasses.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             Me.grdClasses.DataSource = objGeneral.GetData(strSQL).Tables(0)
-            connLCD.Dispose()
+            conn.Dispose()
             objGeneral.Dispose()
             objGeneral = Nothing
         End If
@@ -136,7 +136,7 @@ Public Class frmClassBookings
         Else
             Dim intCount As Integer = 0
             Dim objGeneral As New ElrotraGeneral
-            Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+            Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
             Dim strSQL As String
             Dim dbCom As Object
             Dim dbRead As SqlClient.SqlDataReader
@@ -157,7 +157,7 @@ Public Class frmClassBookings
                 ' selected, active class type for this business are returned.
                 strSQL = "SELECT * FROM tblClassTimes JOIN tblClassType On ctiTypeID = ctpID And ctpStatus = 1 And ctpBusinessID = " & pintElrotraBusinessID.ToString & " And ctpID = " & intSelectedClassType.ToString & " WHERE ctiDayOfWeek = " & Weekday(dtCurrentDate, FirstDayOfWeek.Sunday) & " AND ctiStatus = 1; "
                 WriteLog("GenerateClasses - " & strSQL, False)
-                dbCom = New SqlClient.SqlCommand(strSQL, connLCD)
+                dbCom = New SqlClient.SqlCommand(strSQL, conn)
                 dbRead = dbCom.ExecuteReader
                 Do While dbRead.Read
                     blnProcessed = False
@@ -197,7 +197,7 @@ Public Class frmClassBookings
                 dbRead.Close()
                 dtCurrentDate = DateAdd(DateInterval.Day, 1, dtCurrentDate)
             Loop
-            connLCD.Dispose()
+            conn.Dispose()
         End If
     End Sub
     Private Sub LoadClassesForDate(ByVal ForDate As DateTime)
@@ -211,7 +211,7 @@ Public Class frmClassBookings
         WriteLog("LoadClasses - " & strSQL, False)
 
         Dim objGeneral As New ElrotraGeneral
-        Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+        Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
 
         Dim i As Integer = 0
 
@@ -239,7 +239,7 @@ Public Class frmClassBookings
         Me.grdClasses.Columns(i).DefaultCellStyle.Format = "h:mm tttt"
 
         Me.grdClasses.DataSource = objGeneral.GetData(strSQL).Tables(0)
-        connLCD.Dispose()
+        conn.Dispose()
     End Sub
 
     'load the summary screen showing details of all classes for a particular type
@@ -325,7 +325,7 @@ Public Class frmClassBookings
             Me.grdEnrollments.AutoGenerateColumns = False
 
             Dim objGeneral As New ElrotraGeneral
-            Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+            Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
             Dim strSQL As String
             strSQL = "EXEC AttendancesForClass " & intClassID.ToString & "; "
 
@@ -369,7 +369,7 @@ Public Class frmClassBookings
             Me.grdEnrollments.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             Me.grdEnrollments.DataSource = objGeneral.GetData(strSQL).Tables(0)
-            connLCD.Dispose()
+            conn.Dispose()
             objGeneral.Dispose()
 
             ' Writes the loaded row count into the current class row's Enrollments cell, so the
@@ -392,7 +392,7 @@ Public Class frmClassBookings
         Me.grdMembers.AutoGenerateColumns = False
 
         Dim objGeneral As New ElrotraGeneral
-        Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+        Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
         Dim strArch As String = "0"
         ' "1" asks AccountSearchByName to include closed accounts.
         If Me.chkIncludeClosed.Checked = True Then strArch = "1"
@@ -436,7 +436,7 @@ Public Class frmClassBookings
         Me.grdMembers.Columns(i).Width = Me.grdMembers.Width / 10 * 2
 
         Me.grdMembers.DataSource = objGeneral.GetData(strSQL).Tables(0)
-        connLCD.Dispose()
+        conn.Dispose()
     End Sub
 
     Private Sub btnRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
@@ -493,7 +493,7 @@ Public Class frmClassBookings
 
         'check now if that Contact has already been enrolled
         Dim objGeneral As New ElrotraGeneral
-        Dim connLCD As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
+        Dim conn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase
         Dim blnAlreadyEnrolled As Boolean = False
 
         Dim dbCom As SqlClient.SqlCommand
@@ -503,7 +503,7 @@ Public Class frmClassBookings
         ' not block enrolling the contact again.
         Dim strSQL As String = "SELECT Count(*) FROM tblEnrollment WHERE enlContactID = @ContactID AND enlClassID = " & intClsID.ToString & " AND enlStatus = 1; "
 
-        dbCom = New SqlClient.SqlCommand(strSQL, connLCD)
+        dbCom = New SqlClient.SqlCommand(strSQL, conn)
         dbCom.Parameters.AddWithValue("@ContactID", ContactID)
         dbRead = dbCom.ExecuteReader
         If dbRead.Read Then
@@ -542,7 +542,7 @@ Public Class frmClassBookings
             Dim lngValidSalesLineID As Integer = 0
             Dim lngGeckoArrangementID As Integer = 0
 
-            dbCom = New SqlClient.SqlCommand("Exec spAccountSaleGetValidForEnrollment @ContactID , " & objClass.TypeID, connLCD)
+            dbCom = New SqlClient.SqlCommand("Exec spAccountSaleGetValidForEnrollment @ContactID , " & objClass.TypeID, conn)
             dbCom.Parameters.AddWithValue("@ContactID", ContactID)
             dbCom.CommandType = CommandType.Text
             dbRead = dbCom.ExecuteReader
@@ -615,7 +615,7 @@ Public Class frmClassBookings
         Me.txtSurname.Text = ""
         Me.txtFirst.Focus()
 
-        connLCD.Dispose()
+        conn.Dispose()
         objGeneral.Dispose()
 
     End Sub

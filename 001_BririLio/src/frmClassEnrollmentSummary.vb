@@ -23,13 +23,13 @@ Public Class frmClassEnrollmentSummary
     ' the new ones.
     grdResults.Columns.Clear()
 
-    Dim pbjGeneral As ElrotraGeneral = New ElrotraGeneral
+    Dim pobjGeneral As ElrotraGeneral = New ElrotraGeneral
     Dim pscmSQL As SqlCommand
     Dim pconElrotraDB As SqlConnection
     Dim pdtrResults As SqlDataReader
 
     'connect to the database.
-    pconElrotraDB = pbjGeneral.ConnectToDatabase
+    pconElrotraDB = pobjGeneral.ConnectToDatabase
 
     'query the class enrollment summary.
     pscmSQL = New SqlCommand("ClassEnrollmentSummary", pconElrotraDB)
@@ -46,14 +46,14 @@ Public Class frmClassEnrollmentSummary
     psprDateFrom.DbType = DbType.Date
     psprDateFrom.Direction = ParameterDirection.Input
     psprDateFrom.ParameterName = "@FromDate"
-    psprDateFrom.Value = pbjGeneral.ConvertDateToSQLServerFormat(dtpEnrollFrom.Value, True, False)
+    psprDateFrom.Value = pobjGeneral.ConvertDateToSQLServerFormat(dtpEnrollFrom.Value, True, False)
     pscmSQL.Parameters.Add(psprDateFrom)
 
     Dim psprDateTo As SqlParameter = New SqlParameter
     psprDateTo.DbType = DbType.Date
     psprDateTo.Direction = ParameterDirection.Input
     psprDateTo.ParameterName = "@ToDate"
-    psprDateTo.Value = pbjGeneral.ConvertDateToSQLServerFormat(dtpEnrollTo.Value, True, False)
+    psprDateTo.Value = pobjGeneral.ConvertDateToSQLServerFormat(dtpEnrollTo.Value, True, False)
     pscmSQL.Parameters.Add(psprDateTo)
 
     pdtrResults = pscmSQL.ExecuteReader
@@ -62,7 +62,7 @@ Public Class frmClassEnrollmentSummary
     grdResults.AutoGenerateColumns = True
     ' Only the first table is shown, and with AutoGenerateColumns its columns come from whatever
     ' the stored procedure returns.
-    grdResults.DataSource = pbjGeneral.GetData(pdtrResults).Tables(0)
+    grdResults.DataSource = pobjGeneral.GetData(pdtrResults).Tables(0)
     pdtrResults.Close()
     pconElrotraDB.Close()
     Me.Cursor = Cursors.Default

@@ -69,22 +69,22 @@ Public Class frmClassMaintenance
     Private Sub btnClassTypeDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClassTypeDel.Click
 
         'Delete the selected CLass
-        Dim intClassID As Integer = 0
+        Dim intClassTypeID As Integer = 0
 
         ' No selection or a value that won't convert leaves an ID not above zero, so nothing is
         ' retired.
         Try
-            intClassID = lstClassTypes.SelectedValue
+            intClassTypeID = lstClassTypes.SelectedValue
         Catch ex As Exception
-            intClassID = -1
+            intClassTypeID = -1
         End Try
 
-        If intClassID > 0 Then
+        If intClassTypeID > 0 Then
 
             ' The class is loaded and flagged inactive before the prompt, but nothing is saved
             ' unless the user answers Yes. It is retired, not removed.
             Dim soldadexClassType As SoldadexClassType
-            soldadexClassType = New SoldadexClassType(intClassID)
+            soldadexClassType = New SoldadexClassType(intClassTypeID)
             With soldadexClassType
                 'Sets the class to be inactive
                 .Status = False
@@ -107,18 +107,18 @@ Public Class frmClassMaintenance
 
     Private Sub lstClassTypes_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstClassTypes.DoubleClick
 
-        Dim intClassID As Integer = 0
+        Dim intClassTypeID As Integer = 0
 
         Try
-            intClassID = lstClassTypes.SelectedValue
+            intClassTypeID = lstClassTypes.SelectedValue
         Catch ex As Exception
-            intClassID = -1
+            intClassTypeID = -1
         End Try
 
-        If intClassID > 0 Then
+        If intClassTypeID > 0 Then
 
             Dim soldadexClassType As SoldadexClassType
-            soldadexClassType = New SoldadexClassType(intClassID)
+            soldadexClassType = New SoldadexClassType(intClassTypeID)
 
             'Rename a Class
             Dim strClassName As String = InputBox("Enter the new name for this class:", "New Class Name", soldadexClassType.Name)
@@ -146,16 +146,16 @@ Public Class frmClassMaintenance
 
     Private Sub LoadClassTimes()
 
-        Dim intClassID As Integer = 0
+        Dim intClassTypeID As Integer = 0
 
         Try
-            intClassID = lstClassTypes.SelectedValue
+            intClassTypeID = lstClassTypes.SelectedValue
         Catch ex As Exception
-            intClassID = -1
+            intClassTypeID = -1
         End Try
 
         ' With no valid selection the grid keeps whatever it last showed.
-        If intClassID > 0 Then
+        If intClassTypeID > 0 Then
 
             ' The old binding is dropped before the columns are cleared so the new DataSource
             ' binds to the new columns.
@@ -175,7 +175,7 @@ Public Class frmClassMaintenance
             Dim intColumn As Integer
 
             'Stored Procedure call
-            Dim strStoredProc As String = "EXEC ClassTimesByType " & intClassID.ToString
+            Dim strStoredProc As String = "EXEC ClassTimesByType " & intClassTypeID.ToString
             intColumn = 0
             ' ctiID must stay the first column; btnClassTimeDel reads the session ID from
             ' Cells(0), and hiding the column keeps it in the row.
@@ -224,11 +224,11 @@ Public Class frmClassMaintenance
             frmTiming = New frmClassTime(intClassTypeID, strClassTypeName, 0)
             frmTiming.Location = Me.Location
 
-            Dim intResult As Windows.Forms.DialogResult
-            intResult = frmTiming.ShowDialog()
+            Dim dlgResult As Windows.Forms.DialogResult
+            dlgResult = frmTiming.ShowDialog()
 
             ' Times are reloaded only when the dialog reports OK.
-            If intResult = Windows.Forms.DialogResult.OK Then
+            If dlgResult = Windows.Forms.DialogResult.OK Then
                 LoadClassTimes()
             End If
 
@@ -241,13 +241,13 @@ Public Class frmClassMaintenance
 
     Private Sub btnClassTimeDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClassTimeDel.Click
 
-        Dim intClassID As Integer = 0
+        Dim intClassTimeID As Integer = 0
 
         Try
             ' With no current row this throws and the handler exits before asking anything.
-            intClassID = CType(grdClassTimes.CurrentRow.Cells(0).Value, Integer)
+            intClassTimeID = CType(grdClassTimes.CurrentRow.Cells(0).Value, Integer)
         Catch ex As Exception
-            intClassID = -1
+            intClassTimeID = -1
             Exit Sub
         End Try
 
@@ -256,7 +256,7 @@ Public Class frmClassMaintenance
         If intResponse = System.Windows.Forms.DialogResult.Yes Then
 
             Dim soldadexClassTiming As SoldadexClassTimes
-            soldadexClassTiming = New SoldadexClassTimes(intClassID)
+            soldadexClassTiming = New SoldadexClassTimes(intClassTimeID)
             ' The session is retired by setting it inactive; the row is kept.
             With soldadexClassTiming
                 'Sets the class time to be inactive

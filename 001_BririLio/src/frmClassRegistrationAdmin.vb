@@ -233,7 +233,7 @@ Public Class frmClassRegistrationAdmin
     End Sub
 
     Private Sub RegisterEnrollment()
-        Dim strCustAcctID As String = "" : Dim strUserID As String = ""
+        Dim strCustAcctID As String = "" : Dim strContactID As String = ""
         Dim strMbrCode As String = "" : Dim strMbrID As String = ""
         Dim intClassID As Integer = 0
         Dim intPosn As Integer
@@ -278,20 +278,20 @@ Public Class frmClassRegistrationAdmin
             Exit Sub
         End If
         strMbrCode = strCustAcctID.Substring(0, intPosn)
-        strUserID = strCustAcctID.Substring(intPosn + 1)
+        strContactID = strCustAcctID.Substring(intPosn + 1)
 
         Dim ag As New ElrotraGeneral
 
         'check if it is contact's birthday
-        Dim arcm As New SoldadexContactMaster(CInt(strUserID))
+        Dim objContact As New SoldadexContactMaster(CInt(strContactID))
         ' The birthday check compares month and day only, so the year of birth never matters. A 29
         ' February birthday matches only in leap years.
-        If Format(Now(), "MMM-dd") = Format(arcm.DOB, "MMM-dd") Then _
-            MessageBox.Show("Happy Birthday " & arcm.FirstName, "Birthday Alert", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        arcm = Nothing
+        If Format(Now(), "MMM-dd") = Format(objContact.DOB, "MMM-dd") Then _
+            MessageBox.Show("Happy Birthday " & objContact.FirstName, "Birthday Alert", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        objContact = Nothing
 
         'check if any flagged notes
-        ag.DisplayFlaggedNotes(CInt(strUserID))
+        ag.DisplayFlaggedNotes(CInt(strContactID))
 
         'check for account/enrolment having a valid sale available to be used; 
         Dim ast As New ElrotraStoredProcedures
@@ -300,7 +300,7 @@ Public Class frmClassRegistrationAdmin
         Dim strReasoning As String = ""
         ' A False return means the check itself failed, and ErrorsAll is shown. On True, blnValid
         ' and the sale IDs come back through ByRef arguments.
-        If ast.EnrollmentCheckValidSale(pintElrotraBusinessID, intClassID, CInt(strUserID), blnValid, intHdrID, intLineID, intGeckoArngID, strReasoning) Then
+        If ast.EnrollmentCheckValidSale(pintElrotraBusinessID, intClassID, CInt(strContactID), blnValid, intHdrID, intLineID, intGeckoArngID, strReasoning) Then
             If Not blnValid Then 'no valid sale!
                 ' A duplicate enrollment is reported in the status bar with no override. Any other
                 ' reason lets staff insert anyway, and the default button is No.
@@ -326,9 +326,9 @@ Public Class frmClassRegistrationAdmin
                 End If
 
                 'make the enrolment record...
-                Dim artEnrol As New SoldadexEnrollment
-                With artEnrol
-                    .ContactID = CInt(strUserID)
+                Dim objEnrollment As New SoldadexEnrollment
+                With objEnrollment
+                    .ContactID = CInt(strContactID)
                     .ClassID = intClassID
                     .SalesHeaderID = intHdrID
                     .SalesLineID = intLineID
@@ -337,11 +337,11 @@ Public Class frmClassRegistrationAdmin
                     .Status = True
                     .AttendanceID = 3
                 End With
-                If artEnrol.Save Then
+                If objEnrollment.Save Then
                     StatusBar1.Panels(0).Text = "Contact registered for class."
                     LoadEnrollments()
                 Else
-                    MessageBox.Show(artEnrol.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(objEnrollment.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Application.DoEvents()
             End If
@@ -431,9 +431,9 @@ Public Class frmClassRegistrationAdmin
         sqlCmd.Dispose()
 
         'check if it is contact's birthday
-        Dim arcm As New SoldadexContactMaster(CInt(strMbrID))
-        If Format(Now(), "MMM-dd") = Format(arcm.DOB, "MMM-dd") Then _
-            MessageBox.Show("Happy Birthday " & arcm.FirstName, "Birthday Alert", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Dim objContact As New SoldadexContactMaster(CInt(strMbrID))
+        If Format(Now(), "MMM-dd") = Format(objContact.DOB, "MMM-dd") Then _
+            MessageBox.Show("Happy Birthday " & objContact.FirstName, "Birthday Alert", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         'check if any flagged notes
         ag.DisplayFlaggedNotes(CInt(strMbrID))
@@ -441,8 +441,8 @@ Public Class frmClassRegistrationAdmin
         'check if it is contact's account
         If Not blnError Then
             'check the account status agains the arrears level of the classtype; 
-            Dim am As New SoldadexClassMaster(intClassID)
-            If Not ag.CheckAccountStatusForEnrollment(CInt(strMbrCode), am.TypeID) Then
+            Dim objClass As New SoldadexClassMaster(intClassID)
+            If Not ag.CheckAccountStatusForEnrollment(CInt(strMbrCode), objClass.TypeID) Then
                 MessageBox.Show("This Contact's Account Status reflects that this Contact cannot be enrolled in this Class." & Environment.NewLine & Environment.NewLine & "Please double-check the Account and alter the Status into a permissable one.", "Invalid Account Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -457,7 +457,7 @@ Public Class frmClassRegistrationAdmin
             Dim blnValid As Boolean = False
             Dim intHdrID As Integer = 0, intLineID As Integer = 0, intGeckoArngID As Integer = 0
 
-            sqlCmd = New SqlClient.SqlCommand("Exec spAccountSaleGetValidForEnrollment @ContactID , " & am.TypeID, sqlCon)
+            sqlCmd = New SqlClient.SqlCommand("Exec spAccountSaleGetValidForEnrollment @ContactID , " & objClass.TypeID, sqlCon)
             sqlCmd.CommandType = CommandType.Text
             sqlCmd.Parameters.AddWithValue("@ContactID", strMbrID)
             sdr = sqlCmd.ExecuteReader
@@ -492,8 +492,8 @@ Public Class frmClassRegistrationAdmin
                 blnValid = True
             End If
             If blnValid Then
-                Dim artEnrol As New SoldadexEnrollment
-                With artEnrol
+                Dim objEnrollment As New SoldadexEnrollment
+                With objEnrollment
                     .ContactID = CInt(strMbrID)
                     .ClassID = intClassID
                     .SalesHeaderID = intHdrID
@@ -503,11 +503,11 @@ Public Class frmClassRegistrationAdmin
                     .Status = True
                     .AttendanceID = 3
                 End With
-                If artEnrol.Save Then
+                If objEnrollment.Save Then
                     StatusBar1.Panels(0).Text = "Contact registered for class."
                     LoadEnrollments()
                 Else
-                    MessageBox.Show(artEnrol.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(objEnrollment.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Application.DoEvents()
             End If
@@ -766,11 +766,11 @@ Public Class frmClassRegistrationAdmin
             Exit Sub
         End If
 
-        Dim arMaster As New SoldadexClassMaster(intClassID)
-        arMaster.NonMembers = nudNonMembers.Value
-        If arMaster.Save Then
+        Dim objClass As New SoldadexClassMaster(intClassID)
+        objClass.NonMembers = nudNonMembers.Value
+        If objClass.Save Then
         Else
-            MessageBox.Show(arMaster.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(objClass.ErrorsAll, "Errors During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 
@@ -820,15 +820,15 @@ Public Class frmClassRegistrationAdmin
         If MessageBox.Show("Are you sure you wish to remove this enrollment?", "Please Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             ' Removal is a soft delete. Status is set False with the inactive user and time, and
             ' the row stays in the table.
-            Dim ac As New SoldadexEnrollment(intEnrolID)
-            ac.Status = False
-            ac.InactiveID = pusrCurrent.UserID
-            ac.InactiveTS = Now()
-            If ac.Save Then
+            Dim objEnrollment As New SoldadexEnrollment(intEnrolID)
+            objEnrollment.Status = False
+            objEnrollment.InactiveID = pusrCurrent.UserID
+            objEnrollment.InactiveTS = Now()
+            If objEnrollment.Save Then
                 StatusBar1.Panels(0).Text = "Member Enrolment Removed."
                 LoadEnrollments()
             Else
-                MessageBox.Show(ac.ErrorsAll, "Error(s) occurred during update", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(objEnrollment.ErrorsAll, "Error(s) occurred during update", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
     End Sub

@@ -42,7 +42,7 @@ Public Class frmClassRegistrationMember
         pgbRefresh.Value = 0
         ' The bar holds four ticks for each countdown step: 60 * 4 = 240, with one tick every 250
         ' ms.
-        pgbRefresh.Maximum = CInt(cintMaxCountDown * 4)
+        pgbRefresh.Maximum = cintMaxCountDown * 4
         Timer1.Interval = 250
 
     End Sub
@@ -246,7 +246,7 @@ Public Class frmClassRegistrationMember
         Dim lngSaleHeaderID As Integer
         Dim lngSaleLineID As Integer
         Dim lngClassID As Integer = 0
-        Dim lngGeckoPaymentID As Integer
+        Dim lngGeckoArrangementID As Integer
         Dim strSQL As String
         Dim strMessage As String
         Dim soldadexM As SoldadexContactMaster
@@ -284,7 +284,7 @@ Public Class frmClassRegistrationMember
         strMessage = ""
 
 
-        If Not soldadexSP.EnrollmentCheckValidSale(pintElrotraBusinessID, lngClassID, ContactID, SaleIsValid, lngSaleHeaderID, lngSaleLineID, lngGeckoPaymentID, strMessage) Then
+        If Not soldadexSP.EnrollmentCheckValidSale(pintElrotraBusinessID, lngClassID, ContactID, SaleIsValid, lngSaleHeaderID, lngSaleLineID, lngGeckoArrangementID, strMessage) Then
             MessageBox.Show(soldadexSP.ErrorsAll, "Cannot Insert Enrollment", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             If Not SaleIsValid Then
@@ -307,12 +307,12 @@ Public Class frmClassRegistrationMember
                 'the latest sale has been recorded - check for the enrollment
                 'before inserting a new record
 
-                If lngGeckoPaymentID > 0 Then
+                If lngGeckoArrangementID > 0 Then
                     'A Gecko Payment exists in the system - maybe it hasn't been taken yet
                     'update the payment just in case
                     Dim objGecko As New clsGeckoFunctions
                     ' A failed sync only shows the errors. The enrollment is still saved below.
-                    If Not objGecko.SyncGeckoPayments(pintElrotraBusinessID, pintGeckoBusinessID, soldadexM.AccountID, lngGeckoPaymentID, True) Then
+                    If Not objGecko.SyncGeckoPayments(pintElrotraBusinessID, pintGeckoBusinessID, soldadexM.AccountID, lngGeckoArrangementID, True) Then
                         'can't sync payments with gecko
                         MessageBox.Show(objGecko.ErrorsAll, "Error(s) Syncing With The Gecko Direct Debit System", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         'this is not the end
