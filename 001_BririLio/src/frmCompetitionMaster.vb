@@ -557,22 +557,21 @@ Public Class frmCompetitionMaster
 
         If blnUpdate = True Then
             ' event fired on an update field 
-            Dim CompID As Integer = 0
+            Dim CompetitorID As Integer = 0
             Dim strName As String = ""
 
             ' get the ID of the competitor
             Try
-                ' Here CompID holds the competitor row ID (cptID), not the competition ID.
-                CompID = CInt(grdCompetitors.CurrentRow.Cells("cptID").Value)
+                CompetitorID = CInt(grdCompetitors.CurrentRow.Cells("cptID").Value)
                 strName = CStr(grdCompetitors.CurrentRow.Cells("ContactName").Value)
             Catch ex As Exception
-                CompID = -1
+                CompetitorID = -1
             End Try
 
-            If CompID > 0 Then
+            If CompetitorID > 0 Then
                 ' we have a valid competitor ID, so we try and update
                 strSQL = "UPDATE tblCompetitors SET " & strField & " = " & _
-                         ReferenceID.ToString & "WHERE cptID = " & CompID.ToString & ";"
+                         ReferenceID.ToString & "WHERE cptID = " & CompetitorID.ToString & ";"
 
                 If Gen.ExecCommand(strSQL) Then
                     ' competition record updated
@@ -592,10 +591,10 @@ Public Class frmCompetitionMaster
 
         ' auto activates the combobox in this cell
         If e.ColumnIndex = 2 Or e.ColumnIndex = 3 Then
-            Dim cbo As DataGridView = CType(sender, DataGridView)
+            Dim dgvSender As DataGridView = CType(sender, DataGridView)
             ' Only a combo edit type gets the key press. F4 opens the drop-down, so a single click
             ' both enters the cell and shows the list.
-            If cbo.Item(e.ColumnIndex, e.RowIndex).EditType.ToString = _
+            If dgvSender.Item(e.ColumnIndex, e.RowIndex).EditType.ToString = _
                 "System.Windows.Forms.DataGridViewComboBoxEditingControl" Then
                 SendKeys.Send("{F4}")
             End If
@@ -609,20 +608,20 @@ Public Class frmCompetitionMaster
 
         If e.ColumnIndex = 4 AndAlso e.RowIndex >= 0 Then
 
-            Dim CompID As Integer = 0
+            Dim CompetitorID As Integer = 0
             Dim strName As String = ""
             Dim Gen As ElrotraGeneral
             Dim strSQL As String
 
             ' get the ID of the competitor
             Try
-                CompID = CInt(grdCompetitors.CurrentRow.Cells("cptID").Value)
+                CompetitorID = CInt(grdCompetitors.CurrentRow.Cells("cptID").Value)
                 strName = CStr(grdCompetitors.CurrentRow.Cells("ContactName").Value)
             Catch ex As Exception
-                CompID = -1
+                CompetitorID = -1
             End Try
 
-            If CompID > 0 Then
+            If CompetitorID > 0 Then
 
                 If MessageBox.Show("Are you sure you wish to remove this competition record?", _
                                    "Confirm Delete", _
@@ -637,7 +636,7 @@ Public Class frmCompetitionMaster
                             "cptStatus = 0 , " & _
                             "cptInactiveTS = SysDateTime(),  " & _
                             "cptInactiveID = " & pusrCurrent.UserID.ToString & " " & _
-                            "WHERE cptID = " & CompID.ToString & ";"
+                            "WHERE cptID = " & CompetitorID.ToString & ";"
 
                     If Gen.ExecCommand(strSQL) Then
                         ' competition record deleted - update status and remove row from grid

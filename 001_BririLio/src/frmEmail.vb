@@ -66,22 +66,22 @@ Public Class frmEmail
         cGen.Dispose()
     End Sub
 
-    Private Sub btnSendBasic(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SendBasic(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Cursor = Cursors.WaitCursor
-        Dim objSMTP As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage()
-        objSMTP.From = New MailAddress("info@sender.example", "Sample Sender")
-        objSMTP.To.Add("support@recipient.example")
-        objSMTP.Subject = txtSubject.Text
-        objSMTP.Body = txtBody.Text
-        objSMTP.IsBodyHtml = True
+        Dim objMessage As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage()
+        objMessage.From = New MailAddress("info@sender.example", "Sample Sender")
+        objMessage.To.Add("support@recipient.example")
+        objMessage.Subject = txtSubject.Text
+        objMessage.Body = txtBody.Text
+        objMessage.IsBodyHtml = True
 
         'Create our Mail server. Here we simply define the servers name.
         'We can optionally define a username/password if the server requires
         'it, though we do not do it in this example.
 
         Dim client As New SmtpClient("mail.tpg.com.au")
-        client.Send(objSMTP)
-        objSMTP.Dispose()
+        client.Send(objMessage)
+        objMessage.Dispose()
         client = Nothing
         Me.Cursor = Cursors.Default
     End Sub
@@ -163,7 +163,7 @@ Public Class frmEmail
         'log email into corrspondence address here
         corCurrent = New SoldadexCorrespondence
         With corCurrent
-            .TypeID = 0
+            .TypeID = ElrotraGeneral.CorrespondenceType.Email
             .DateOfCorrespondence = Now
             .Subject = txtSubject.Text
             .Details = txtBody.Text
@@ -193,7 +193,7 @@ Public Class frmEmail
         For Each lngContactID As Integer In mintSendToContactIDs
             Dim ctcCurrent As New SoldadexContactMaster(lngContactID)
             ' CBool of CheckState gives Checked (1) as True and Unchecked (0) as False.
-            Dim detAddresses() As SoldadexContactDetail = ctcCurrent.EmailAddressGet(3, CBool(chkAllContacts.CheckState))
+            Dim detAddresses() As SoldadexContactDetail = ctcCurrent.EmailAddressGet(SoldadexContactMaster.enumCtmCodes.Email, CBool(chkAllContacts.CheckState))
             ' Reset for each contact, so an abort stops only the run it was raised in.
             blnAbortSend = False
             If Not IsNothing(detAddresses) Then

@@ -12,10 +12,10 @@ Public Class frmGradingAdd
         intContactID = ContactID
         InitialiseForm()
     End Sub
-    Public Sub New(ByVal ContactID As Integer, ByVal ContactDetailID As Integer)
+    Public Sub New(ByVal ContactID As Integer, ByVal ContactGradingID As Integer)
         ' This call is required by the designer.
         InitializeComponent()
-        intCgrID = ContactDetailID
+        intCgrID = ContactGradingID
         intContactID = ContactID
         InitialiseForm()
     End Sub

@@ -50,8 +50,8 @@ Public Class frmGradingMaster
         ' Any failure reading the selection leaves the ID at 0, and then nothing happens.
         Try
             intStyleID = lstStyles.SelectedValue
-            Dim dvrrowv As DataRowView = lstStyles.Items(lstStyles.SelectedIndex)
-            strStyleName = dvrrowv("gluValue")
+            Dim drvStyle As DataRowView = lstStyles.Items(lstStyles.SelectedIndex)
+            strStyleName = drvStyle("gluValue")
         Catch ex As Exception
 
         End Try
@@ -93,8 +93,8 @@ Public Class frmGradingMaster
 
         Try
             intStyleID = lstStyles.SelectedValue
-            Dim dvrrowv As DataRowView = lstStyles.Items(lstStyles.SelectedIndex)
-            strStyleName = dvrrowv("gluValue")
+            Dim drvStyle As DataRowView = lstStyles.Items(lstStyles.SelectedIndex)
+            strStyleName = drvStyle("gluValue")
         Catch ex As Exception
 
         End Try
@@ -202,8 +202,8 @@ Public Class frmGradingMaster
 
         If intStyleID > 0 Then
             With New ElrotraGeneral
-                Dim strarn As DataTable = Nothing
-                If .GetDataTable("EXEC GradingMasterListByStyle " & pintElrotraBusinessID.ToString & " , " & intStyleID.ToString, strarn) Then
+                Dim dtGradings As DataTable = Nothing
+                If .GetDataTable("EXEC GradingMasterListByStyle " & pintElrotraBusinessID.ToString & " , " & intStyleID.ToString, dtGradings) Then
                     ' Unbind before clearing, so the rebuild starts empty. With
                     ' AutoGenerateColumns off, only these four columns exist.
                     grdGradings.DataSource = Nothing
@@ -228,7 +228,7 @@ Public Class frmGradingMaster
                     grdGradings.Columns(intG).DataPropertyName = "grdSort"
                     grdGradings.Columns(intG).Visible = False
 
-                    grdGradings.DataSource = strarn
+                    grdGradings.DataSource = dtGradings
                 Else
                     MessageBox.Show(.ErrorsAll, "Error(s) Getting Style Grading List", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -283,9 +283,9 @@ Public Class frmGradingMaster
 
         Dim strSQL As String = ""
         ' A new grade is placed after the current ones. It gets one more than the highest grdSort shown.
-        Dim intRowCount As Integer = 1
+        Dim intNextSort As Integer = 1
         For Each dgvRow As DataGridViewRow In grdGradings.Rows
-            If Not IsDBNull(dgvRow.Cells("grdSort").Value) AndAlso CInt(dgvRow.Cells("grdSort").Value) >= intRowCount Then intRowCount = CInt(dgvRow.Cells("grdSort").Value) + 1
+            If Not IsDBNull(dgvRow.Cells("grdSort").Value) AndAlso CInt(dgvRow.Cells("grdSort").Value) >= intNextSort Then intNextSort = CInt(dgvRow.Cells("grdSort").Value) + 1
         Next
 
         With New ElrotraGeneral
@@ -313,7 +313,7 @@ Public Class frmGradingMaster
                     New SqlClient.SqlParameter With {.ParameterName = "@grdStyleID", .Value = intStyleID}, _
                     New SqlClient.SqlParameter With {.ParameterName = "@grdBusinessID", .Value = pintElrotraBusinessID}, _
                     New SqlClient.SqlParameter With {.ParameterName = "@grdName", .Value = txtGradeDesc.Text}, _
-                    New SqlClient.SqlParameter With {.ParameterName = "@grdSort", .Value = intRowCount}, _
+                    New SqlClient.SqlParameter With {.ParameterName = "@grdSort", .Value = intNextSort}, _
                     New SqlClient.SqlParameter With {.ParameterName = "@grdCreateID", .Value = pusrCurrent.UserID}, _
                     New SqlClient.SqlParameter With {.ParameterName = "@grdEnrollmentsReq", .Value = dblReqClasses})
             Else
@@ -452,7 +452,7 @@ Public Class frmGradingMaster
         With New ElrotraGeneral
             Dim sqlCon As SqlClient.SqlConnection = .ConnectToDatabase
             If sqlCon.State = ConnectionState.Open Then
-                For zz = 0 To grdGradings.Rows.Count - 1
+                For intRow = 0 To grdGradings.Rows.Count - 1
                     'Get The Grade ID & UPDATE it!
                     Dim intGradeId As Integer = 0
                     Dim intStyleId As Integer = 0
@@ -469,9 +469,9 @@ Public Class frmGradingMaster
                     sc.CommandType = CommandType.Text
                     sc.Connection = sqlCon
                     sc.CommandText = strSQL
-                    sc.Parameters.AddWithValue("@grdSort", grdGradings.Rows(zz).Cells("grdSort").Value)
+                    sc.Parameters.AddWithValue("@grdSort", grdGradings.Rows(intRow).Cells("grdSort").Value)
                     sc.Parameters.AddWithValue("@grdBusinessID", pintElrotraBusinessID)
-                    sc.Parameters.AddWithValue("@grdID", grdGradings.Rows(zz).Cells("grdID").Value)
+                    sc.Parameters.AddWithValue("@grdID", grdGradings.Rows(intRow).Cells("grdID").Value)
                     Try
                         sc.ExecuteNonQuery()
                     Catch ex As Exception

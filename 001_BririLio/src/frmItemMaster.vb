@@ -31,9 +31,9 @@ Public Class frmItemMaster
 
     Private Sub LoadSalesItems()
         Dim clsGeneral As ElrotraGeneral
-        Dim cnnADODB As SqlClient.SqlConnection
+        Dim cnn As SqlClient.SqlConnection
         Dim strSQL As String
-        Dim intItem As Integer
+        Dim intCol As Integer
 
         Me.grdItems.DataSource = Nothing
         Me.grdItems.Columns.Clear()
@@ -43,7 +43,7 @@ Public Class frmItemMaster
 
         'connect to the database
         clsGeneral = New ElrotraGeneral
-        cnnADODB = clsGeneral.ConnectToDatabase()
+        cnn = clsGeneral.ConnectToDatabase()
 
         'get the data
         strSQL = "Select itmID, itmName, gluValue As ItemType, itmPriceBase, itmPriceTax, itmPriceBase + itmPriceTax As PriceTotal, itmStatus " & _
@@ -60,38 +60,38 @@ Public Class frmItemMaster
         '    BUILD GRID COLUMNS 
         '************************
 
-        intItem = 0
+        intCol = 0
         ' itmID must stay the first column, because SaveItem, btnDelete_Click and LoadSalesItem
         ' read the ID from Cells(0).
-        intItem = Me.grdItems.Columns.Add("itmID", "itmID")
-        Me.grdItems.Columns(intItem).DataPropertyName = "itmID"
-        Me.grdItems.Columns(intItem).Visible = False
+        intCol = Me.grdItems.Columns.Add("itmID", "itmID")
+        Me.grdItems.Columns(intCol).DataPropertyName = "itmID"
+        Me.grdItems.Columns(intCol).Visible = False
 
-        intItem = Me.grdItems.Columns.Add("ItemType", "Item Type")
-        Me.grdItems.Columns(intItem).DataPropertyName = "ItemType"
-        Me.grdItems.Columns(intItem).Width = 100
+        intCol = Me.grdItems.Columns.Add("ItemType", "Item Type")
+        Me.grdItems.Columns(intCol).DataPropertyName = "ItemType"
+        Me.grdItems.Columns(intCol).Width = 100
 
-        intItem = Me.grdItems.Columns.Add("itmName", "Sales Item Name")
-        Me.grdItems.Columns(intItem).DataPropertyName = "itmName"
-        Me.grdItems.Columns(intItem).Width = 200
+        intCol = Me.grdItems.Columns.Add("itmName", "Sales Item Name")
+        Me.grdItems.Columns(intCol).DataPropertyName = "itmName"
+        Me.grdItems.Columns(intCol).Width = 200
 
-        intItem = Me.grdItems.Columns.Add("itmPriceBase", "Base Price")
-        Me.grdItems.Columns(intItem).DataPropertyName = "itmPriceBase"
-        Me.grdItems.Columns(intItem).Width = 70
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Format = "$0.00"
+        intCol = Me.grdItems.Columns.Add("itmPriceBase", "Base Price")
+        Me.grdItems.Columns(intCol).DataPropertyName = "itmPriceBase"
+        Me.grdItems.Columns(intCol).Width = 70
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Format = "$0.00"
 
-        intItem = Me.grdItems.Columns.Add("itmPriceTax", "Tax Price")
-        Me.grdItems.Columns(intItem).DataPropertyName = "itmPriceTax"
-        Me.grdItems.Columns(intItem).Width = 70
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Format = "$0.00"
+        intCol = Me.grdItems.Columns.Add("itmPriceTax", "Tax Price")
+        Me.grdItems.Columns(intCol).DataPropertyName = "itmPriceTax"
+        Me.grdItems.Columns(intCol).Width = 70
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Format = "$0.00"
 
-        intItem = Me.grdItems.Columns.Add("PriceTotal", "Total Price")
-        Me.grdItems.Columns(intItem).DataPropertyName = "PriceTotal"
-        Me.grdItems.Columns(intItem).Width = 70
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Me.grdItems.Columns(intItem).DefaultCellStyle.Format = "$0.00"
+        intCol = Me.grdItems.Columns.Add("PriceTotal", "Total Price")
+        Me.grdItems.Columns(intCol).DataPropertyName = "PriceTotal"
+        Me.grdItems.Columns(intCol).Width = 70
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        Me.grdItems.Columns(intCol).DefaultCellStyle.Format = "$0.00"
 
 
         '*******************
@@ -101,7 +101,7 @@ Public Class frmItemMaster
         Me.grdItems.DataSource = clsGeneral.GetData(strSQL).Tables(0)
 
         'clean up
-        If cnnADODB IsNot Nothing Then cnnADODB.Dispose()
+        If cnn IsNot Nothing Then cnn.Dispose()
         Call clsGeneral.Dispose()
         Me.grdItems.CurrentCell = Nothing
     End Sub
@@ -191,7 +191,7 @@ Public Class frmItemMaster
             ' chkAuto and chkGecko are enabled only for type 0 with time validity, so in any other
             ' state they save as off whatever their ticks show.
             If Me.chkAuto.Enabled Then
-                .AutoGenerates = CBool(Me.chkAuto.Checked)
+                .AutoGenerates = Me.chkAuto.Checked
             Else
                 .AutoGenerates = False
             End If
@@ -203,10 +203,10 @@ Public Class frmItemMaster
             Else
                 .GeckoArngTypeID = 0
             End If
-            .Expires = CBool(Me.chkExpiry.Checked)
+            .Expires = Me.chkExpiry.Checked
             .ExpiresIn = CInt(Me.nudExpiry.Value)
             If Not IsNothing(Me.cboExpiry.SelectedItem) Then .ExpirePeriodID = CInt(Me.cboExpiry.SelectedValue)
-            .PermitClasses = CBool(Me.chkPermitFor.Checked)
+            .PermitClasses = Me.chkPermitFor.Checked
             .PermitValue = CInt(Me.nudPermitFor.Value)
             If Not IsNothing(Me.cboPermitFor.SelectedItem) Then .PermitPeriodID = CInt(Me.cboPermitFor.SelectedValue)
 
@@ -376,16 +376,16 @@ Public Class frmItemMaster
     ''' 9.0909…, which SaveItem rounds to 90.91 and 9.09.
     ''' </summary>
     Private Sub CalcPriceFromTotal()
-        Dim decBase As Decimal = 0
+        Dim decTax As Decimal = 0
 
         Try
-            decBase = Me.nudTotal.Value / 11
+            decTax = Me.nudTotal.Value / 11
         Catch ex As Exception
-            decBase = 0
+            decTax = 0
         End Try
 
-        Me.nudPrice.Value = decBase * 10
-        Me.nudTax.Value = decBase
+        Me.nudPrice.Value = decTax * 10
+        Me.nudTax.Value = decTax
     End Sub
 
     ''' <summary>

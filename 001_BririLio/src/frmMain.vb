@@ -629,13 +629,13 @@ Public Class frmMain
         Dim objGeneral As New ElrotraGeneral
 
         'View t6he latest release notes
-        Dim PVersion() As String = objGeneral.GeneralLookupItemGet(0, "ReleaseNotes", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
+        Dim strReleaseNotes() As String = objGeneral.GeneralLookupItemGet(0, "ReleaseNotes", True, SortOrder.Ascending, ElrotraGeneral.GeneralLookupSort.ByValue)
 
         Try
             ' Release notes open only when exactly one ReleaseNotes lookup value exists. Zero or
             ' several values show nothing.
-            If PVersion.Length = 1 Then
-                Dim frm As New frmHelp(True, PVersion(0))
+            If strReleaseNotes.Length = 1 Then
+                Dim frm As New frmHelp(True, strReleaseNotes(0))
                 frm.Icon = Me.Icon
                 frm.Show()
 

@@ -162,7 +162,7 @@ Public Class frmMainMenu
             sw.WriteLine("</AccountName>")
             sw.Write("   <SaleDate>")
             ' "Short Date" follows the current culture's date format.
-            sw.Write(Format(salesHeader.SaleDate, "Short Date").ToString)
+            sw.Write(Format(salesHeader.SaleDate, "Short Date"))
             sw.WriteLine("</SaleDate>")
             sw.Write("   <Description>")
             ' Business name, account name, Description and Notes pass through CharacterCheckForXML;

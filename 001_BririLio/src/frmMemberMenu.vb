@@ -193,10 +193,10 @@ Public Class frmMemberMenu
             MessageBox.Show("Please select an Account from the list.", _
                             "No Account Selected", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Else
-            Dim frmProduct As New frmAccountMaster(intAccId)
-            frmProduct.MdiParent = Me.MdiParent
-            frmProduct.Location = Me.Location
-            frmProduct.Show()
+            Dim frmAccountDetail As New frmAccountMaster(intAccId)
+            frmAccountDetail.MdiParent = Me.MdiParent
+            frmAccountDetail.Location = Me.Location
+            frmAccountDetail.Show()
         End If
         Me.Cursor = Cursors.Default
     End Sub
@@ -259,7 +259,7 @@ Public Class frmMemberMenu
                 ' The report start is one second past the stored cutoff. It is kept in Tag for
                 ' tmrDlWorker_Tick. When the cutoff is not a date, Tag keeps whatever it held
                 ' before.
-                Me.Tag = Format(DateAdd(DateInterval.Second, 1, sdSinceDate), "dd-MMMM-yyyy HH:mm:ss").ToString
+                Me.Tag = Format(DateAdd(DateInterval.Second, 1, sdSinceDate), "dd-MMMM-yyyy HH:mm:ss")
 
             Else
                 ' With no stored cutoff, registrations from the past year are imported.
@@ -267,8 +267,8 @@ Public Class frmMemberMenu
             End If
 
             ' The file must exist at strWebPage, since FileMode.Open does not create it.
-            Dim StrFile As New System.IO.FileStream(Me.strWebPage, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
-            Dim sr As New System.IO.StreamReader(StrFile)
+            Dim fsWebFile As New System.IO.FileStream(Me.strWebPage, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
+            Dim sr As New System.IO.StreamReader(fsWebFile)
             Dim strBuffer As String, intRecords As Integer = 1
             Try
             Do While sr.Peek <> -1
@@ -345,7 +345,7 @@ Public Class frmMemberMenu
                         Case "email"
                             If strArbValue.Length > 0 Then
                                 tempEMail = New SoldadexContactDetail
-                                tempEMail.TypeID = 3 'eMail
+                                tempEMail.TypeID = SoldadexContactMaster.enumCtmCodes.Email 'eMail
                                 tempEMail.Value = strArbValue
                                 ' CreateTS takes whatever dtDataDateTime holds at this point, so
                                 ' the date field must come earlier in the line than the contact
@@ -372,7 +372,7 @@ Public Class frmMemberMenu
                         Case "mobile_phone"
                             If strArbValue.Length > 0 Then
                                 tempCell = New SoldadexContactDetail
-                                tempCell.TypeID = 0 'mobile #
+                                tempCell.TypeID = SoldadexContactMaster.enumCtmCodes.MobilePhone 'mobile #
                                 tempCell.Value = strArbValue
                                 tempCell.CreateTS = dtDataDateTime
                                 tempCell.CreateID = 2 'Admin ID

@@ -98,15 +98,15 @@ Public Class frmPaymentImport
         End If
 
         Dim ThisStored As New ElrotraStoredProcedures
-        Dim strNextine As String
+        Dim strNextLine As String
         Dim objFileRead As System.IO.StreamReader
         objFileRead = New System.IO.StreamReader(txtInputFile.Text)
 
         While objFileRead.Peek <> -1
 
-            strNextine = objFileRead.ReadLine
+            strNextLine = objFileRead.ReadLine
 
-            Dim strItems() As String = strNextine.Split(vbTab)
+            Dim strItems() As String = strNextLine.Split(vbTab)
 
             ' Only lines whose first tab field is numeric become payments, so header, total and
             ' blank lines are skipped. A numeric line needs at least 11 tab fields, or the index
@@ -255,10 +255,10 @@ Public Class frmPaymentImport
         mdrDialogue = ThisForm.ShowDialog()
         If mdrDialogue = Windows.Forms.DialogResult.OK Then
 
-            Dim ThisAccountMaster As New SoldadexContactMaster(ThisForm.ContactID)
+            Dim ThisContact As New SoldadexContactMaster(ThisForm.ContactID)
             Dim ThisPayment As New zSoldadexLoadPayment(intLoadPaymentID)
             ' The account of the chosen contact replaces the account ID read from the file.
-            ThisPayment.AccountID = ThisAccountMaster.AccountID
+            ThisPayment.AccountID = ThisContact.AccountID
 
             'Find Account ID
             Dim ThisStored As New ElrotraStoredProcedures

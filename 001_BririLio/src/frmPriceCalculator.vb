@@ -43,17 +43,17 @@ Public Class frmPriceCalculator
 
     'calculate the price using the total and tax rate
     Private Sub CalcPriceFromTotal()
-        Dim newtotal As Decimal = 0
+        Dim decTax As Decimal = 0
 
         Try
-            newtotal = nudNewTotal.Value / 11
+            decTax = nudNewTotal.Value / 11
         Catch ex As Exception
-            newtotal = 0
+            decTax = 0
         End Try
 
         ' Total splits into eleven parts, ten base and one tax, so 110 gives base 100 and tax 10.
-        nudNewPrice.Value = newtotal * 10
-        nudNewTax.Value = newtotal
+        nudNewPrice.Value = decTax * 10
+        nudNewTax.Value = decTax
     End Sub
 
     Private Sub nudNewTotal_ValueChanged(sender As Object, e As System.EventArgs) Handles nudNewTotal.ValueChanged

@@ -62,13 +62,13 @@ Public Class frmRpt0003_PaymentBatch
             ds.ReadXml(strXMLfileName)
             rpt.SetDataSource(ds)
 
-            Dim ai As New ElrotraStoredProcedures
+            Dim objStoredProcs As New ElrotraStoredProcedures
             ' This is the title used if BusinessGetName leaves the value unchanged.
             Dim lReportTitle As String = "Elrotra"
-            If ai.BusinessGetName(pintElrotraBusinessID, lReportTitle, True) = False Then
-                MessageBox.Show(ai.ErrorsAll, "Error(s) Getting Business Name", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If objStoredProcs.BusinessGetName(pintElrotraBusinessID, lReportTitle, True) = False Then
+                MessageBox.Show(objStoredProcs.ErrorsAll, "Error(s) Getting Business Name", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
-            ai = Nothing
+            objStoredProcs = Nothing
             rpt.SummaryInfo.ReportTitle = lReportTitle
 
             rpt.SummaryInfo.ReportComments = "Payments By Batch, Method"

@@ -164,7 +164,7 @@ Public Class frmRpt0013_AccountSource
             ' so every stacked series keeps a point for each month.
             chtColSource1.DataManipulator.Filter(CompareMethod.EqualTo, 0, sType)
             sType.ChartType = DataVisualization.Charting.SeriesChartType.StackedColumn
-            Dim sCustomerProperty As New DataVisualization.Charting.DataPointCustomProperties
+            Dim sCustomProperties As New DataVisualization.Charting.DataPointCustomProperties
         Next
 
 

@@ -85,15 +85,15 @@ SkipBasicSettings:
     End Sub
 
     Private Sub btnPublicBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPublicBrowse.Click
-        Dim strFileName As New OpenFileDialog
+        Dim ofDialog As New OpenFileDialog
         ' Cancelling the dialog clears txtBusinessDef rather than keeping the previous text.
-        strFileName.FileName = txtBusinessDef.Text
-        strFileName.Filter = "Picture Files (*.bmp;*.ico;*.jpg;*.gif)|*.bmp;*.ico;*.jpg;*.gif|All Files (*.*)|*.*"
+        ofDialog.FileName = txtBusinessDef.Text
+        ofDialog.Filter = "Picture Files (*.bmp;*.ico;*.jpg;*.gif)|*.bmp;*.ico;*.jpg;*.gif|All Files (*.*)|*.*"
 
-        If strFileName.ShowDialog = DialogResult.Cancel Then
+        If ofDialog.ShowDialog = DialogResult.Cancel Then
             txtBusinessDef.Text = ""
         Else
-            txtBusinessDef.Text = strFileName.FileName
+            txtBusinessDef.Text = ofDialog.FileName
         End If
 
     End Sub

@@ -93,19 +93,19 @@ Public Class frmToolsMenu
     End Sub
 
     Private Function ConnectToOnlineDB() As SqlConnection
-        Dim dbError As String = ""
+        Dim strConnection As String = ""
         Dim cnn As New SqlConnection
         Dim DataSource As String = My.Settings.OnlineDatabaseServer
         Dim Database As String = "martial_arts"
         Dim UserID As String = "YOUR_DB_USER"
         Dim Password As String = "YOUR_DB_PASSWORD"
-        dbError = "Data Source = " & DataSource & _
+        strConnection = "Data Source = " & DataSource & _
         ";User Id=" & UserID & _
         ";Password=" & Password & _
         ";Database = " & Database
         ' A 10 second timeout makes an unreachable server fail quickly.
-        dbError += ";Connection Timeout=10"
-        cnn.ConnectionString = dbError
+        strConnection += ";Connection Timeout=10"
+        cnn.ConnectionString = strConnection
         Try
             cnn.Open()
         Catch ex As Exception

@@ -37,30 +37,30 @@ Public Class frmTriggerMaster
         Dim SQLConn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase()
 
         Dim dt As DataTable
-        Dim intColumnCount As Integer
+        Dim intCol As Integer
         Dim strSQL As String
 
         strSQL = "Exec spTriggersGet " & pintElrotraBusinessID.ToString
 
-        intColumnCount = 0
+        intCol = 0
         'Build specific columns
-        intColumnCount = grdTriggers.Columns.Add("trgID", "trgID")
+        intCol = grdTriggers.Columns.Add("trgID", "trgID")
         ' LoadSparks reads this hidden column by the name "trgID", so renaming it stops the sparks
         ' grid from loading.
-        grdTriggers.Columns(intColumnCount).DataPropertyName = "trgID"
-        grdTriggers.Columns(intColumnCount).Visible = False
+        grdTriggers.Columns(intCol).DataPropertyName = "trgID"
+        grdTriggers.Columns(intCol).Visible = False
 
-        intColumnCount = grdTriggers.Columns.Add("trgName", "Trigger Name")
-        grdTriggers.Columns(intColumnCount).DataPropertyName = "trgName"
-        grdTriggers.Columns(intColumnCount).Width = 150
+        intCol = grdTriggers.Columns.Add("trgName", "Trigger Name")
+        grdTriggers.Columns(intCol).DataPropertyName = "trgName"
+        grdTriggers.Columns(intCol).Width = 150
 
-        intColumnCount = grdTriggers.Columns.Add("EffectType", "Type Of Effect")
-        grdTriggers.Columns(intColumnCount).DataPropertyName = "EffectType"
-        grdTriggers.Columns(intColumnCount).Width = 150
+        intCol = grdTriggers.Columns.Add("EffectType", "Type Of Effect")
+        grdTriggers.Columns(intCol).DataPropertyName = "EffectType"
+        grdTriggers.Columns(intCol).Width = 150
 
-        intColumnCount = grdTriggers.Columns.Add("NewVale", "Resulting Value")
-        grdTriggers.Columns(intColumnCount).DataPropertyName = "NewValue"
-        grdTriggers.Columns(intColumnCount).Width = 150
+        intCol = grdTriggers.Columns.Add("NewVale", "Resulting Value")
+        grdTriggers.Columns(intCol).DataPropertyName = "NewValue"
+        grdTriggers.Columns(intCol).Width = 150
 
         ' Only the first result set of the procedure is used.
         dt = objGeneral.GetData(strSQL).Tables(0)
@@ -81,20 +81,20 @@ Public Class frmTriggerMaster
 
     Private Sub LoadSparks()
         'Clear grid
-        Dim lngSparkID As Integer
+        Dim intTriggerID As Integer
 
         Try
             ' When no row is current, reading the cell throws and the sub exits. The sparks grid
             ' then keeps whatever it showed before.
-            lngSparkID = grdTriggers.CurrentRow.Cells("trgID").Value
-            intSelectedTrigger = lngSparkID
+            intTriggerID = grdTriggers.CurrentRow.Cells("trgID").Value
+            intSelectedTrigger = intTriggerID
         Catch ex As Exception
-            lngSparkID = -1
+            intTriggerID = -1
             Exit Sub
         End Try
 
         ' An ID of zero or less skips the reload, so earlier sparks stay visible.
-        If lngSparkID > 0 Then
+        If intTriggerID > 0 Then
             ' Save edits the selected trigger, so its values are shown in the fields.
             txtTriggerName.Text = grdTriggers.CurrentRow.Cells("trgName").Value.ToString
             cboTriggerEffect.Text = grdTriggers.CurrentRow.Cells("EffectType").Value.ToString
@@ -109,24 +109,24 @@ Public Class frmTriggerMaster
             Dim SQLConn As SqlClient.SqlConnection = objGeneral.ConnectToDatabase()
 
             Dim dt As DataTable
-            Dim intColumnCount As Integer
+            Dim intCol As Integer
             Dim strSQL As String
 
-            strSQL = "Exec spTriggerSparksGet " & lngSparkID.ToString
+            strSQL = "Exec spTriggerSparksGet " & intTriggerID.ToString
 
-            intColumnCount = 0
+            intCol = 0
             'Build specific columns
-            intColumnCount = grdSparks.Columns.Add("trsID", "trsID")
-            grdSparks.Columns(intColumnCount).DataPropertyName = "trsID"
-            grdSparks.Columns(intColumnCount).Visible = False
+            intCol = grdSparks.Columns.Add("trsID", "trsID")
+            grdSparks.Columns(intCol).DataPropertyName = "trsID"
+            grdSparks.Columns(intCol).Visible = False
 
-            intColumnCount = grdSparks.Columns.Add("SparkType", "Spark Type")
-            grdSparks.Columns(intColumnCount).DataPropertyName = "SparkType"
-            grdSparks.Columns(intColumnCount).Width = 150
+            intCol = grdSparks.Columns.Add("SparkType", "Spark Type")
+            grdSparks.Columns(intCol).DataPropertyName = "SparkType"
+            grdSparks.Columns(intCol).Width = 150
 
-            intColumnCount = grdSparks.Columns.Add("SparkValue", "Spark Value")
-            grdSparks.Columns(intColumnCount).DataPropertyName = "SparkValue"
-            grdSparks.Columns(intColumnCount).Width = 150
+            intCol = grdSparks.Columns.Add("SparkValue", "Spark Value")
+            grdSparks.Columns(intCol).DataPropertyName = "SparkValue"
+            grdSparks.Columns(intCol).Width = 150
 
             dt = objGeneral.GetData(strSQL).Tables(0)
             SQLConn.Dispose()
@@ -184,7 +184,7 @@ Public Class frmTriggerMaster
         End Try
         Select Case intSelectedEffectType
             ' Only effect type 0 fills the result list. Any other effect leaves it empty.
-            Case 0 'Account status change, load account statuses.
+            Case ElrotraGeneral.TriggerEffectType.AccountStatusChange 'Account status change, load account statuses.
                 objGeneral.LoadDropdown_AccountStatuses(cboTriggerResult, pintElrotraBusinessID, True, SortOrder.Ascending)
         End Select
 
