@@ -58,7 +58,7 @@ Public Class frmTriggerMaster
         grdTriggers.Columns(intCol).DataPropertyName = "EffectType"
         grdTriggers.Columns(intCol).Width = 150
 
-        intCol = grdTriggers.Columns.Add("NewVale", "Resulting Value")
+        intCol = grdTriggers.Columns.Add("NewValue", "Resulting Value")
         grdTriggers.Columns(intCol).DataPropertyName = "NewValue"
         grdTriggers.Columns(intCol).Width = 150
 
@@ -98,7 +98,7 @@ Public Class frmTriggerMaster
             ' Save edits the selected trigger, so its values are shown in the fields.
             txtTriggerName.Text = grdTriggers.CurrentRow.Cells("trgName").Value.ToString
             cboTriggerEffect.Text = grdTriggers.CurrentRow.Cells("EffectType").Value.ToString
-            cboTriggerResult.Text = grdTriggers.CurrentRow.Cells("NewVale").Value.ToString
+            cboTriggerResult.Text = grdTriggers.CurrentRow.Cells("NewValue").Value.ToString
 
             grdSparks.DataSource = Nothing
             grdSparks.Columns.Clear()
