@@ -154,9 +154,9 @@ Public Class SoldadexEnrollment
     ''' Loads straight away, so after construction EnlID is either the loaded key or 0 when no row
     ''' was found.
     ''' </summary>
-    Public Sub New(ByVal EntrollID As Integer)
+    Public Sub New(ByVal EnrollID As Integer)
         InitialiseObject()
-        intEnlID = EntrollID
+        intEnlID = EnrollID
         LoadByEnrollID()
     End Sub
 

@@ -8,7 +8,7 @@ Public Class zSoldadexLoadMaster
     Private strErrors() As String
     Private intLoadID As Integer
     Private dttLoadDate As Date
-    Private strDecription As String
+    Private strDescription As String
     ''' <summary>
     ''' Holds the parameters for the statement being built. Both SQL builders clear it first, so
     ''' values from an earlier save are never sent again.
@@ -34,10 +34,10 @@ Public Class zSoldadexLoadMaster
 
     Public Property Description As String
         Get
-            Return strDecription
+            Return strDescription
         End Get
         Set(value As String)
-            strDecription = value
+            strDescription = value
         End Set
     End Property
 
@@ -145,7 +145,7 @@ Public Class zSoldadexLoadMaster
         ' A null column leaves the field at the value set by InitialiseObject.
         If Not IsDBNull(dr("ldmLoadID")) Then intLoadID = CInt(dr("ldmLoadID"))
         If Not IsDBNull(dr("ldmLoadDate")) Then dttLoadDate = CDate(dr("ldmLoadDate"))
-        If Not IsDBNull(dr("ldmDescription")) Then strDecription = CStr(dr("ldmDescription"))
+        If Not IsDBNull(dr("ldmDescription")) Then strDescription = CStr(dr("ldmDescription"))
     End Sub
 
     ''' <summary>
@@ -227,12 +227,12 @@ Public Class zSoldadexLoadMaster
             strFields &= ", ldmLoadDate "
             strValues &= ", '" & SoldadexGen.ConvertDateToSQLServerFormat(dttLoadDate, True, True) & "' "
         End If
-        If Not IsNothing(strDecription) Then
+        If Not IsNothing(strDescription) Then
             strFields &= ", ldmDescription "
             strValues &= ", @ldmDescription "
             ' The description goes in only when it is not Nothing, because a parameter with no
             ' value is not sent to the server.
-            lstParams.Add(New SqlClient.SqlParameter("@ldmDescription", strDecription))
+            lstParams.Add(New SqlClient.SqlParameter("@ldmDescription", strDescription))
         End If
 
         ' Mid from position 3 drops the leading ", " of the first item, so ", ldmLoadDate ,
@@ -280,14 +280,14 @@ Public Class zSoldadexLoadMaster
             strSet &= "ldmLoadDate = '" & SoldadexGen.ConvertDateToSQLServerFormat(dttLoadDate, True, True) & "' "
         End If
 
-        If Not IsDBNull(Me.strDecription) Then
+        If Not IsDBNull(Me.strDescription) Then
             If Trim(strSet) <> "" Then
                 strSet &= ","
             End If
             strSet &= "ldmDescription = @ldmDescription "
             ' A Nothing description is saved as an empty string, since a parameter must carry a
             ' value to be sent.
-            lstParams.Add(New SqlClient.SqlParameter("@ldmDescription", If(strDecription, "")))
+            lstParams.Add(New SqlClient.SqlParameter("@ldmDescription", If(strDescription, "")))
         End If
 
         If Trim(strSet) <> "" Then

@@ -9,7 +9,7 @@ Public Class GGtblLoadMaster
     Private strErrors() As String
     Private intLoadID As Integer
     Private dttLoadDate As Date
-    Private strDecription As String
+    Private strDescription As String
 #End Region
 #Region "Public Properties"
     Public ReadOnly Property LoadID() As Integer
@@ -29,10 +29,10 @@ Public Class GGtblLoadMaster
 
     Public Property Description() As String
         Get
-            Return strDecription
+            Return strDescription
         End Get
         Set(ByVal Value As String)
-            strDecription = Value
+            strDescription = Value
         End Set
     End Property
 
@@ -127,7 +127,7 @@ Public Class GGtblLoadMaster
     Private Sub PopulateObjectFromRecord(ByVal dr As SqlDataReader)
         If Not IsDBNull(dr.Item("ldmLoadID")) Then intLoadID = dr.Item("ldmLoadID")
         If Not IsDBNull(dr.Item("ldmLoadDate")) Then dttLoadDate = dr.Item("ldmLoadDate")
-        If Not IsDBNull(dr.Item("ldmDescription")) Then strDecription = dr.Item("ldmDescription")
+        If Not IsDBNull(dr.Item("ldmDescription")) Then strDescription = dr.Item("ldmDescription")
     End Sub
 
     Private Sub AddToErrors(ByVal ErrorMessage As String)
@@ -165,8 +165,8 @@ Public Class GGtblLoadMaster
             dbComm.CommandType = CommandType.Text
             ' @ldmDescription is added only when Description is set, the same case in which
             ' BuildInsertSQL names it.
-            If Not IsNothing(strDecription) Then
-                dbComm.Parameters.AddWithValue("@ldmDescription", strDecription)
+            If Not IsNothing(strDescription) Then
+                dbComm.Parameters.AddWithValue("@ldmDescription", strDescription)
             End If
             rows = dbComm.ExecuteNonQuery()
         Catch ex As Exception
@@ -208,7 +208,7 @@ Public Class GGtblLoadMaster
             strVariableValues = strVariableValues & ", '" & GG.ConvertDateToSQLServerFormat(dttLoadDate, True, True) & "' "
         End If
 
-        If Not IsNothing(strDecription) Then
+        If Not IsNothing(strDescription) Then
             strVariableNames = strVariableNames & ", ldmDescription "
             strVariableValues = strVariableValues & ", @ldmDescription "
         End If
@@ -231,7 +231,7 @@ Public Class GGtblLoadMaster
         Dim dbComm As SqlCommand
         dbComm = New SqlCommand(StrSQL, dbConn)
         dbComm.CommandType = CommandType.Text
-        dbComm.Parameters.AddWithValue("@ldmDescription", If(strDecription, ""))
+        dbComm.Parameters.AddWithValue("@ldmDescription", If(strDescription, ""))
         Dim rows As Integer
         Try
             rows = dbComm.ExecuteNonQuery()
@@ -264,7 +264,7 @@ Public Class GGtblLoadMaster
             strUpdate = strUpdate & "ldmLoadDate = '" & GG.ConvertDateToSQLServerFormat(dttLoadDate, True, True) & "' "
         End If
 
-        If Not IsDBNull(strDecription) Then
+        If Not IsDBNull(strDescription) Then
             If Trim(strUpdate) <> "" Then
                 strUpdate = strUpdate & ","
             End If
