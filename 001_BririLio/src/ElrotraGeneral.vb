@@ -170,8 +170,8 @@ Public Class ElrotraGeneral
 
         Try
             stringDataSource = My.Settings.DatabaseServer
-            stringUserName = "<db-user>"
-            stringPassword = "<db-password>"
+            stringUserName = My.Settings.DatabaseUserName
+            stringPassword = My.Settings.DatabasePassword
         Catch ex As Exception
             Me.AddToErrors("Unknown Data Source")
             Me.AddToErrors(ex.Message)

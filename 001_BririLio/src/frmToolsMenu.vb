@@ -97,8 +97,8 @@ Public Class frmToolsMenu
         Dim cnn As New SqlConnection
         Dim DataSource As String = My.Settings.OnlineDatabaseServer
         Dim Database As String = "martial_arts"
-        Dim UserID As String = "YOUR_DB_USER"
-        Dim Password As String = "YOUR_DB_PASSWORD"
+        Dim UserID As String = My.Settings.OnlineDatabaseUserName
+        Dim Password As String = My.Settings.OnlineDatabasePassword
         strConnection = "Data Source = " & DataSource & _
         ";User Id=" & UserID & _
         ";Password=" & Password & _
@@ -241,8 +241,8 @@ Public Class frmToolsMenu
         Dim strURI = My.Settings.GradesFtpUrl & LocalFileName
         Dim fileToFTP = LocalFilePath & LocalFileName
 
-        Dim FTPUserName = "YOUR_FTP_USER"
-        Dim FTPPassword = "YOUR_FTP_PASSWORD"
+        Dim FTPUserName = My.Settings.GradesFtpUserName
+        Dim FTPPassword = My.Settings.GradesFtpPassword
 
         ' FTP WebRequest object
         Dim req As FtpWebRequest = CType(FtpWebRequest.Create(strURI), FtpWebRequest)

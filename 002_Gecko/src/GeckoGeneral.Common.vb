@@ -211,8 +211,8 @@ Partial Public Class GeckoGeneral
       'Live Server Details
       Dim Server As String = My.Settings.DatabaseServer
       Dim DatabaseName As String = "PritazaGecko"
-      Dim UserID As String = "<db-user>"
-      Dim Password As String = "<db-password>"
+      Dim UserID As String = My.Settings.DatabaseUserName
+      Dim Password As String = My.Settings.DatabasePassword
 
       strConnect = "Data Source = " & Server & ";User Id=" & UserID & ";Password=" & Password & ";Database = " & DatabaseName
       ServerName = Server
@@ -763,7 +763,7 @@ Partial Public Class GeckoGeneral
                 If blnSentRecently = False Then
 
                   Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
-                  smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
+                  smtpClient.Credentials = New System.Net.NetworkCredential(My.Settings.SmtpUserName, My.Settings.SmtpPassword)
 
                   Dim blnEmailStatus As Boolean = False
 
@@ -878,7 +878,7 @@ Partial Public Class GeckoGeneral
       If EmailAddressCheck(EmailAddress) Then
 
         Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
-        smtpClient.Credentials = New System.Net.NetworkCredential("sender@mail.example", "<smtp-password>")
+        smtpClient.Credentials = New System.Net.NetworkCredential(My.Settings.SmtpUserName, My.Settings.SmtpPassword)
 
         Dim blnEmailStatus As Boolean = False
         Dim strBody As String = CorrespondenceTemplate

@@ -53,7 +53,7 @@ Public Class clsEmail
             If dt.Rows.Count > 0 Then
                 Dim dtr As DataRow = dt.Rows(0)
                 Dim client As New SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
-                client.Credentials = New System.Net.NetworkCredential("mailer@paymail.example", "<SMTP_PASSWORD>")
+                client.Credentials = New System.Net.NetworkCredential(My.Settings.MailerSmtpUserName, My.Settings.MailerSmtpPassword)
 
                 Dim strBody As String = strTemplate
                 Dim Message = New MailMessage()
@@ -144,7 +144,7 @@ Public Class clsEmail
         Else
             Dim dtr As DataRow = dt.Rows(0)
             Dim client As New SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
-            client.Credentials = New System.Net.NetworkCredential("mailer@paymail.example", "<SMTP_PASSWORD>")
+            client.Credentials = New System.Net.NetworkCredential(My.Settings.MailerSmtpUserName, My.Settings.MailerSmtpPassword)
 
             Dim strBody As String = strTemplate
             Dim Message = New MailMessage()

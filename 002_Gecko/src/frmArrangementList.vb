@@ -258,7 +258,7 @@ Public Class frmArrangementList
             End If
             For Each dr As DataRow In dt.Rows
                 Dim smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
-                smtpClient.Credentials = New System.Net.NetworkCredential("<smtp-user>", "<smtp-password>")
+                smtpClient.Credentials = New System.Net.NetworkCredential(My.Settings.ArrangementSmtpUserName, My.Settings.ArrangementSmtpPassword)
                 Dim MailWasSentSuccesfully = False
                 ' The body is copied from the template again for each row, so one row's
                 ' substitutions never carry over into the next.

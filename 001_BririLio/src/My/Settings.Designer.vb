@@ -26,10 +26,38 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<db-user>")> _
+        Public ReadOnly Property DatabaseUserName() As String
+            Get
+                Return CType(Me("DatabaseUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<db-password>")> _
+        Public ReadOnly Property DatabasePassword() As String
+            Get
+                Return CType(Me("DatabasePassword"), String)
+            End Get
+        End Property
+
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1,14330")> _
         Public ReadOnly Property OnlineDatabaseServer() As String
             Get
                 Return CType(Me("OnlineDatabaseServer"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("YOUR_DB_USER")> _
+        Public ReadOnly Property OnlineDatabaseUserName() As String
+            Get
+                Return CType(Me("OnlineDatabaseUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("YOUR_DB_PASSWORD")> _
+        Public ReadOnly Property OnlineDatabasePassword() As String
+            Get
+                Return CType(Me("OnlineDatabasePassword"), String)
             End Get
         End Property
 
@@ -58,6 +86,20 @@ Namespace My
         Public ReadOnly Property GradesFtpUrl() As String
             Get
                 Return CType(Me("GradesFtpUrl"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("YOUR_FTP_USER")> _
+        Public ReadOnly Property GradesFtpUserName() As String
+            Get
+                Return CType(Me("GradesFtpUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("YOUR_FTP_PASSWORD")> _
+        Public ReadOnly Property GradesFtpPassword() As String
+            Get
+                Return CType(Me("GradesFtpPassword"), String)
             End Get
         End Property
     End Class

@@ -19,10 +19,66 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<db-user>")> _
+        Public ReadOnly Property DatabaseUserName() As String
+            Get
+                Return CType(Me("DatabaseUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<db-password>")> _
+        Public ReadOnly Property DatabasePassword() As String
+            Get
+                Return CType(Me("DatabasePassword"), String)
+            End Get
+        End Property
+
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")> _
         Public ReadOnly Property SmtpHost() As String
             Get
                 Return CType(Me("SmtpHost"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("sender@mail.example")> _
+        Public ReadOnly Property SmtpUserName() As String
+            Get
+                Return CType(Me("SmtpUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<smtp-password>")> _
+        Public ReadOnly Property SmtpPassword() As String
+            Get
+                Return CType(Me("SmtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<smtp-user>")> _
+        Public ReadOnly Property ArrangementSmtpUserName() As String
+            Get
+                Return CType(Me("ArrangementSmtpUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<smtp-password>")> _
+        Public ReadOnly Property ArrangementSmtpPassword() As String
+            Get
+                Return CType(Me("ArrangementSmtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("mailer@paymail.example")> _
+        Public ReadOnly Property MailerSmtpUserName() As String
+            Get
+                Return CType(Me("MailerSmtpUserName"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<SMTP_PASSWORD>")> _
+        Public ReadOnly Property MailerSmtpPassword() As String
+            Get
+                Return CType(Me("MailerSmtpPassword"), String)
             End Get
         End Property
 
