@@ -274,14 +274,15 @@ Public Class SoldadexSalesHeader
     End Sub
 
     ''' <summary>
-    ''' Assigns an invoice number if there is none, then inserts when slhID &lt;= 0 and otherwise
-    ''' updates. Both paths write slhInvoiceID, so the number is stored either way.
+    ''' Inserts when slhID &lt;= 0 and otherwise updates. A new sale with no invoice number takes the
+    ''' next one in its insert; a stored sale with none is given one here. Both paths write
+    ''' slhInvoiceID, so the number is stored either way.
     ''' </summary>
     Public Function Save() As Boolean
         '    ' Purpose:    Saves the details into the database
         '    ' Returns:    True if successfull, else false
 
-        If intInvoiceID <= 0 Then
+        If intInvoiceID <= 0 And slhID > 0 Then
             ' Returns 0 when the lookup fails, so the record is saved with InvoiceID 0 and the
             ' next Save tries again.
             intInvoiceID = GetNextInvoiceID()
@@ -503,7 +504,7 @@ Public Class SoldadexSalesHeader
 
             Try
                 ' Reads back the row whose slhID the insert batch returned.
-                strSQL = "SELECT TOP 1 slhID FROM tblSalesHeader " & _
+                strSQL = "SELECT TOP 1 slhID, slhInvoiceID FROM tblSalesHeader " & _
                          "WHERE slhID = " & intNewID.ToString() & _
                          " AND slhBusinessID = " & intBusinessID.ToString() & _
                          " ORDER BY slhID DESC;"
@@ -514,6 +515,7 @@ Public Class SoldadexSalesHeader
                 If drReader.Read() Then
                     'there is a new record
                     intSlhID = drReader.Item(0)
+                    intInvoiceID = drReader.Item(1)
 
                 End If
 
@@ -628,7 +630,9 @@ Public Class SoldadexSalesHeader
 
         If IsNothing(intInvoiceID) = False Then
             strInsFieldNames += ", slhInvoiceID "
-            strInsFieldData += ", " & intInvoiceID.ToString() & " "
+            ' Without a number the insert takes the business's highest plus one under a lock, so
+            ' two sales saved at once do not share it.
+            strInsFieldData += ", " & If(intInvoiceID > 0, intInvoiceID.ToString(), "(SELECT ISNULL(MAX(slhInvoiceID), 0) + 1 FROM tblSalesHeader WITH (UPDLOCK, HOLDLOCK) WHERE slhBusinessID = " & intBusinessID.ToString() & ")") & " "
         End If
 
         ' Mid(..., 3) removes the leading ", ". For example, ", slhAccountID , slhSaleDate "

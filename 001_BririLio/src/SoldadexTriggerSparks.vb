@@ -350,13 +350,11 @@ Public Class SoldadexTriggerSparks
         ' check to see if update worked
         ' -----------------------------
         If intResult > 0 Then
-            ' The new id is taken as the highest TrsID having the same EffectTypeID, which is read
-            ' as the row just inserted.
+            ' The new id is the identity made by the insert above on this same connection.
             Try
                 ' Get a reader to get the record we entered and populate the object
                 ' ----------------------------------------------------------------
-                strSQL = "SELECT TOP 1 TrsID FROM tblTriggerMaster (NOLOCK)  WHERE trsEffectTypeID = " & EffectTypeID.ToString _
-                    & " ORDER BY TrsID DESC"
+                strSQL = "SELECT CAST(@@IDENTITY AS int)"
                 cmd = New SqlClient.SqlCommand(strSQL, cnn)
                 sdr = cmd.ExecuteReader
                 If sdr.Read Then

@@ -174,9 +174,7 @@ Public Class frmEmail
 
         ' The correspondence must be saved before sending, because each event below links to its
         ' CrsID.
-        If corCurrent.Save Then
-            Me.Close()
-        Else
+        If Not corCurrent.Save Then
             MessageBox.Show(corCurrent.ErrorsAll, "Error(s) During Template Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -238,8 +236,12 @@ Public Class frmEmail
                                     blnAbortSend = True
                                     Exit For
                                 Case Windows.Forms.DialogResult.Retry
-                                    SmtpMail.Send(MailMsg)
-                                    blnEmailSendStatus = True
+                                    Try
+                                        SmtpMail.Send(MailMsg)
+                                        blnEmailSendStatus = True
+                                    Catch exRetry As Exception
+                                        MessageBox.Show(exRetry.Message, "Unable To Send", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                    End Try
                                 Case Windows.Forms.DialogResult.Ignore
                                     'Do nothing when ignore
                             End Select
@@ -284,5 +286,6 @@ Public Class frmEmail
         SmtpMail = Nothing
 
         Me.Cursor = Cursors.Default
+        Me.Close()
     End Sub
 End Class

@@ -81,6 +81,7 @@ Public Class frmPackageItems
         grdPackageItems.Columns(I).DefaultCellStyle.Format = "$0.00"
 
         grdPackageItems.DataSource = SoldadexGen.GetData(strSQL).Tables(0)
+        cnnConnection.Dispose()
         ' No row starts selected, so delete and price change do nothing until the user clicks a
         ' row.
         grdPackageItems.CurrentCell = Nothing

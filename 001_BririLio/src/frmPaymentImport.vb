@@ -308,8 +308,10 @@ Public Class frmPaymentImport
             End Try
 
             ' An empty sale cell makes CInt throw, and the catch turns it into -1. Only rows with
-            ' a positive sale ID become payments.
-            If lngSaleID > 0 Then
+            ' a positive sale ID become payments, and only while their load payment is active: an
+            ' earlier Save marks each one it posts.
+            Dim ThisLoadPayment As New zSoldadexLoadPayment(CInt(grdPayments.Rows(iCounter).Cells("ldpID").Value))
+            If lngSaleID > 0 And ThisLoadPayment.Status = 1 Then
                 Dim NewPayment As New SoldadexPaymentMaster
                 With NewPayment
                     .SalesHeaderID = CInt(grdPayments.Rows(iCounter).Cells("slhID").Value)
@@ -324,13 +326,17 @@ Public Class frmPaymentImport
                 End With
 
                 ' The first failed save stops the loop. Payments saved before it stay saved, and
-                ' the count below reports only those. Nothing in this handler marks a row as
-                ' saved, so clicking Save again posts the same rows again.
+                ' the count below reports only those. Each saved one marks its load payment
+                ' inactive, so clicking Save again posts only the rest.
                 If NewPayment.Save = False Then
                     MessageBox.Show(NewPayment.ErrorsAll, "Payment Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Cursor = Cursors.Default
                     Exit For
                 End If
+                ThisLoadPayment.Status = 0
+                ThisLoadPayment.InactiveID = pusrCurrent.UserID
+                ThisLoadPayment.InactiveTS = Now
+                ThisLoadPayment.Save()
                 intLoadCounter = intLoadCounter + 1
             End If
         Next

@@ -109,7 +109,7 @@ Public Class frmToolsMenu
         Try
             cnn.Open()
         Catch ex As Exception
-            MessageBox.Show("Cannot Connect to the Martial Ats Online Database" & Environment.NewLine & "Please verify your internet connection, including any firewalls." & Environment.NewLine, "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Cannot Connect to the Martial Ats Online Database" & Environment.NewLine & "Please verify your internet connection, including any firewalls." & Environment.NewLine & ex.Message, "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -158,7 +158,8 @@ Public Class frmToolsMenu
                 Case 5
                     rank = "Brown Belt"
             End Select
-            CreateRankXML(rank)
+            ' A belt whose grades cannot be read stops the run; ConnectToOnlineDB has shown why.
+            If Not CreateRankXML(rank) Then Exit For
 
             Application.DoEvents()
         Next
@@ -171,6 +172,7 @@ Public Class frmToolsMenu
         ' Newest grading dates come first, then names in order within each date.
         Dim strsql As String = "Select * From [developer].[tblVALVINORGradings] Where scjGradeDesc = @Belt Order By scjGradeDate Desc , scjContactName "
         Dim cnn = ConnectToOnlineDB()
+        If cnn.State <> ConnectionState.Open Then Return False
         Dim adCommand = New SqlCommand(strsql, cnn)
         adCommand.Parameters.AddWithValue("@Belt", Belt)
         Dim dp = New SqlDataAdapter
@@ -222,14 +224,18 @@ Public Class frmToolsMenu
         sw.Close()
         ' upload the xml file to the web server
         FTPFile(pstrApplicationFolder & "Temp\", FileName)
-
+        Return True
     End Function
 
 
     Private Sub btnCreateGradeFiles_Click(sender As Object, e As EventArgs) Handles btnCreateGradeFiles.Click
         Cursor = Cursors.WaitCursor
 
-        CreateRanksXMLs()
+        Try
+            CreateRanksXMLs()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error(s)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
 
         Cursor = Cursors.Default
