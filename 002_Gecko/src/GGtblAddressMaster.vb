@@ -263,9 +263,12 @@ Public Class GGtblAddressMaster
         Dim intRowsAffected As Integer = -1
         Dim strSQL As String
 
-        strSQL = BuildInsertSQL()
-        If GGen.ExecCommand(strSQL, intRowsAffected) Then
+        ' The same batch returns the identity value the insert generated.
+        strSQL = BuildInsertSQL() & "; SELECT CAST(SCOPE_IDENTITY() AS int)"
+        Dim dtNew As DataTable
+        If GGen.GetDataTable(strSQL, dtNew) Then
             'New command executed successfully.  Check the row count is greater than 0
+            intRowsAffected = dtNew.Rows.Count
             If intRowsAffected > 0 Then
                 boolRetVal = True
             Else
@@ -280,12 +283,8 @@ Public Class GGtblAddressMaster
         If intRowsAffected > 0 Then
             'Now we need to retrieve the new AdrID
             Try
-                strSQL = "SELECT TOP 1 AdrID FROM tblAddressMaster (NOLOCK)  WHERE adrSuburb = '" & GGen.DelimiterCheck(strSuburb) & "' ORDER BY AdrID DESC"
-                Dim dt As DataTable = GGen.GetDataTable(strSQL)
-                If dt.Rows.Count > 0 Then
-                    Dim dr As DataRow = dt.Rows(0)
-                    intAdrID = dr(0)
-                End If
+                Dim dr As DataRow = dtNew.Rows(0)
+                intAdrID = dr(0)
                 boolRetVal = True
             Catch ex As Exception
                 AddToErrors(ex.Message)

@@ -128,8 +128,10 @@ Public Class GGtblUserContact
     Public ReadOnly Property BusinessIDDefault() As Integer
         Get
             ' This takes the first ID the permissions query returns. With no permission rows the
-            ' array is Nothing, so indexing it throws.
-            Return BusinessIDsPermitted(0)
+            ' array is Nothing and the default is 0, no business.
+            Dim arrBusinessIDs() As Integer = BusinessIDsPermitted
+            If IsNothing(arrBusinessIDs) Then Return 0
+            Return arrBusinessIDs(0)
         End Get
     End Property
 

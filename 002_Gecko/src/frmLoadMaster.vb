@@ -477,11 +477,11 @@ Public Class frmLoadMaster
 
                 Dim oGeneral As New GeckoGeneral
                 ' For an Int32-based enum, GetHashCode returns the numeric member value, which is
-                ' what ldmStageID stores. The stage is written whatever the batch's current stage
-                ' is.
+                ' what ldmStageID stores. A completed batch keeps its stage.
                 If oGeneral.ExecCommand("UPDATE tblLoadMaster Set ldmStageID = " _
                                         & CStr(LoadStage.SentToWBC.GetHashCode()) _
-                                        & " WHERE ldmLoadID = " & iLoadID.ToString, 0) Then
+                                        & " WHERE ldmLoadID = " & iLoadID.ToString _
+                                        & " AND ldmStageID <> " & CStr(LoadStage.Completed.GetHashCode()), 0) Then
 
                     ' Rebinding the summary resets its selection, and SelectionChanged then
                     ' recolours the stage labels.

@@ -29,11 +29,11 @@ Public Class frmPayment
         Dim sp As New clsGeckoStoredProcedures
 
         If sp.BankAccountTypeGet(intBusinessID, dt) Then
-            ' While ValueMember is still unset, SelectedValue is the row itself, so the change
-            ' handler's Integer conversion fails and it shows no account details.
-            cboMethod.DataSource = dt
+            ' ValueMember is set before DataSource, so the change handler raised by binding
+            ' already reads batID and shows the first method's account details.
             cboMethod.ValueMember = "batID"
             cboMethod.DisplayMember = "batDescription"
+            cboMethod.DataSource = dt
         Else
             MessageBox.Show(sp.ErrorsAll, "Error(s) Loading Bank Account Types", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

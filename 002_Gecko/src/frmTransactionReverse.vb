@@ -58,7 +58,7 @@ Public Class frmTransactionReverse
         Return blnValid
     End Function
 
-    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click, Me.Validated
+    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         ' And evaluates both sides, so ValidateForm runs and shows its messages even when control
         ' validation fails.
         If Me.Validate And ValidateForm() Then
