@@ -121,6 +121,25 @@ Public Class BririLioQueryTests
     End Sub
 
     <Fact>
+    Public Sub AnAddressThatFailsAgainOnRetryIsReportedAndLoggedAsNotSent()
+        Start.Begin()
+        Dim s = NewStatus("Retry")
+        Dim c = Member(s, "Hal", "hal at example")
+        Using f = Query(s)
+            Modal.On("frmEmail", Sub(d)
+                                     Start.Control(d, "txtSubject").Text = "Retry " & Tag
+                                     ' Sent after this tick, so the next one can answer the failure.
+                                     d.BeginInvoke(Sub() Start.Click(d, "btnSend"))
+                                 End Sub)
+            Modal.On("Unable To Send", Sub(d) d.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Retry").PerformClick())
+            Start.Click(f, "btnEmail")
+            Modal.Done()
+        End Using
+        Assert.StartsWith("Unable To Send", Dialogs.Shown.Last)
+        Assert.Equal(0, Logged(c))
+    End Sub
+
+    <Fact>
     Public Sub ChangeStatusMovesTheTickedAccounts()
         Start.Begin()
         Dim s = NewStatus("From"), t = NewStatus("To")

@@ -276,6 +276,11 @@ Public Class BririLioSalesTests
         Start.Click(f, "btnSave")
         Modal.Done()
         Assert.Contains(Dialogs.Shown, Function(t) t.Contains("2 payment(s)"))
+        ' Saving again posts nothing twice.
+        Modal.Yes("No Selection")
+        Start.Click(f, "btnSave")
+        Modal.Done()
+        Assert.Contains("0 payment(s)", Dialogs.Shown.Last)
         Assert.Equal(-165, New SoldadexSalesHeader(pintElrotraBusinessID, sh).SaleBalance)
     End Sub
 

@@ -110,6 +110,19 @@ Public Class BririLioSystemTests
         Dim strFtp = IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("SMTP_LOG"))
         Assert.Contains(">Yuki Yellowbelt<", IO.File.ReadAllText(IO.Path.Combine(strFtp, "YellowBelt.xml")))
         Assert.True(IO.File.Exists(IO.Path.Combine(strFtp, "BrownBelt.xml")))
+        ' A belt file that cannot be written is reported, and the wait cursor ends.
+        Dim strBlocked = IO.Path.Combine(pstrApplicationFolder, "Temp", "YellowBelt.xml")
+        IO.File.Delete(strBlocked)
+        IO.Directory.CreateDirectory(strBlocked)
+        Try
+            Using f = Open(Of frmToolsMenu)("btnTools")
+                Start.Click(f, "btnCreateGradeFiles")
+                Assert.Equal(Cursors.Default, f.Cursor)
+            End Using
+        Finally
+            IO.Directory.Delete(strBlocked)
+        End Try
+        Assert.StartsWith("Error(s)", Dialogs.Shown.Last)
     End Sub
 
     <Fact>

@@ -150,6 +150,8 @@ Public Class GeckoLoadTests
             Assert.Equal("Sent To WBC", Row(g, "ldmLoadID", d).Cells("LoadStage").Value)
             Answer(Sub() Click(f, "btnDERPSProcessed"), Yes)
             Assert.Equal("Completed", Row(g, "ldmLoadID", d).Cells("LoadStage").Value)
+            Answer(Sub() Click(f, "btnSendFile"), Yes)
+            Assert.Equal("Completed", Row(g, "ldmLoadID", d).Cells("LoadStage").Value)
         End Using
     End Sub
 
