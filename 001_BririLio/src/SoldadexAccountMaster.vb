@@ -388,16 +388,13 @@ Public Class SoldadexAccountMaster
 
         If Affected > 0 Then
             Try
-                ' This reads back the identity of the row just inserted. It matches on the
-                ' business and the account number set in BuildInsertSQL, and takes the highest
-                ' accID if more than one row matches.
-                SQL = "SELECT TOP 1 accID FROM tblAccountMaster " & _
-                      "WHERE accBusinessID = " & intBusinessID.ToString & _
-                      " AND accAccountID = " & intAccountID.ToString & _
-                      " ORDER BY accID DESC; "
+                ' This reads back the row made by the insert above on this same connection, with
+                ' the account number the insert gave it.
+                SQL = "SELECT TOP 1 accID, accAccountID FROM tblAccountMaster " & _
+                      "WHERE accID = @@IDENTITY; "
                 Command = New SqlCommand(SQL, Connection)
                 Dim dr As SqlDataReader = Command.ExecuteReader
-                If dr.Read Then intAccID = dr(0)
+                If dr.Read Then intAccID = dr(0) : intAccountID = dr(1)
                 ReturnValue = True
             Catch ex As Exception
                 AddToErrors(ex.Message)
@@ -432,8 +429,8 @@ Public Class SoldadexAccountMaster
         If Not IsNothing(intAccountID) Or intAccountID <= 0 Then
             ' The new account number is one above the business's current highest, for example
             ' 10001 for a business that has no accounts yet, because GetMaxAccountID returns 10000
-            ' when none exist. This happens before the field list is built, so the number written
-            ' is the one the read-back in AddNew searches for.
+            ' when none exist. The insert takes that highest again under a lock, so two accounts
+            ' saved at once do not share a number, and AddNew reads back the number written.
             intAccountID = GetMaxAccountID() + 1
         End If
 
@@ -444,7 +441,7 @@ Public Class SoldadexAccountMaster
         End If
         If Not IsNothing(intAccountID) And Not intAccountID = Nothing Then
             strFields = strFields & ", accAccountID"
-            strValues = strValues & ", " & intAccountID & " "
+            strValues = strValues & ", (SELECT ISNULL(MAX(accAccountID), 10000) + 1 FROM tblAccountMaster WITH (UPDLOCK, HOLDLOCK) WHERE accBusinessID = " & intBusinessID & ") "
         End If
         ' With no name set, the column is left out and the database default applies.
         If Not IsNothing(strAccountName) Then

@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Holds one tblPackageItems row, which links an item to a package with its prices. Load it with
-''' the ID constructor, change the properties, then call Save. Only failures during an insert are
-''' collected in Errors.
+''' the ID constructor, change the properties, then call Save. Only failures during a load or an
+''' insert are collected in Errors.
 ''' </summary>
 Public Class SoldadexPackageItems
     Dim SoldadexGen As New ElrotraGeneral
@@ -158,8 +158,8 @@ Public Class SoldadexPackageItems
 
     ''' <summary>
     ''' If the row is missing, PkiID is reset to 0 and a later Save inserts. If the connection does
-    ''' not open, PkiID keeps the value passed in and the other fields keep their defaults, so a
-    ''' later Save updates that ID with those defaults.
+    ''' not open, PkiID keeps the value passed in, the other fields keep their defaults and the
+    ''' error is recorded, so a later Save returns False and leaves the row as it is.
     ''' </summary>
     Public Sub New(ByVal PackageItemID As Int32)
         InitialiseObject()
@@ -170,9 +170,11 @@ Public Class SoldadexPackageItems
     End Sub
 
     Public Function Save() As Boolean
-        ' Zero or negative IDs insert. Any positive ID updates.
+        ' Zero or negative IDs insert. A positive ID updates, unless its row could not be loaded.
         If PkiID <= 0 Then
             Return AddNew()
+        ElseIf Errors IsNot Nothing Then
+            Return False
         Else
             Return UpdateRecord()
         End If
@@ -211,8 +213,10 @@ Public Class SoldadexPackageItems
         'Connect to the database
         sqlConnection = SoldadexGen.ConnectToDatabase
 
-        ' Without an open connection the object keeps its initialised values.
+        ' Without an open connection the object keeps its initialised values, and the error it
+        ' records stops Save from writing them over the row.
         If sqlConnection.State <> ConnectionState.Open Then
+            AddToErrors(SoldadexGen.ErrorsAll)
             Exit Sub
         End If
 

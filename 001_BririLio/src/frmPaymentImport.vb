@@ -144,7 +144,9 @@ Public Class frmPaymentImport
 
                 End With
 
-                ThisPayment.Save()
+                If ThisPayment.Save() = False Then
+                    MessageBox.Show(ThisPayment.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
 
             End If
 
@@ -336,7 +338,9 @@ Public Class frmPaymentImport
                 ThisLoadPayment.Status = 0
                 ThisLoadPayment.InactiveID = pusrCurrent.UserID
                 ThisLoadPayment.InactiveTS = Now
-                ThisLoadPayment.Save()
+                If ThisLoadPayment.Save() = False Then
+                    MessageBox.Show(ThisLoadPayment.ErrorsAll, "Error(s) During Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
                 intLoadCounter = intLoadCounter + 1
             End If
         Next

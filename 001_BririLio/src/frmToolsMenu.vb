@@ -274,6 +274,7 @@ Public Class frmToolsMenu
 
         'RESPONSE
         Dim res As FtpWebResponse = CType(req.GetResponse(), FtpWebResponse)
+        res.Close()
 
     End Function
 

@@ -278,36 +278,29 @@ Public Class GGtblContactNote
     End Sub
 
     ''' <summary>
-    ''' Inserts the row, then takes the highest CnnID for this ContactID as the new key. The result
+    ''' Inserts the row and takes the CnnID that the insert generated as the new key. The result
     ''' depends only on whether CnnID ends above 0.
     ''' </summary>
     Private Function AddNew() As Boolean
         Dim blnRet As Boolean
         Dim StrSQL As String
         Dim rows As Integer
-        StrSQL = BuildInsertSQL()
+        ' The same batch hands back the identity value the insert generated.
+        StrSQL = BuildInsertSQL() & "; SET @cnnNewID = SCOPE_IDENTITY()"
         rows = 0
+        Dim NewID As New SqlParameter("@cnnNewID", SqlDbType.Int)
+        NewID.Direction = ParameterDirection.Output
         ' The @cnnText parameter is supplied only when Text is set. BuildInsertSQL names it in the
         ' same case.
         If IsNothing(strText) Then
-            blnRet = ExecWithParameters(GGen, StrSQL, rows)
+            blnRet = ExecWithParameters(GGen, StrSQL, rows, NewID)
         Else
-            blnRet = ExecWithParameters(GGen, StrSQL, rows, New SqlParameter("@cnnText", strText))
+            blnRet = ExecWithParameters(GGen, StrSQL, rows, New SqlParameter("@cnnText", strText), NewID)
         End If
 
         If rows > 0 Then
             Try
-                ' This relies on CnnID increasing, so the newest row for the contact is taken as
-                ' the one just written.
-                StrSQL = "SELECT TOP 1 CnnID FROM tblContactNote (NOLOCK)  " & _
-                    "WHERE cnnContactID = " & ContactID.ToString & _
-                    " ORDER BY CnnID DESC"
-                Dim tblData As DataTable = GGen.GetDataTable(StrSQL)
-                If tblData.Rows.Count > 0 Then
-                    Dim dataRow As DataRow = tblData.Rows(0)
-
-                    intCnnID = dataRow.Item(0)
-                End If
+                If Not IsDBNull(NewID.Value) Then intCnnID = NewID.Value
                 blnRet = True
             Catch ex As Exception
                 AddToErrors(ex.Message)
